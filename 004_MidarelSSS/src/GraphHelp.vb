@@ -1,0 +1,15 @@
+Public Class GraphHelp
+
+    Private Sub GraphHelp_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+
+        ' Cancel closing so the instance survives and can be reshown.
+        e.Cancel = True
+        Me.Hide()
+    End Sub
+
+    Private Sub GraphHelp_Deactivate(sender As Object, e As EventArgs) Handles Me.Deactivate
+
+        Me.Hide()
+    End Sub
+
+End Class

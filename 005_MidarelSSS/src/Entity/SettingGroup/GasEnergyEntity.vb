@@ -1,0 +1,79 @@
+Option Strict On
+
+Namespace Entity.SettingGroup
+''' <summary>
+''' ガス
+''' </summary>
+Public Class GasEnergyEntity
+    Inherits EnergyTemplateEntity
+    Implements ICloneable
+
+
+#Region " コンストラクタ "
+
+    ''' <summary>
+    ''' コンストラクタ
+    ''' </summary>
+    Public Sub New()
+
+        MyBase.New()
+
+    End Sub
+
+#End Region
+
+#Region " メソッド "
+
+    ''' <summary>
+    ''' Gas ignores outputEnergy: fee = Tcl / efficiency * price. For example, 10000 / 0.8 * 0.1 =
+    ''' 1250.
+    ''' </summary>
+    Public Overrides Function FuelFeeCalculate( _
+                           ByVal Tcl As Double, ByVal outputEnergy As Double, _
+                           ByVal efficiency As Double, ByVal price As Double) As Double
+        ' Zero efficiency returns 0 instead of a Double division giving Infinity.
+        If efficiency = 0 Then
+            Return 0
+        Else
+            Return Tcl / efficiency * price
+        End If
+
+    End Function
+
+    Public Overrides Function Co2EmissionCalculate(ByVal Tcl As Double, ByVal efficiency As Double, _
+                                                   ByVal co2Emission As Double) As Double
+        If efficiency = 0 Then
+            Return 0
+        Else
+            Return Tcl / efficiency * co2Emission
+        End If
+
+    End Function
+
+    Public Overrides Function Clone() As Object
+        Return CloneableClone()
+    End Function
+
+    ''' <summary>
+    ''' Copies all nine base fields. A field added to EnergyTemplateEntity needs a line here as
+    ''' well.
+    ''' </summary>
+    Private Function CloneableClone() As Object Implements ICloneable.Clone
+        Dim obj As New GasEnergyEntity
+        obj.UseCheck = Me.UseCheck
+        obj.Price = Me.Price
+        obj.OutputEnergy = Me.OutputEnergy
+        obj.Efficiency = Me.Efficiency
+        obj.Co2Emission = Me.Co2Emission
+        obj.InitialCost = Me.InitialCost
+        obj.MaintenanceCost = Me.MaintenanceCost
+        obj.OtherCost = Me.OtherCost
+        obj.OtherCostYear = Me.OtherCostYear
+        Return obj
+    End Function
+
+#End Region
+
+End Class
+
+End Namespace

@@ -1,0 +1,55 @@
+Imports Midarel.SSS.Entity.CalculationGroup
+Imports VALRIVIA.Framework.Serialization
+
+Namespace Manager
+    ''' <summary>
+    ''' 国情報管理クラス
+    ''' </summary>
+    Public Class CountryInformationManager
+        Inherits AbstractFileManager
+
+#Region "コンストラクタ"
+        ''' <summary>
+        ''' コンストラクタ
+        ''' </summary>
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        ''' <summary>
+        ''' コンストラクタ
+        ''' </summary>
+        ''' <param name="fileName">基準ファイル名</param>
+        Public Sub New(ByVal fileName As String)
+            MyBase.New(fileName)
+        End Sub
+#End Region
+
+#Region "パブリックメソッド"
+        ''' <summary>
+        ''' 基準をファイルから読み込みます
+        ''' </summary>
+        ''' <param name="path">基準ファイルパス</param>
+        ''' <returns>国情報コレクション</returns>
+        Public Overrides Function Read(ByVal path As String) As Object
+            ' Callers get an Object and must cast it to CountryInformationCollection. The path is
+            ' resolved through GetFullPath.
+            Dim serializer As New XmlFileSerializer(Of CountryInformationCollection)
+            Return serializer.Deserialize(GetFullPath(path))
+        End Function
+
+        ''' <summary>
+        ''' 基準をファイルに書き込みます
+        ''' </summary>
+        Public Overrides Sub Write(ByVal item As Object, ByVal path As String)
+            ' DirectCast throws InvalidCastException when item is not a
+            ' CountryInformationCollection.
+            Dim cic As CountryInformationCollection = DirectCast(item, CountryInformationCollection)
+            Dim serializer As New XmlFileSerializer(Of CountryInformationCollection)
+            serializer.Serialize(GetFullPath(path), cic)
+        End Sub
+
+#End Region
+
+    End Class
+End Namespace

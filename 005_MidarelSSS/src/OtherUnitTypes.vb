@@ -1,0 +1,13 @@
+''' <summary>
+''' Other terminal hole.
+''' </summary>
+Public Enum OtherUnitTypes
+    ''' <summary>
+    ''' None is 0, so an unassigned value reads as None.
+    ''' </summary>
+    None = 0
+    IoOutput = 1
+    IoInput = 2
+    Remote = 3
+
+End Enum

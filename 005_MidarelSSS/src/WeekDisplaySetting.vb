@@ -1,0 +1,15 @@
+Imports VALRIVIA.Framework.Attribute
+''' <summary>
+''' Numbering starts at 1, so 0 is no valid week start.
+''' </summary>
+Public Enum WeekDisplaySetting
+    ''' <summary>     
+    ''' Start From Monday.
+    ''' </summary>
+    StartMonday = 1
+    ''' <summary>
+    ''' Start From Sunday.
+    ''' </summary>
+    StartSunday = 2
+
+End Enum
