@@ -6,24 +6,10 @@ Partial Public Class SelectionDevice
     Inherits BaseWindow
 
     ''' <summary>
-    ''' プロジェクト情報の取得・設定
-    ''' </summary>
-    Public Property ShowProject As Midarel.SSS.Entity.ProjectGroup.ProjectEntity
-
-    ''' <summary>
     ''' 親フォームの取得・設定
     ''' </summary>
     Public Property MainForm As MainWindow
 
-    ''' <summary>
-    ''' 新規プロジェクトの取得・設定
-    ''' </summary>
-    Public Property IsNewProject As Boolean
-
-    ''' <summary>
-    ''' プロジェクトの変更有無の取得・設定
-    ''' </summary>
-    Public Property IsProjectChange As Boolean
 
 #Region " フォームイベント"
 

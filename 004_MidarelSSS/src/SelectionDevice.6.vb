@@ -10,7 +10,7 @@ Imports Midarel.SSS.UI.Forms.Control.MetaDraw
 Imports Midarel.SSS.UI.Forms.Control.Pipe
 
 Partial Public Class SelectionDevice
-    Inherits Midarel.SSS.UI.Forms.BaseWindow
+    Inherits BaseWindow
 
 #Region "Initialize"
 #Region "SelectionDevice"

@@ -1,0 +1,1 @@
+namespace SpreadsheetGear { public enum FileFormat { Excel8 } }
