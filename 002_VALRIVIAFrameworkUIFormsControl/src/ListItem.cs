@@ -278,6 +278,13 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		/// <returns>検索結果(見つからない場合はnull)</returns>
 		public ListItem FindByText(string text)
 		{
+			foreach (ListItem item in _list)
+			{
+				if (item.Text == text)
+				{
+					return item;
+				}
+			}
 			return null;
 		}
 
@@ -288,6 +295,13 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		/// <returns>検索結果(見つからない場合はnull)</returns>
 		public ListItem FindByValue(object value)
 		{
+			foreach (ListItem item in _list)
+			{
+				if (object.Equals(item.Value, value))
+				{
+					return item;
+				}
+			}
 			return null;
 		}
 

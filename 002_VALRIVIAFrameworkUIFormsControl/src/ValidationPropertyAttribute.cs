@@ -8,7 +8,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 	/// このクラスの有無によって判断されます。<br />
 	/// コントロールのデータバインディングを適用するときにコントロールを認識するのにも使用されます。
 	/// </summary>
-	public class ValidationPropertyAttribute : Attribute
+	public class ValidationPropertyAttribute : System.Attribute
 	{
 		/// <summary>
 		/// Name of the property BaseValidator reads. If it is null, GetValidationProperty returns

@@ -325,9 +325,9 @@ Partial Public Class MainWindow
                 Dim statusMessages As Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer) = _
                     New Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer)
                 ' Each processing state is mapped to the message number shown for it.
-                statusMessages.Add(ProcessState.POST_PROCESSING, 3)
-                statusMessages.Add(ProcessState.PRE_PROCESSING, 1)
-                statusMessages.Add(ProcessState.PROCESSING, 42)
+                statusMessages.Add(ProcessState.Writing, 3)
+                statusMessages.Add(ProcessState.CompleteReport, 1)
+                statusMessages.Add(ProcessState.ErrorReport, 42)
                 Dim reportType As Integer = Convert.ToInt32(AppUtils.GetAppSetting("ReportType"))
 
                 Dim reportController As Controller.ReportController = New Controller.ReportController( _
@@ -836,12 +836,12 @@ Partial Public Class MainWindow
             End If
             Dim statusMessages As Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer) = _
                 New Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer)
-            statusMessages.Add(ProcessState.PROCESSING, 42)
+            statusMessages.Add(ProcessState.ErrorReport, 42)
             If preview Then
-                statusMessages.Add(ProcessState.POST_PROCESSING, 7)
+                statusMessages.Add(ProcessState.Writing, 7)
             Else
                 ' The message shown after processing also differs between preview and print.
-                statusMessages.Add(ProcessState.POST_PROCESSING, 5)
+                statusMessages.Add(ProcessState.Writing, 5)
             End If
 
             Dim reportController As Controller.ReportController = New Controller.ReportController( _

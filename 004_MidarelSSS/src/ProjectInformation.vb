@@ -288,11 +288,11 @@ Public Class ProjectInformation
         Me.MainForm.HistoryList.InputHistory.Add(HistoryTypes.PersonInChargeName, Me.cboPersonInChargeName.Text)
         If Me.IsNewProject = True Then
             With Me.ShowProject.ProjectData.UnitSetting
-                .TemperatureUnitType = DisplayAndUnitSetting.GetTemperatureUnitSetting
-                .DiameterUnitType = DisplayAndUnitSetting.GetDiameterUnitSetting
-                .WeightUnitType = DisplayAndUnitSetting.GetWeightUnitSetting
-                .AbilityUnitType = DisplayAndUnitSetting.GetAbilityUnitSetting
-                .CalorieUnitType = DisplayAndUnitSetting.GetCalorieUnitSetting
+                .TemperatureUnitType = Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting
+                .DiameterUnitType = Settings.DisplayAndUnitSetting.GetDiameterUnitSetting
+                .WeightUnitType = Settings.DisplayAndUnitSetting.GetWeightUnitSetting
+                .AbilityUnitType = Settings.DisplayAndUnitSetting.GetAbilityUnitSetting
+                .CalorieUnitType = Settings.DisplayAndUnitSetting.GetCalorieUnitSetting
             End With
             With Me.ShowProject.ProjectData.EquipmentSelectionConditionsEntity
                 ' This applies only to new projects. Stored temperatures are converted from Kelvin

@@ -270,12 +270,12 @@ Partial Public Class SelectionDevice
             End If
 
             Dim statusMessage As New Dictionary(Of ProcessState, Integer)
-            statusMessage.Add(ProcessState.Finish, 247)
+            statusMessage.Add(ProcessState.ErrorReport, 247)
             If preview = True Then
                 'プレビューの場合
-                statusMessage.Add(ProcessState.Message, 207)
+                statusMessage.Add(ProcessState.Writing, 207)
             Else
-                statusMessage.Add(ProcessState.Message, 205)
+                statusMessage.Add(ProcessState.Writing, 205)
             End If
 
             Dim printController As New ReportController(CultureEntity.Name, printProjectData, Settings, MessageManager, reportType, _

@@ -167,9 +167,9 @@ Partial Public Class SelectionDevice
 
                 ' Maps each process state to the message ID the progress dialog shows for it.
                 Dim messages As New Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer)
-                messages.Add(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Scaling, 203)
-                messages.Add(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Processing, 201)
-                messages.Add(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Outputing, 247)
+                messages.Add(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Writing, 203)
+                messages.Add(VALRIVIA.Framework.UI.Forms.Control.ProcessState.CompleteReport, 201)
+                messages.Add(VALRIVIA.Framework.UI.Forms.Control.ProcessState.ErrorReport, 247)
 
                 ' If the setting is missing, Convert.ToInt32 gives 0. A non-numeric value throws,
                 ' and the general handler below reports it.

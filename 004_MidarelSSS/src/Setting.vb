@@ -104,6 +104,10 @@ Partial Public Class Setting
     ''' Nの場合
     ''' </summary>
     Private Const NightSetBackChar As String = "N"
+    ''' <summary>
+    ''' シートの行の高さ
+    ''' </summary>
+    Private Const rowHeight23 As Integer = 23
 
 
 #End Region

@@ -7,4 +7,9 @@ Public Enum AbilitySetting
     ''' </summary>
     KiloWatt = 1
     BTU = 2
+    ' 別名(呼び出し側の名前).
+    キロワット = KiloWatt
+    CoolingSmaller = KiloWatt
+    Kw = KiloWatt
+    Kcal = KiloWatt
 End Enum

@@ -18,4 +18,13 @@ Public Enum AccountTypes
     ''' </summary>
     ThreeSteps = 3
 
+    ' 別名(呼び出し側の名前).
+    rate = Uniform
+    Weekday = TwoSteps
+    HighLow = TwoSteps
+    TimeBand2Step = TwoSteps
+    Day = ThreeSteps
+    HighMiddleLow = ThreeSteps
+    TimeBand3Step = ThreeSteps
+
 End Enum

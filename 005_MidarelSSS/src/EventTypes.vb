@@ -32,4 +32,7 @@ Public Enum EventTypes
     ''' CalculateFinish.
     ''' </summary>
     CalculateError
+    ' 別名(呼び出し側の名前).
+    Finish = CalculateFinish
+    Failure = CalculateError
 End Enum

@@ -7,4 +7,7 @@ Public Enum GraphShowSettings
     ''' </summary>
     OnlyHeating = 0
     WithCooling = 1
+    ' 別名(呼び出し側の名前).
+    Show = WithCooling
+    Hide = OnlyHeating
 End Enum

@@ -22,6 +22,11 @@ Public Enum GraphTypes
     ''' skip it.
     ''' </summary>
     AnnualTemperatureCondition = 100
+    ' 別名(呼び出し側の名前).
+    TemperatureTrend = AnnualTemperatureTrend
+    OutdoorTemperature = AnnualTemperatureCondition
+    Comparison = CapacityTrend
+    MonthEnergyConsumption = PowerConsumptionTrendMonth
 End Enum
 
 Public Enum GraphDisplayItem

@@ -11,5 +11,10 @@ Public Enum InputLimitTypes
     Ability = 3
     Calorie = 4
     Other = 5
+    ' 別名(呼び出し側の名前).
+    温度 = Temperature
+    TemperaturePerUnit = Temperature
+    能力 = Ability
+    AbilityPerUnit = Ability
 
 End Enum

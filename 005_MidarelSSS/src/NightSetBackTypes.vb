@@ -11,4 +11,10 @@ Public Enum NightSetBackTypes
     ''' It is.
     ''' </summary>
     Yes = 1
+
+    ' 別名(呼び出し側の名前).
+    Need = Yes
+    Selected = Yes
+    NoNeed = No
+    Unselected = No
 End Enum

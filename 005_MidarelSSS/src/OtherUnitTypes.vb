@@ -9,5 +9,9 @@ Public Enum OtherUnitTypes
     IoOutput = 1
     IoInput = 2
     Remote = 3
+    ' 別名(呼び出し側の名前).
+    OutputUnit = IoOutput
+    InputUnit = IoInput
+    SecondRemote = Remote
 
 End Enum

@@ -3,6 +3,11 @@
 ''' </summary>
 Public Enum PeriodTypes
     ''' <summary>
+    ''' 期間なし(ブロック料金を使わない).
+    ''' </summary>
+    None = 0
+
+    ''' <summary>
     ''' 年.
     ''' </summary>
     Year = 1

@@ -8,4 +8,6 @@ Public Enum RunTypes
     Unknown = -1
     NotRun = 0
     Run = 1
+    ' 別名(呼び出し側の名前).
+    [Stop] = NotRun
 End Enum

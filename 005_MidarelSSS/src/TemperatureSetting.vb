@@ -7,4 +7,10 @@ Public Enum TemperatureSetting
     ''' </summary>
     Celsius = 1
     Fahrenheit = 2
+    ' 別名(呼び出し側の名前).
+    SystemCentigrade = Celsius
+    摂氏 = Celsius
+    Temperature = Celsius
+    TemperatureSetting = Celsius
+    Kelvin = Celsius
 End Enum

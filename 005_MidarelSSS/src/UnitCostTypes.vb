@@ -22,4 +22,19 @@ Public Enum UnitCostTypes
     LocalSupplyDevice = 5
 
     LocalSupplyDeviceAdd = 6
+
+    ' 別名(呼び出し側の名前).
+    HydroUnitType = HydroUnit
+    OutdoorUnitType = OutdoorUnit
+    HotWaterCylinder = WaterTank
+    HotWaterCylinderUnitType = WaterTank
+    OtherUnit = Other
+    OthersUnitType = Other
+    Remote = Other
+    Local = LocalSupplyDevice
+    LocalSupplyUnitType = LocalSupplyDevice
+    Device = LocalSupplyDeviceAdd
+    ElectricValve = LocalSupplyDeviceAdd
+    LinkFunction = LocalSupplyDeviceAdd
+    LocalSupplyUnit = LocalSupplyDeviceAdd
 End Enum

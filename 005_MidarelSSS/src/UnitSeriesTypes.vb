@@ -18,4 +18,14 @@ Public Enum UnitSeriesTypes
     Series5_3PhBph = 10
     Series5_Pf = 11
     Series5_Pf3Ph = 12
+    ' 旧シリーズ名の別名.
+    CGx007To072 = Series4
+    CGx012To24 = Series4_3Ph
+    CHxFX012To024 = Series4_3PhBph
+    SHxFX008To014 = Series4_Pf
+    SHxFX016To042 = Series5
+    SHxFX048To072 = Series5_3Ph
+    SHxFX096To120 = Series5_3PhBph
+    SRC = Series5_Pf
+    HUA = Series5_Pf3Ph
 End Enum

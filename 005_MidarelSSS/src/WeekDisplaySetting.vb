@@ -11,5 +11,9 @@ Public Enum WeekDisplaySetting
     ''' Start From Sunday.
     ''' </summary>
     StartSunday = 2
+    ' 別名(呼び出し側の名前).
+    Monday = StartMonday
+    Sunday = StartSunday
+    日曜日 = StartSunday
 
 End Enum

@@ -1,4 +1,5 @@
 Imports VALRIVIA.Framework.Util
+Imports VALRIVIA.Framework.Util.NumberUtils
 Imports Midarel.SSS.Extensions
 
 Namespace Manager
@@ -84,14 +85,14 @@ Public Class CalculationManager
                     ' Temperature hours run 1 to 24, while run schedules, night setback entries
                     ' and tariff tables are indexed 0 to 23. That is the reason for the minus one
                     ' here and in Calculate.
-                    If _equip.GetHeatingRun(current.DayOfWeek, temperature.Hour - 1) = Entity.SettingGroup.RunTypes.Run Then
+                    If _equip.GetHeatingRun(current.DayOfWeek, temperature.Hour - 1) = RunTypes.Run Then
                         temperature.UseHeating = True
                         ' An hour gets night setback only when heating runs in it and its rounded
                         ' temperature is at or below the heating thermo-off temperature. Warmer
                         ' heating hours never use the night setback water temperatures.
                         If Convert.ToInt32(RoundHarf(temperature.Temperature, 0)) <= _equip.HeatingThermoOffTemperature Then
                             If _equip.NightSetBackCheck Then
-                                Dim nightSetBack As New Entity.SettingGroup.NightSetBackListEntity(current.DayOfWeek, temperature.Hour - 1, Entity.SettingGroup.NightSetBackTypes.Yes)
+                                Dim nightSetBack As New Entity.SettingGroup.NightSetBackListEntity(current.DayOfWeek, temperature.Hour - 1, NightSetBackTypes.Yes)
                                 ' BinarySearch gives a valid answer only when NightSetBackList is
                                 ' in the order set by its entity's comparison. A match on weekday,
                                 ' hour and Yes sets the flag.
@@ -105,7 +106,7 @@ Public Class CalculationManager
                 If _equip.UseCoolingCheck Then
                     If _equip.CoolingRunTimeStart <= current AndAlso _
                         _equip.CoolingRunTimeEnd >= current Then
-                        If _equip.GetCoolingRun(current.DayOfWeek, temperature.Hour - 1) = Entity.SettingGroup.RunTypes.Run Then
+                        If _equip.GetCoolingRun(current.DayOfWeek, temperature.Hour - 1) = RunTypes.Run Then
                             temperature.UseCooling = True
                         End If
                     End If
@@ -342,7 +343,7 @@ Public Class CalculationManager
                 Dim fFound As Boolean = True
                 For Each tempQuantityConsumedAccount As Entity.SettingGroup.QuantityConsumedAccountEntity In _settings.ElectricityExpenseSetting.BlockChargeTypeSetting.QuantityConsumedAccountList
                     Select Case _settings.ElectricityExpenseSetting.BlockChargeTypeSetting.Period
-                        Case Entity.SettingGroup.PeriodTypes.Year
+                        Case PeriodTypes.Year
                             ' Ranges include both ends. The key is 0 for the year, the month for
                             ' Month, and month × 100 + day for Day, so 14 March gives 314. A
                             ' missing key gives Nothing, which CDbl turns into 0.
@@ -351,13 +352,13 @@ Public Class CalculationManager
                                 fFound = False
                                 Exit For
                             End If
-                        Case Entity.SettingGroup.PeriodTypes.Month
+                        Case PeriodTypes.Month
                             If CDbl(blockChargeList(calc.Month)) >= tempQuantityConsumedAccount.QuantityConsumedStart _
                                 AndAlso CDbl(blockChargeList(calc.Month)) <= tempQuantityConsumedAccount.QuantityConsumedEnd Then
                                 fFound = False
                                 Exit For
                             End If
-                        Case Entity.SettingGroup.PeriodTypes.Day
+                        Case PeriodTypes.Day
                             If CDbl(blockChargeList((calc.Month * 100) + calc.Day)) >= tempQuantityConsumedAccount.QuantityConsumedStart _
                                 AndAlso CDbl(blockChargeList((calc.Month * 100) + calc.Day)) <= tempQuantityConsumedAccount.QuantityConsumedEnd Then
                                 fFound = False
@@ -429,17 +430,17 @@ Public Class CalculationManager
                 ' used. CheckBlockChargeTypeSetting is what reports the no-match case.
                 blockCharge = quantityConsumedAccount
                 Select Case _settings.ElectricityExpenseSetting.BlockChargeTypeSetting.Period
-                    Case Entity.SettingGroup.PeriodTypes.Year
+                    Case PeriodTypes.Year
                         If CDbl(blockChargeList(0)) >= quantityConsumedAccount.QuantityConsumedStart _
                             AndAlso CDbl(blockChargeList(0)) <= quantityConsumedAccount.QuantityConsumedEnd Then
                             Exit For
                         End If
-                    Case Entity.SettingGroup.PeriodTypes.Month
+                    Case PeriodTypes.Month
                         If CDbl(blockChargeList(calc.Month)) >= quantityConsumedAccount.QuantityConsumedStart _
                             AndAlso CDbl(blockChargeList(calc.Month)) <= quantityConsumedAccount.QuantityConsumedEnd Then
                             Exit For
                         End If
-                    Case Entity.SettingGroup.PeriodTypes.Day
+                    Case PeriodTypes.Day
                         If CDbl(blockChargeList((calc.Month * 100) + calc.Day)) >= quantityConsumedAccount.QuantityConsumedStart _
                             AndAlso CDbl(blockChargeList((calc.Month * 100) + calc.Day)) <= quantityConsumedAccount.QuantityConsumedEnd Then
                             Exit For
@@ -449,18 +450,18 @@ Public Class CalculationManager
             '料金は税抜きか、税込かによって決まる
             '料金のユニフォーム設定の場合
             Select Case _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountType
-                Case Entity.SettingGroup.AccountTypes.Uniform
+                Case AccountTypes.Uniform
                     electricityBill += calc.Result.YearPowerConsumption * blockCharge.Uniform
                 Case Else
                     ' The tariff table holds one entry per weekday and hour, indexed Weekday × 24
                     ' + Hour; Weekday 2 and Hour 13 give index 61. Steps other than High, Middle
                     ' and Low add nothing for the hour.
                     Select Case _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList(CInt(calc.Weekday) * 24 + calc.Hour).AccountStep
-                        Case Entity.SettingGroup.AccountStepTypes.High
+                        Case AccountStepTypes.High
                             electricityBill += calc.Result.YearPowerConsumption * blockCharge.High
-                        Case Entity.SettingGroup.AccountStepTypes.Middle
+                        Case AccountStepTypes.Middle
                             electricityBill += calc.Result.YearPowerConsumption * blockCharge.Middle
-                        Case Entity.SettingGroup.AccountStepTypes.Low
+                        Case AccountStepTypes.Low
                             electricityBill += calc.Result.YearPowerConsumption * blockCharge.Low
                         Case Else
                     End Select
@@ -469,15 +470,15 @@ Public Class CalculationManager
             '料金は税抜きか、税込かによって決まる
             '料金のユニフォーム設定の場合
             Select Case _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountType
-                Case Entity.SettingGroup.AccountTypes.Uniform
+                Case AccountTypes.Uniform
                     electricityBill += calc.Result.YearPowerConsumption * _settings.ElectricityExpenseSetting.RateChargeTypeSetting.UniformAccount
                 Case Else
                     Select Case _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList(CInt(calc.Weekday) * 24 + calc.Hour).AccountStep
-                        Case Entity.SettingGroup.AccountStepTypes.High
+                        Case AccountStepTypes.High
                             electricityBill += calc.Result.YearPowerConsumption * _settings.ElectricityExpenseSetting.RateChargeTypeSetting.HighAccount
-                        Case Entity.SettingGroup.AccountStepTypes.Middle
+                        Case AccountStepTypes.Middle
                             electricityBill += calc.Result.YearPowerConsumption * _settings.ElectricityExpenseSetting.RateChargeTypeSetting.MiddleAccount
-                        Case Entity.SettingGroup.AccountStepTypes.Low
+                        Case AccountStepTypes.Low
                             electricityBill += calc.Result.YearPowerConsumption * _settings.ElectricityExpenseSetting.RateChargeTypeSetting.LowAccount
                         Case Else
                     End Select
@@ -558,12 +559,12 @@ Public Class CalculationManager
         ' the new entity holds them. BaseInput values are multiplied by 1000 to share the scale
         ' that the abilities reach further down.
         Select Case _outdoorUnit.UnitSeries
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series2, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series3, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series4, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5
+            Case UnitSeriesTypes.Series2, _
+                 UnitSeriesTypes.Series3, _
+                 UnitSeriesTypes.Series4, _
+                 UnitSeriesTypes.Series5
                 Select Case _outdoorUnit.CapacityType
-                    Case Entity.ProjectGroup.CapacityTypes.Unit4_5kW
+                    Case CapacityTypes.Unit4_5kW
                         cdi.BaseAbilityRate = (1.8221041223702E-17) * (_equip.CoolingSetTemperature ^ 2) + 0.119564472381699 * _equip.CoolingSetTemperature + 4.34017170987233
                         cdi.BaseInputRate = (5.69407538241E-19) * (_equip.CoolingSetTemperature ^ 2) + 0.00757847671447911 * _equip.CoolingSetTemperature + 1.72466390650773
                         cdi.BaseInputRate *= 1000
@@ -571,71 +572,71 @@ Public Class CalculationManager
                         cdi.BaseAbilityMiddle = (9.110520611851 * 0.000000000000000001) * (_equip.CoolingSetTemperature ^ 2) + 0.0597822361908494 * _equip.CoolingSetTemperature + 2.17008585493616
                         cdi.BaseInputMiddle = (2.402188051953 * 0.000000000000000001) * (_equip.CoolingSetTemperature ^ 2) + 0.00378923835723951 * _equip.CoolingSetTemperature + 0.862331953253867
                         cdi.BaseInputMiddle *= 1000
-                    Case Entity.ProjectGroup.CapacityTypes.Unit8kW
+                    Case CapacityTypes.Unit8kW
                         cdi.BaseAbilityRate = 0.1979 * _equip.CoolingSetTemperature + 4.5989
                         cdi.BaseInputRate = (0.0122 * _equip.CoolingSetTemperature + 2.0425) * 1000.0
                         cdi.BaseAbilityMiddle = 0.0991 * _equip.CoolingSetTemperature + 2.3052
                         cdi.BaseInputMiddle = (-0.02 * _equip.CoolingSetTemperature + 1.28) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit11kW
+                    Case CapacityTypes.Unit11kW
                         cdi.BaseAbilityRate = 0.3116 * _equip.CoolingSetTemperature + 7.7193
                         cdi.BaseInputRate = (0.0167 * _equip.CoolingSetTemperature + 3.417) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1494 * _equip.CoolingSetTemperature + 3.9447
                         cdi.BaseInputMiddle = (-0.028 * _equip.CoolingSetTemperature + 1.8576) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit14kW
+                    Case CapacityTypes.Unit14kW
                         cdi.BaseAbilityRate = 0.3182 * _equip.CoolingSetTemperature + 8.9467
                         cdi.BaseInputRate = (0.0187 * _equip.CoolingSetTemperature + 3.9685) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1588 * _equip.CoolingSetTemperature + 4.4457
                         cdi.BaseInputMiddle = (-0.0311 * _equip.CoolingSetTemperature + 2.1273) * 1000.0
                 End Select
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series3Ph, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series4_3Ph, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series4_3PhBph, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_3Ph, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_3PhBph
+            Case UnitSeriesTypes.Series3Ph, _
+                 UnitSeriesTypes.Series4_3Ph, _
+                 UnitSeriesTypes.Series4_3PhBph, _
+                 UnitSeriesTypes.Series5_3Ph, _
+                 UnitSeriesTypes.Series5_3PhBph
                 Select Case _outdoorUnit.CapacityType
-                    Case Entity.ProjectGroup.CapacityTypes.Unit11kW
+                    Case CapacityTypes.Unit11kW
                         cdi.BaseAbilityRate = 0.2993 * _equip.CoolingSetTemperature + 7.2773
                         cdi.BaseInputRate = (0.0138 * _equip.CoolingSetTemperature + 2.9105) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1496 * _equip.CoolingSetTemperature + 3.6389
                         cdi.BaseInputMiddle = (-0.0243 * _equip.CoolingSetTemperature + 1.7307) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit14kW
+                    Case CapacityTypes.Unit14kW
                         cdi.BaseAbilityRate = 0.3255 * _equip.CoolingSetTemperature + 8.2068
                         cdi.BaseInputRate = (0.0219 * _equip.CoolingSetTemperature + 3.3502) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1627 * _equip.CoolingSetTemperature + 4.1042
                         cdi.BaseInputMiddle = (-0.0272 * _equip.CoolingSetTemperature + 1.998) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit16kW
+                    Case CapacityTypes.Unit16kW
                         cdi.BaseAbilityRate = 0.3697 * _equip.CoolingSetTemperature + 9.5421
                         cdi.BaseInputRate = (0.0339 * _equip.CoolingSetTemperature + 4.1975) * 1000.0
                         cdi.BaseAbilityMiddle = 0.186 * _equip.CoolingSetTemperature + 4.7588
                         cdi.BaseInputMiddle = (-0.0335 * _equip.CoolingSetTemperature + 2.4302) * 1000.0
                 End Select
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series4_Pf, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_Pf
+            Case UnitSeriesTypes.Series4_Pf, _
+                 UnitSeriesTypes.Series5_Pf
                 Select Case _outdoorUnit.CapacityType
-                    Case Entity.ProjectGroup.CapacityTypes.Unit8kW
+                    Case CapacityTypes.Unit8kW
                         cdi.BaseAbilityRate = 0.2233 * _equip.CoolingSetTemperature + 5.6584
                         cdi.BaseInputRate = (0.001 * _equip.CoolingSetTemperature + 2.088) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1117 * _equip.CoolingSetTemperature + 2.8292
                         cdi.BaseInputMiddle = (-0.008 * _equip.CoolingSetTemperature + 1.0688) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit11kW
+                    Case CapacityTypes.Unit11kW
                         cdi.BaseAbilityRate = 0.2506 * _equip.CoolingSetTemperature + 8.3363
                         cdi.BaseInputRate = (0.0134 * _equip.CoolingSetTemperature + 3.1788) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1253 * _equip.CoolingSetTemperature + 4.1681
                         cdi.BaseInputMiddle = (-0.0149 * _equip.CoolingSetTemperature + 1.5417) * 1000.0
                 End Select
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series5_Pf3Ph
+            Case UnitSeriesTypes.Series5_Pf3Ph
                 Select Case _outdoorUnit.CapacityType
-                    Case Entity.ProjectGroup.CapacityTypes.Unit8kW
+                    Case CapacityTypes.Unit8kW
                         cdi.BaseAbilityRate = 0.2188 * _equip.CoolingSetTemperature + 5.5983
                         cdi.BaseInputRate = (0.0148 * _equip.CoolingSetTemperature + 1.9128) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1094 * _equip.CoolingSetTemperature + 2.7991
                         cdi.BaseInputMiddle = (-0.0142 * _equip.CoolingSetTemperature + 1.2197) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit11kW
+                    Case CapacityTypes.Unit11kW
                         cdi.BaseAbilityRate = 0.288 * _equip.CoolingSetTemperature + 7.6123
                         cdi.BaseInputRate = (0.0185 * _equip.CoolingSetTemperature + 3.1174) * 1000.0
                         cdi.BaseAbilityMiddle = 0.144 * _equip.CoolingSetTemperature + 3.8062
                         cdi.BaseInputMiddle = (-0.0051 * _equip.CoolingSetTemperature + 1.4608) * 1000.0
-                    Case Entity.ProjectGroup.CapacityTypes.Unit14kW
+                    Case CapacityTypes.Unit14kW
                         cdi.BaseAbilityRate = 0.3232 * _equip.CoolingSetTemperature + 8.9581
                         cdi.BaseInputRate = (0.0342 * _equip.CoolingSetTemperature + 3.9685) * 1000.0
                         cdi.BaseAbilityMiddle = 0.1616 * _equip.CoolingSetTemperature + 4.479
@@ -978,9 +979,9 @@ Public Class CalculationManager
 
         Dim temperatureCorrect As Entity.CalculationGroup.AirTemperatureCorrect = Nothing
         Select Case _outdoorUnit.UnitSeries
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series5
+            Case UnitSeriesTypes.Series5
                 Select Case _outdoorUnit.CapacityType
-                    Case Entity.ProjectGroup.CapacityTypes.Unit4_5kW
+                    Case CapacityTypes.Unit4_5kW
                         ' The heat pump counts as off when the water temperature reaches a limit
                         ' that rises with outdoor temperature. At −10 the limit is 47 for Series5
                         ' Unit4_5kW and 47.5 for the other series; for the Pf series the water
@@ -989,9 +990,9 @@ Public Class CalculationManager
                     Case Else
                         hdi.HPOff = (hdi.WaterTemperature >= (0.75 * calc.Temperature + 55.0))
                 End Select
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series4_Pf, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_Pf, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_Pf3Ph
+            Case UnitSeriesTypes.Series4_Pf, _
+                 UnitSeriesTypes.Series5_Pf, _
+                 UnitSeriesTypes.Series5_Pf3Ph
                 hdi.HPOff = (hdi.WaterTemperature > (calc.Temperature + 65))
             Case Else
                 hdi.HPOff = (hdi.WaterTemperature >= (0.75 * calc.Temperature + 55.0))
@@ -1196,9 +1197,9 @@ Public Class CalculationManager
         ' heat pump runs; with HPOff it already sits in BalanceInput. HeaterElectricPower always
         ' holds the heater alone.
         Select Case _outdoorUnit.UnitSeries
-            Case Entity.ProjectGroup.UnitSeriesTypes.Series4_Pf, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_Pf, _
-                 Entity.ProjectGroup.UnitSeriesTypes.Series5_Pf3Ph
+            Case UnitSeriesTypes.Series4_Pf, _
+                 UnitSeriesTypes.Series5_Pf, _
+                 UnitSeriesTypes.Series5_Pf3Ph
                 hdi.PowerConsumption = ((hdi.BalanceInput * hdi.HourSum)) / 1000.0
             Case Else
                 If Not hdi.HPOff Then
@@ -1269,13 +1270,13 @@ Public Class CalculationManager
             ' rather than a missing key.
             Dim blockPowerConsumptionList As Hashtable = New Hashtable
             Select Case _settings.ElectricityExpenseSetting.BlockChargeTypeSetting.Period
-                Case Entity.SettingGroup.PeriodTypes.Year
+                Case PeriodTypes.Year
                     blockPowerConsumptionList.Add(0, GetResultAll.YearPowerConsumption)
-                Case Entity.SettingGroup.PeriodTypes.Month
+                Case PeriodTypes.Month
                     For month As Integer = 1 To 12
                         blockPowerConsumptionList.Add(month, GetResultMonth(month).YearPowerConsumption)
                     Next month
-                Case Entity.SettingGroup.PeriodTypes.Day
+                Case PeriodTypes.Day
                     For Each temperature As Entity.CalculationGroup.TemperatureEntity In _temperatureList
                         Dim key As Integer = (temperature.Month * 100) + temperature.Day
                         If Not blockPowerConsumptionList.ContainsKey(key) Then

@@ -17,14 +17,14 @@ Public Class ConstantCapacity
     Public Sub New()
         ' With DefaultValue(0), XmlSerializer leaves out the Type attribute whenever the value is
         ' 0.
-        CapacityType = Entity.CapacityTypes.None
+        CapacityType = CapacityTypes.None
         ConstantTemperatures = New List(Of ConstantWaterTemperature)
     End Sub
     ''' <summary>
     ''' CapacityTypesで初期化を行う
     ''' </summary>
     Public Sub New(ByVal capacity As CapacityTypes)
-        CapacityType = Entity.CapacityTypes.None
+        CapacityType = CapacityTypes.None
         ConstantTemperatures = New List(Of ConstantWaterTemperature)
         ' This overwrites the None set two lines above, so the final type is always the argument.
         _CapacityType = capacity

@@ -248,8 +248,8 @@ Namespace Entity.ProjectGroup
             For Each lsd In Me._LocalSupplyDevices
                 clone.LocalSupplyDevices.Add(lsd.Clone)
             Next
-            For Each io In Me._IoList
-                clone.IoList.Add(io.Clone)
+            For Each ioItem In Me._IoList
+                clone.IoList.Add(ioItem.Clone)
             Next
             Return clone
         End Function

@@ -81,17 +81,16 @@ Namespace Entity.SettingGroup
 			_OtherDisplaySettingList = New List(Of OtherDisplaySettingEntity)
 			If (initial = True) Then
 				Dim projectDisplaySetting As ProjectDisplaySettingEntity
-				' Adds one entry for every value from ProjectName to Brief, including values with
-				' no name, and shows each of them.
-				For item As ProjectDisplaySettings = ProjectDisplaySettings.ProjectName To ProjectDisplaySettings.Brief
+				' Adds one entry for every value from ProjectName to UpdateDate and shows each of them.
+				For item As ProjectDisplaySettings = ProjectDisplaySettings.ProjectName To ProjectDisplaySettings.UpdateDate
 					projectDisplaySetting = New ProjectDisplaySettingEntity()
 					projectDisplaySetting.ItemNo = item
 					projectDisplaySetting.ItemDisplay = True
 					_ProjectDisplaySettingList.Add(projectDisplaySetting)
 				Next
 				Dim projectDisplaySetting2 As ProjectDisplaySettingEntity
-				' Items from Note to ReportingCost come after the shown ones and start hidden.
-				For item As ProjectDisplaySettings = ProjectDisplaySettings.Note To ProjectDisplaySettings.ReportingCost
+				' Items from Note to PersonInChargeName come after the shown ones and start hidden.
+				For item As ProjectDisplaySettings = ProjectDisplaySettings.Note To ProjectDisplaySettings.PersonInChargeName
 					projectDisplaySetting2 = New ProjectDisplaySettingEntity()
 					projectDisplaySetting2.ItemNo = item
 					projectDisplaySetting2.ItemDisplay = False

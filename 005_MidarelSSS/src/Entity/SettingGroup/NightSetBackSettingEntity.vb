@@ -212,7 +212,7 @@ Namespace Entity.SettingGroup
             Return CType(CloneableClone(), NightSetBackListEntity)
         End Function
 
-        Private Function Clone1() As Object Implements ICloneable.Clone
+        Private Function CloneableClone() As Object Implements ICloneable.Clone
             ' Copies the day, time and setback flag into a new instance.
             Return New NightSetBackListEntity() With {.SpecifiedDay = _SpecifiedDay, .SpecifiedTime = _SpecifiedTime, .NightSetBack = _NightSetBack}
         End Function

@@ -93,7 +93,7 @@ Namespace UI.Forms.Control.TeeChart
             If String.IsNullOrEmpty(styleFile) Then styleFile = String.Format("{0}\config\style.xml", AppUtils.GetAppPath)
             ' If the file does not exist, the empty collection stays in place, no entry matches,
             ' and _fontName stays Nothing.
-            If File.Exists(styleFile) Then styleCollection = New XmlFileSerializer(Of StyleCollection).Deserialize(String.Format(styleFile))
+            If File.Exists(styleFile) Then styleCollection = (New XmlFileSerializer(Of StyleCollection)).Deserialize(String.Format(styleFile))
             If styleCollection IsNot Nothing Then
                 Dim styleEntity As StyleEntity = Nothing
                 ' FindForm returns Nothing while the chart is not yet on a form, so only the

@@ -1,1 +1,0 @@
-namespace SpreadsheetGear { public enum FileFormat { Excel8 } }
