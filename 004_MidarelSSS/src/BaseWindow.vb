@@ -149,6 +149,10 @@ Public Class BaseWindow
         MessageBox.Show(Me, Me.MessageManager.GetMessage(no), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 
+    Public Function ShowMessage(text As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
+        Return MessageBox.Show(Me, text, Me.Text, buttons, icon)
+    End Function
+
     Public Function ShowConfirmMessage(no As Integer) As DialogResult
         Return ShowConfirmMessage(no, MessageBoxButtons.OKCancel)
     End Function

@@ -214,7 +214,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
         }
 
         /// <summary>Stable sort of whole rows by the items' columns (cell values, the item's comparer or a
-        /// plain one); items with no such column or order None are skipped.</summary>
+        /// plain one; two empty cells are equal); items with no such column or order None are skipped.</summary>
         public void Sort(SortItem[] items) {
             var keys = new List<SortItem>();
             foreach (SortItem i in items)
@@ -227,7 +227,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 foreach (SortItem k in keys) {
                     CellData x = a.CellAt(k.Column, false), y = b.CellAt(k.Column, false);
                     object vx = x == null ? null : x.Value, vy = y == null ? null : y.Value;
-                    int n = k.Comparer != null ? k.Comparer.Compare(vx, vy) : Compare(vx, vy);
+                    int n = vx == null && vy == null ? 0 : k.Comparer != null ? k.Comparer.Compare(vx, vy) : Compare(vx, vy);
                     if (n != 0) return k.Order == SortOrder.Descending ? -n : n;
                 }
                 return order[a] - order[b];
@@ -851,8 +851,9 @@ namespace GrapeCity.Win.ElTabelleSheet {
         }
 
         protected override void OnKeyDown(KeyEventArgs e) {
+            bool editing = _edit != null;
             base.OnKeyDown(e);
-            if (e.Handled || _edit != null || rows.Count == 0 || cols.Count == 0) return;
+            if (e.Handled || editing || rows.Count == 0 || cols.Count == 0) return;
             switch (e.KeyCode) {
                 case Keys.Up: Step(0, -1); break;
                 case Keys.Down: Step(0, 1); break;

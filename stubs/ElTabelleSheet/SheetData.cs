@@ -22,6 +22,9 @@
 //   select=row        a click selects the whole row (default: cells)
 //   cells=c,r,text|…  cell values, typed as text into the cell's editor
 // Values cannot hold ';', '|' or line breaks. Sheet.Save writes this form too.
+// In a .resx the entry needs its type, as the designers cast the object they get:
+//   <data name="shtX.Data" type="GrapeCity.Win.ElTabelleSheet.SheetData, ElTabelleSheet"><value>…</value></data>
+// (the SDK build then wants GenerateResourceUsePreserializedResources and System.Resources.Extensions).
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -30,16 +33,11 @@ using GrapeCity.Win.ElTabelleSheet.Editors;
 
 namespace GrapeCity.Win.ElTabelleSheet {
     [TypeConverter(typeof(SheetDataConverter))]
-    [Serializable]
     public class SheetData {
         private readonly string _text;
-        [NonSerialized]
         private Dictionary<string, string> _items;
 
         public SheetData(string text) { _text = text ?? ""; }
-
-        /// <summary>Lets a layout kept as a plain string be cast (CType) to SheetData.</summary>
-        public static explicit operator SheetData(string text) { return new SheetData(text); }
 
         public override string ToString() { return _text; }
 

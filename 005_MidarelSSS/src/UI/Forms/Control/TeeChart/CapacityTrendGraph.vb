@@ -131,14 +131,14 @@ Namespace UI.Forms.Control.TeeChart
                     If item.BL = 0 Then
                         ' A zero BL is added with a null Y, so it shows as no value rather than a
                         ' zero load. For example, BL 8500 plots at 8.5.
-                        capacity.Add(CType(item.Tj, Double), Nothing)
+                        capacity.Add(CType(item.Tj, Double), New Double?)
                     Else
                         capacity.Add(CType(item.Tj, Double), CType(item.BL / 1000, Double))
                     End If
                     '最大能力
                     If item.AbilityMax = 0 Then
                         ' The same rule applies to maximum capacity: zero means no value.
-                        maxCapacity.Add(CType(item.Tj, Double), Nothing)
+                        maxCapacity.Add(CType(item.Tj, Double), New Double?)
                     Else
                         maxCapacity.Add(CType(item.Tj, Double), CType(item.AbilityMax / 1000, Double))
                     End If
