@@ -12,7 +12,7 @@ namespace GrapeCity.Win.ElTabelleSheet.Editors {
     public class DropOpenEventArgs : CancelEventArgs { }
 
     public abstract class Editor : ICloneable {
-        public virtual object Clone() { return MemberwiseClone(); }
+        public virtual object Clone() => MemberwiseClone();
     }
 
     /// <summary>Free text.</summary>
@@ -72,7 +72,7 @@ namespace GrapeCity.Win.ElTabelleSheet.Editors {
             catch (Exception) { return value.ToString(); }
         }
 
-        private string Symbol(string s) { return CurrencySymbol == null ? s : s.Replace("$", CurrencySymbol); }
+        private string Symbol(string s) => CurrencySymbol == null ? s : s.Replace("$", CurrencySymbol);
     }
 
     /// <summary>A .NET custom pattern ("###,##0.00": ',' groups and '.' marks decimals, shown with the
@@ -129,10 +129,10 @@ namespace GrapeCity.Win.ElTabelleSheet.Editors {
         public ContentAlignment CheckAlign { get; set; }
     }
 
-    /// <summary>A drop-down list of texts; the value is the chosen text.</summary>
+    /// <summary>A list of texts; typed as text.</summary>
     public class ComboBoxEditor : Editor {
         private List<string> _items = new List<string>();
-        public List<string> Items { get { return _items; } }
+        public List<string> Items => _items;
         public int MaxLength { get; set; }
         public bool LengthAsByte { get; set; }
         public override object Clone() {
@@ -142,10 +142,10 @@ namespace GrapeCity.Win.ElTabelleSheet.Editors {
         }
     }
 
-    /// <summary>Texts to choose from; the value is the index of the chosen one, and a click moves to the next.</summary>
+    /// <summary>Texts to choose from; only its Items are used (by the plug-in's resource texts).</summary>
     public class RadioGroupEditor : Editor {
         private List<string> _items = new List<string>();
-        public List<string> Items { get { return _items; } }
+        public List<string> Items => _items;
         public override object Clone() {
             var e = (RadioGroupEditor)base.Clone();
             e._items = new List<string>(_items);
@@ -153,10 +153,10 @@ namespace GrapeCity.Win.ElTabelleSheet.Editors {
         }
     }
 
-    /// <summary>A drop-down list showing each item's Content; the value is the chosen item's Value.</summary>
+    /// <summary>Items shown by their Content; the value is an item's Value (typed as its Content).</summary>
     public class SuperiorComboEditor : Editor {
         private List<ComboItem> _items = new List<ComboItem>();
-        public List<ComboItem> Items { get { return _items; } }
+        public List<ComboItem> Items => _items;
         public override object Clone() {
             var e = (SuperiorComboEditor)base.Clone();
             e._items = new List<ComboItem>(_items);

@@ -14,7 +14,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
         internal bool? Enabled, Lock;
         internal Color Back, Fore, DisBack, DisFore;
 
-        internal CellData Copy() { return (CellData)MemberwiseClone(); }
+        internal CellData Copy() => (CellData)MemberwiseClone();
     }
 
     /// <summary>A view of the cell at (column, row). Outside the sheet it reads defaults and ignores writes,
@@ -25,7 +25,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         internal Cell(Sheet sheet, int column, int row) { _s = sheet; _c = column; _r = row; }
 
-        private CellData Get() { return _s.CellAt(_c, _r, false); }
+        private CellData Get() => _s.CellAt(_c, _r, false);
         private void Set(Action<CellData> a) {
             CellData d = _s.CellAt(_c, _r, true);
             if (d == null) return;
@@ -33,17 +33,17 @@ namespace GrapeCity.Win.ElTabelleSheet {
             _s.Changed(false);
         }
 
-        public object Value { get { CellData d = Get(); return d == null ? null : d.Value; } set { Set(d => d.Value = value); } }
-        public string Text { get { return _s.TextOf(_c, _r); } set { Value = _s.Parse(Editor, value, Value); } }
-        public object Tag { get { CellData d = Get(); return d == null ? null : d.Tag; } set { Set(d => d.Tag = value); } }
+        public object Value { get => Get()?.Value; set => Set(d => d.Value = value); }
+        public string Text { get => _s.TextOf(_c, _r); set => Value = _s.Parse(Editor, value, Value); }
+        public object Tag { get => Get()?.Tag; set => Set(d => d.Tag = value); }
         /// <summary>The cell's own editor, else its row's, else its column's. Setting stores a copy.</summary>
-        public Editor Editor { get { return _s.EditorAt(_c, _r); } set { Set(d => d.Editor = Sheet.Copy(value)); } }
-        public bool Enabled { get { return _s.IsEnabled(_c, _r); } set { Set(d => d.Enabled = value); } }
-        public bool Lock { get { return _s.IsLocked(_c, _r); } set { Set(d => d.Lock = value); } }
-        public Color BackColor { get { CellData d = Get(); return d == null ? Color.Empty : d.Back; } set { Set(d => d.Back = value); } }
-        public Color ForeColor { get { CellData d = Get(); return d == null ? Color.Empty : d.Fore; } set { Set(d => d.Fore = value); } }
-        public Color DisabledBackColor { get { CellData d = Get(); return d == null ? Color.Empty : d.DisBack; } set { Set(d => d.DisBack = value); } }
-        public Color DisabledForeColor { get { CellData d = Get(); return d == null ? Color.Empty : d.DisFore; } set { Set(d => d.DisFore = value); } }
+        public Editor Editor { get => _s.EditorAt(_c, _r); set => Set(d => d.Editor = Sheet.Copy(value)); }
+        public bool Enabled { get => _s.IsEnabled(_c, _r); set => Set(d => d.Enabled = value); }
+        public bool Lock { get => _s.IsLocked(_c, _r); set => Set(d => d.Lock = value); }
+        public Color BackColor { get => Get()?.Back ?? Color.Empty; set => Set(d => d.Back = value); }
+        public Color ForeColor { get => Get()?.Fore ?? Color.Empty; set => Set(d => d.Fore = value); }
+        public Color DisabledBackColor { get => Get()?.DisBack ?? Color.Empty; set => Set(d => d.DisBack = value); }
+        public Color DisabledForeColor { get => Get()?.DisFore ?? Color.Empty; set => Set(d => d.DisFore = value); }
     }
 
     /// <summary>Setting a column's Editor, Enabled or Lock sets it for every cell of the column.</summary>
@@ -55,17 +55,14 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         internal Column(Sheet sheet, int width) { _s = sheet; _width = width; }
 
-        private int Index { get { return _s.cols.IndexOf(this); } }
+        private int Index => _s.cols.IndexOf(this);
 
-        public Editor Editor {
-            get { return _editor; }
-            set { _editor = Sheet.Copy(value); _s.ForColumn(Index, d => d.Editor = null); }
-        }
-        public bool Enabled { get { return _enabled; } set { _enabled = value; _s.ForColumn(Index, d => d.Enabled = null); } }
-        public bool Lock { get { return _lock; } set { _lock = value; _s.ForColumn(Index, d => d.Lock = null); } }
-        public bool Hidden { get { return _hidden; } set { _hidden = value; _s.Changed(true); } }
+        public Editor Editor { get => _editor; set { _editor = Sheet.Copy(value); _s.ForColumn(Index, d => d.Editor = null); } }
+        public bool Enabled { get => _enabled; set { _enabled = value; _s.ForColumn(Index, d => d.Enabled = null); } }
+        public bool Lock { get => _lock; set { _lock = value; _s.ForColumn(Index, d => d.Lock = null); } }
+        public bool Hidden { get => _hidden; set { _hidden = value; _s.Changed(true); } }
         public object Tag { get; set; }
-        public int Width { get { return _width; } set { _width = Math.Max(0, value); _s.Changed(true); } }
+        public int Width { get => _width; set { _width = Math.Max(0, value); _s.Changed(true); } }
     }
 
     /// <summary>A row owns its cells, so sorting, inserting and removing rows moves them with their tags.</summary>
@@ -93,12 +90,12 @@ namespace GrapeCity.Win.ElTabelleSheet {
             _s.Changed(false);
         }
 
-        public Editor Editor { get { return _editor; } set { _editor = Sheet.Copy(value); ForCells(d => d.Editor = null); } }
-        public bool Enabled { get { return _enabled; } set { _enabled = value; ForCells(d => d.Enabled = null); } }
-        public bool Hidden { get { return _hidden; } set { _hidden = value; _s.Changed(true); } }
+        public Editor Editor { get => _editor; set { _editor = Sheet.Copy(value); ForCells(d => d.Editor = null); } }
+        public bool Enabled { get => _enabled; set { _enabled = value; ForCells(d => d.Enabled = null); } }
+        public bool Hidden { get => _hidden; set { _hidden = value; _s.Changed(true); } }
         public object Tag { get; set; }
-        public Color BackColor { get { return _back; } set { _back = value; ForCells(d => d.Back = Color.Empty); } }
-        public int Height { get { return _height; } set { _height = Math.Max(0, value); _s.Changed(true); } }
+        public Color BackColor { get => _back; set { _back = value; ForCells(d => d.Back = Color.Empty); } }
+        public int Height { get => _height; set { _height = Math.Max(0, value); _s.Changed(true); } }
 
         /// <summary>Copies this row's cells onto another row (see DataTransferMode).</summary>
         public void Copy(int destRow, DataTransferMode mode) {
@@ -112,8 +109,8 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 }
                 else {
                     CellData d = dest.CellAt(c, true);
-                    d.Value = src == null ? null : src.Value;
-                    d.Back = src == null ? Color.Empty : src.Back;
+                    d.Value = src?.Value;
+                    d.Back = src?.Back ?? Color.Empty;
                 }
             }
             _s.Changed(false);
@@ -123,15 +120,15 @@ namespace GrapeCity.Win.ElTabelleSheet {
     public class ColumnCollection {
         private readonly Sheet _s;
         internal ColumnCollection(Sheet sheet) { _s = sheet; }
-        public Column this[int index] { get { return _s.cols[index]; } }
-        public int Count { get { return _s.cols.Count; } }
+        public Column this[int index] => _s.cols[index];
+        public int Count => _s.cols.Count;
     }
 
     public class RowCollection {
         private readonly Sheet _s;
         internal RowCollection(Sheet sheet) { _s = sheet; }
-        public Row this[int index] { get { return _s.rows[index]; } }
-        public int Count { get { return _s.rows.Count; } }
+        public Row this[int index] => _s.rows[index];
+        public int Count => _s.rows.Count;
         public void SetAllRowsHeight(int height) {
             foreach (Row r in _s.rows) r.Height = height;
             _s.defaultHeight = height;
@@ -149,33 +146,30 @@ namespace GrapeCity.Win.ElTabelleSheet {
         internal readonly List<Range> merges = new List<Range>();
         private Font _font;
 
-        internal HeaderSection(Sheet sheet, HeaderKind kind) { _s = sheet; this.kind = kind; AllowResize = true; }
+        internal HeaderSection(Sheet sheet, HeaderKind kind) { _s = sheet; this.kind = kind; }
 
-        public int MaxColumns {
-            get { return kind == HeaderKind.Columns ? _s.cols.Count : kind == HeaderKind.Footer ? 0 : _s.headWidths.Count; }
-        }
-        public int MaxRows {
-            get { return kind == HeaderKind.Rows ? _s.rows.Count : kind == HeaderKind.Footer ? 0 : _s.headHeights.Count; }
-        }
-        public HeaderCell this[int column, int row] { get { return new HeaderCell(this, column, row); } }
+        public int MaxColumns => kind == HeaderKind.Columns ? _s.cols.Count : kind == HeaderKind.Footer ? 0 : _s.headWidths.Count;
+        public int MaxRows => kind == HeaderKind.Rows ? _s.rows.Count : kind == HeaderKind.Footer ? 0 : _s.headHeights.Count;
+        public HeaderCell this[int column, int row] => new HeaderCell(this, column, row);
         /// <summary>Column i of the column headers (row i of the row headers), first header line.</summary>
-        public HeaderCell this[int index] { get { return kind == HeaderKind.Rows ? this[0, index] : this[index, 0]; } }
-        public Font Font { get { return _font; } set { _font = value; _s.Changed(false); } }
-        public bool AllowResize { get; set; }
+        public HeaderCell this[int index] => kind == HeaderKind.Rows ? this[0, index] : this[index, 0];
+        public Font Font { get => _font; set { _font = value; _s.Changed(false); } }
+        /// <summary>Whether the user may drag the borders (column headers: widths; row headers: heights).</summary>
+        public bool AllowResize { get; set; } = true;
         public event ClickEventHandler HeaderClick;
 
-        internal void OnHeaderClick(ClickEventArgs e) { if (HeaderClick != null) HeaderClick(_s, e); }
-        internal Sheet Sheet { get { return _s; } }
+        internal void OnHeaderClick(ClickEventArgs e) => HeaderClick?.Invoke(_s, e);
+        internal Sheet Sheet => _s;
 
-        public Range[] GetMergeBlocks() { return merges.ToArray(); }
+        public Range[] GetMergeBlocks() => merges.ToArray();
         public void Merge(Range range) { if (!merges.Contains(range)) merges.Add(range); _s.Changed(false); }
         public void UnMerge(Range range) { merges.Remove(range); _s.Changed(false); }
         /// <summary>A header line of the column headers; its Height is read and set.</summary>
-        public HeaderSpan GetRow(int index) { return new HeaderSpan(_s, _s.headHeights, index); }
+        public HeaderSpan GetRow(int index) => new HeaderSpan(_s, _s.headHeights, index);
         /// <summary>A header column of the row headers; its Width is read and set.</summary>
-        public HeaderSpan GetColumn(int index) { return new HeaderSpan(_s, _s.headWidths, index); }
+        public HeaderSpan GetColumn(int index) => new HeaderSpan(_s, _s.headWidths, index);
 
-        internal static long Key(int c, int r) { return ((long)c << 32) | (uint)r; }
+        internal static long Key(int c, int r) => ((long)c << 32) | (uint)r;
         internal Range? Merged(int c, int r) { foreach (Range m in merges) if (m.Contains(c, r)) return m; return null; }
     }
 
@@ -186,10 +180,10 @@ namespace GrapeCity.Win.ElTabelleSheet {
         internal HeaderCell(HeaderSection section, int column, int row) { _h = section; _c = column; _r = row; }
 
         public object Value {
-            get { object v; return _h.captions.TryGetValue(HeaderSection.Key(_c, _r), out v) ? v : null; }
+            get => _h.captions.TryGetValue(HeaderSection.Key(_c, _r), out object v) ? v : null;
             set { _h.captions[HeaderSection.Key(_c, _r)] = value; _h.Sheet.Changed(false); }
         }
-        public string Caption { get { return Value == null ? null : Value.ToString(); } set { Value = value; } }
+        public string Caption { get => Value?.ToString(); set => Value = value; }
         /// <summary>Pixel size; a hidden column or row counts 0.</summary>
         public Size Size {
             get {
@@ -206,7 +200,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             }
         }
 
-        private static int At(List<int> list, int i) { return i >= 0 && i < list.Count ? list[i] : 0; }
+        private static int At(List<int> list, int i) => i >= 0 && i < list.Count ? list[i] : 0;
     }
 
     /// <summary>The size of one header line (Height) or header column (Width); both name the same number.</summary>
@@ -217,7 +211,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         internal HeaderSpan(Sheet sheet, List<int> list, int index) { _s = sheet; _list = list; _i = index; }
 
-        public int Width { get { return _list[_i]; } set { _list[_i] = Math.Max(0, value); _s.Changed(true); } }
-        public int Height { get { return Width; } set { Width = value; } }
+        public int Width { get => _list[_i]; set { _list[_i] = Math.Max(0, value); _s.Changed(true); } }
+        public int Height { get => Width; set => Width = value; }
     }
 }

@@ -1,7 +1,6 @@
 // Stand-in for GrapeCity ElTabelleSheet (commercial, not available): a small working replacement written
 // from the project's calls. This file: Sheet, an editable grid that draws itself.
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
@@ -13,14 +12,14 @@ using GrapeCity.Win.ElTabelleSheet.Editors;
 
 namespace GrapeCity.Win.ElTabelleSheet {
     /// <summary>
-    /// A grid with column headers (one or more lines), one row-header column and a corner. Layout comes from
-    /// Data (see SheetData). The user selects a cell or drags a block, clicks headers to select a column, a
-    /// row or everything, resizes columns and rows on the header borders, types into text, number, date and
-    /// list cells (F2, Enter, a typed character or a double click start editing; Enter or leaving the cell
-    /// keeps the text, Esc drops it) and clicks check boxes and buttons.
-    /// Events: a click without dragging raises CellClick; a changed selection of more than one cell (or any
-    /// header selection) raises BlockSelected; a user change raises CellNotify ValueChanged, then
-    /// ValueChanged. A check box click raises CellNotify OnUserButtonClicked and CheckBoxChanged first.
+    /// A grid with column headers (one or more lines), a row-header column and a corner; the layout comes
+    /// from Data (see SheetData). The user selects a cell or drags a block, clicks headers to select a
+    /// column, a row or everything, drags header borders to resize, types into text and number cells (F2,
+    /// Enter, a typed character or a double click start; Enter or leaving keeps the text, Esc drops it) and
+    /// clicks check boxes and buttons.
+    /// Events: a click without dragging raises CellClick; a changed selection of more than one cell, or any
+    /// header selection, raises BlockSelected; a user change raises CellNotify ValueChanged, then
+    /// ValueChanged; a check box click raises CellNotify OnUserButtonClicked and CheckBoxChanged first.
     /// Values set from code raise nothing.
     /// </summary>
     public class Sheet : Control, ISupportInitialize {
@@ -31,18 +30,14 @@ namespace GrapeCity.Win.ElTabelleSheet {
         internal int defaultHeight = 20;
 
         private readonly HeaderSection _colHeads, _rowHeads, _corner, _footer;
-        private readonly ColumnCollection _columns;
-        private readonly RowCollection _rowList;
         private readonly VScrollBar _vbar = new VScrollBar();
         private readonly HScrollBar _hbar = new HScrollBar();
         private TextBox _box;
-        private ComboBox _combo;
-        private Control _edit;
+        private bool _editing, _redraw = true, _dirty, _rowSelect;
         private Position _active, _cellPos, _editPos;
         private Position? _down;
         private Range _sel, _selAtDown;
         private int _top, _left, _updating, _resizeCol = -1, _resizeRow = -1, _resizeFrom, _resizeSize;
-        private bool _redraw = true, _dirty, _rowSelect;
         private ViewMode _viewMode;
         private SheetData _data;
 
@@ -54,8 +49,8 @@ namespace GrapeCity.Win.ElTabelleSheet {
             _rowHeads = new HeaderSection(this, HeaderKind.Rows);
             _corner = new HeaderSection(this, HeaderKind.Corner);
             _footer = new HeaderSection(this, HeaderKind.Footer);
-            _columns = new ColumnCollection(this);
-            _rowList = new RowCollection(this);
+            Columns = new ColumnCollection(this);
+            Rows = new RowCollection(this);
             _vbar.Visible = _hbar.Visible = false;
             _vbar.ValueChanged += (s, e) => { _top = _vbar.Value; Invalidate(); };
             _hbar.ValueChanged += (s, e) => { _left = _hbar.Value; Invalidate(); };
@@ -68,7 +63,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
         #region Properties
 
         public int MaxRows {
-            get { return rows.Count; }
+            get => rows.Count;
             set {
                 EndEdit(true);
                 value = Math.Max(0, value);
@@ -77,19 +72,20 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 Clamp();
             }
         }
-        public int MaxColumns { get { return cols.Count; } }
-        public Cell this[int column, int row] { get { return new Cell(this, column, row); } }
-        public ColumnCollection Columns { get { return _columns; } }
-        public RowCollection Rows { get { return _rowList; } }
-        public HeaderSection ColumnHeaders { get { return _colHeads; } }
-        public HeaderSection RowHeaders { get { return _rowHeads; } }
-        public HeaderSection CornerHeaders { get { return _corner; } }
-        public HeaderSection ColumnFooters { get { return _footer; } }
-        public HeaderSection RowFooters { get { return _footer; } }
-        public HeaderSection CornerFooters { get { return _footer; } }
+        public int MaxColumns => cols.Count;
+        public Cell this[int column, int row] => new Cell(this, column, row);
+        public ColumnCollection Columns { get; }
+        public RowCollection Rows { get; }
+        public HeaderSection ColumnHeaders => _colHeads;
+        public HeaderSection RowHeaders => _rowHeads;
+        public HeaderSection CornerHeaders => _corner;
+        /// <summary>Footers are never shown; the three share one section that keeps a Font.</summary>
+        public HeaderSection ColumnFooters => _footer;
+        public HeaderSection RowFooters => _footer;
+        public HeaderSection CornerFooters => _footer;
 
         public Position ActivePosition {
-            get { return _active; }
+            get => _active;
             set {
                 EndEdit(true);
                 MoveTo(value.Column, value.Row);
@@ -97,30 +93,30 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 EnsureVisible(value.Column, value.Row);
             }
         }
-        public Cell ActiveCell { get { return this[_active.Column, _active.Row]; } }
+        public Cell ActiveCell => this[_active.Column, _active.Row];
         /// <summary>The first shown column and row.</summary>
         public Position TopLeft {
-            get { return new Position(_left, _top); }
+            get => new Position(_left, _top);
             set { _left = Math.Max(0, value.Column); _top = Math.Max(0, value.Row); Changed(true); }
         }
         /// <summary>The cell that CellEditor, CellValue and CellEnabled work on.</summary>
-        public Position CellPosition { get { return _cellPos; } set { _cellPos = value; } }
-        public Editor CellEditor { get { return this[_cellPos.Column, _cellPos.Row].Editor; } set { this[_cellPos.Column, _cellPos.Row].Editor = value; } }
-        public object CellValue { get { return this[_cellPos.Column, _cellPos.Row].Value; } set { this[_cellPos.Column, _cellPos.Row].Value = value; } }
-        public bool CellEnabled { get { return this[_cellPos.Column, _cellPos.Row].Enabled; } set { this[_cellPos.Column, _cellPos.Row].Enabled = value; } }
+        public Position CellPosition { get => _cellPos; set => _cellPos = value; }
+        public Editor CellEditor { get => ActiveAt.Editor; set => ActiveAt.Editor = value; }
+        public object CellValue { get => ActiveAt.Value; set => ActiveAt.Value = value; }
+        public bool CellEnabled { get => ActiveAt.Enabled; set => ActiveAt.Enabled = value; }
+        private Cell ActiveAt => this[_cellPos.Column, _cellPos.Row];
         /// <summary>False stops drawing, like BeginUpdate.</summary>
-        public bool Redraw { get { return _redraw; } set { _redraw = value; Changed(false); } }
+        public bool Redraw { get => _redraw; set { _redraw = value; Changed(false); } }
         public bool AutoCalculate { get; set; }
         public bool TransformEditor { get; set; }
-        public ViewMode ViewMode { get { return _viewMode; } set { _viewMode = value; if (!Live) EndEdit(true); Changed(false); } }
+        public ViewMode ViewMode { get => _viewMode; set { _viewMode = value; if (!Live) EndEdit(true); Changed(false); } }
         /// <summary>The mouse cursor over the cells.</summary>
         public Cursor CrossCursor { get; set; }
-        public bool EditState { get { return _edit != null; } }
+        public bool EditState => _editing;
         /// <summary>The scroll bars the current sizes need.</summary>
         public ScrollBars ScrollBars {
             get {
-                bool v, h;
-                NeedBars(out v, out h);
+                NeedBars(out bool v, out bool h);
                 return v && h ? ScrollBars.Both : v ? ScrollBars.Vertical : h ? ScrollBars.Horizontal : ScrollBars.None;
             }
         }
@@ -128,62 +124,53 @@ namespace GrapeCity.Win.ElTabelleSheet {
         public DataTransferMode ClipMode { get; set; }
         /// <summary>The layout (see SheetData). Setting it rebuilds the sheet; reading gives what Save writes.</summary>
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public SheetData Data {
-            get { return new SheetData(SaveText()); }
-            set { if (value != null) Apply(value); }
-        }
+        public SheetData Data { get => new SheetData(SaveText()); set { if (value != null) Apply(value); } }
 
         #endregion
 
         #region Events
 
-        public event ClickEventHandler CellClick;
-        public event ClickEventHandler CellDoubleClick;
+        public event ClickEventHandler CellClick, CellDoubleClick;
         public event BlockSelectedEventHandler BlockSelected;
         public event CellNotifyEventHandler CellNotify;
         public event ValueChangedEventHandler ValueChanged;
         public event EnterEditEventHandler EnterEdit;
         public event EventHandler EnteredCell;
         public event LeaveCellEventHandler LeaveCell;
-        public event ResizedEventHandler ColumnWidthChanged;
-        public event ResizedEventHandler RowHeightChanged;
-        public event ResizedEventHandler ColumnHeadersRowHeightChanged;
-        public event ResizedEventHandler RowHeadersColumnWidthChanged;
+        /// <summary>Raised when the user drags a column or row border; header sizes are not draggable.</summary>
+        public event ResizedEventHandler ColumnWidthChanged, RowHeightChanged, ColumnHeadersRowHeightChanged, RowHeadersColumnWidthChanged;
 
-        protected virtual void OnCellNotify(CellNotifyEventArgs e) { if (CellNotify != null) CellNotify(this, e); }
+        protected virtual void OnCellNotify(CellNotifyEventArgs e) => CellNotify?.Invoke(this, e);
 
-        private void Notify(CellNotifyEvents name, int c, int r) { OnCellNotify(new CellNotifyEventArgs(name, new Position(c, r), null)); }
+        private void Notify(CellNotifyEvents name, int c, int r) => OnCellNotify(new CellNotifyEventArgs(name, new Position(c, r), null));
 
         private void UserChanged(int c, int r) {
             Invalidate();
             Notify(CellNotifyEvents.ValueChanged, c, r);
-            if (ValueChanged != null) ValueChanged(this, new ValueChangedEventArgs(new Position(c, r)));
+            ValueChanged?.Invoke(this, new ValueChangedEventArgs(new Position(c, r)));
         }
 
         private void Select(Range range, bool always) {
             bool changed = !range.Equals(_sel);
             _sel = range;
             Invalidate();
-            if (changed && (always || !range.IsSingle) && BlockSelected != null) BlockSelected(this, new BlockSelectedEventArgs(range));
+            if (changed && (always || !range.IsSingle)) BlockSelected?.Invoke(this, new BlockSelectedEventArgs(range));
         }
 
         #endregion
 
         #region Methods
 
-        public void BeginInit() { BeginUpdate(); }
-        public void EndInit() { EndUpdate(); }
-        public void BeginUpdate() { _updating++; }
+        public void BeginInit() => BeginUpdate();
+        public void EndInit() => EndUpdate();
+        public void BeginUpdate() => _updating++;
         public void EndUpdate() { if (_updating > 0) _updating--; Changed(false); }
 
         public void AutofitColumnWidth(int column) {
             int w = 0;
-            for (int r = 0; r < rows.Count; r++) {
-                Image img = Value(column, r) as Image;
-                w = Math.Max(w, img != null ? img.Width : Measure(TextOf(column, r)).Width);
-            }
+            for (int r = 0; r < rows.Count; r++) w = Math.Max(w, Measure(column, r).Width);
             for (int line = 0; line < headHeights.Count; line++)
-                if (_colHeads.Merged(column, line) == null) w = Math.Max(w, Measure(_colHeads[column, line].Caption).Width);
+                if (_colHeads.Merged(column, line) == null) w = Math.Max(w, TextRenderer.MeasureText(_colHeads[column, line].Caption ?? "", Font).Width);
             cols[column].Width = w + 8;
         }
 
@@ -191,12 +178,11 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         public void AutofitRowHeight(int row) {
             int h = Font.Height;
-            for (int c = 0; c < cols.Count; c++) {
-                Image img = Value(c, row) as Image;
-                h = Math.Max(h, img != null ? img.Height : Measure(TextOf(c, row)).Height);
-            }
+            for (int c = 0; c < cols.Count; c++) h = Math.Max(h, Measure(c, row).Height);
             rows[row].Height = h + 6;
         }
+
+        private Size Measure(int c, int r) => Value(c, r) is Image img ? img.Size : TextRenderer.MeasureText(TextOf(c, r), Font);
 
         /// <summary>Inserts an empty row; the flag is not used.</summary>
         public void InsertRow(int row, bool flag) {
@@ -213,8 +199,8 @@ namespace GrapeCity.Win.ElTabelleSheet {
             Clamp();
         }
 
-        /// <summary>Stable sort of whole rows by the items' columns (cell values, the item's comparer or a
-        /// plain one; two empty cells are equal); items with no such column or order None are skipped.</summary>
+        /// <summary>Stable sort of whole rows by cell values (the item's comparer or a plain one; two empty
+        /// cells are equal). Items outside the columns or with order None are skipped.</summary>
         public void Sort(SortItem[] items) {
             var keys = new List<SortItem>();
             foreach (SortItem i in items)
@@ -225,9 +211,8 @@ namespace GrapeCity.Win.ElTabelleSheet {
             for (int i = 0; i < rows.Count; i++) order[rows[i]] = i;
             rows.Sort((a, b) => {
                 foreach (SortItem k in keys) {
-                    CellData x = a.CellAt(k.Column, false), y = b.CellAt(k.Column, false);
-                    object vx = x == null ? null : x.Value, vy = y == null ? null : y.Value;
-                    int n = vx == null && vy == null ? 0 : k.Comparer != null ? k.Comparer.Compare(vx, vy) : Compare(vx, vy);
+                    object x = a.CellAt(k.Column, false)?.Value, y = b.CellAt(k.Column, false)?.Value;
+                    int n = x == null && y == null ? 0 : k.Comparer != null ? k.Comparer.Compare(x, y) : Compare(x, y);
                     if (n != 0) return k.Order == SortOrder.Descending ? -n : n;
                 }
                 return order[a] - order[b];
@@ -245,7 +230,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         public object GetCellInfo(Position position, CellInfo info) {
             Cell cell = this[position.Column, position.Row];
-            return info == CellInfo.Text ? cell.Text : info == CellInfo.Editor ? (object)cell.Editor : cell.Value;
+            return info == CellInfo.Text ? cell.Text : info == CellInfo.Editor ? cell.Editor : cell.Value;
         }
 
         public void SetCellInfo(Position position, CellInfo info, object value) {
@@ -280,11 +265,11 @@ namespace GrapeCity.Win.ElTabelleSheet {
         }
 
         public SheetArea HitTest(Point point, ref Range range) {
-            int c = ColAt(point.X), r = RowAt(point.Y), hw = HeadW, hh = HeadH;
+            int c = ColAt(point.X), r = RowAt(point.Y), hw = Sum(headWidths), hh = Sum(headHeights);
             if (point.X < hw && point.Y < hh) { range = new Range(0, 0, 0, 0); return SheetArea.CornerHeader; }
             if (point.Y < hh && c >= 0) {
                 int line = 0;
-                for (int y = headHeights.Count > 0 ? headHeights[0] : 0; y <= point.Y && line < headHeights.Count - 1; y += headHeights[++line]) { }
+                for (int y = headHeights[0]; y <= point.Y && line < headHeights.Count - 1; y += headHeights[++line]) { }
                 range = new Range(c, line, c, line);
                 return SheetArea.ColumnHeader;
             }
@@ -306,30 +291,13 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         #region Model
 
-        internal CellData CellAt(int c, int r, bool create) {
-            if (r < 0 || r >= rows.Count || c < 0 || c >= cols.Count) return null;
-            return rows[r].CellAt(c, create);
-        }
-
-        private object Value(int c, int r) { CellData d = CellAt(c, r, false); return d == null ? null : d.Value; }
-
-        internal Editor EditorAt(int c, int r) {
-            if (r < 0 || r >= rows.Count || c < 0 || c >= cols.Count) return null;
-            CellData d = rows[r].CellAt(c, false);
-            return d != null && d.Editor != null ? d.Editor : rows[r].Editor ?? cols[c].Editor;
-        }
-
-        internal bool IsEnabled(int c, int r) {
-            if (r < 0 || r >= rows.Count || c < 0 || c >= cols.Count) return true;
-            CellData d = rows[r].CellAt(c, false);
-            return d != null && d.Enabled.HasValue ? d.Enabled.Value : rows[r].Enabled && cols[c].Enabled;
-        }
-
-        internal bool IsLocked(int c, int r) {
-            if (r < 0 || r >= rows.Count || c < 0 || c >= cols.Count) return false;
-            CellData d = rows[r].CellAt(c, false);
-            return d != null && d.Lock.HasValue ? d.Lock.Value : cols[c].Lock;
-        }
+        private bool Valid(int c, int r) => r >= 0 && r < rows.Count && c >= 0 && c < cols.Count;
+        internal CellData CellAt(int c, int r, bool create) => Valid(c, r) ? rows[r].CellAt(c, create) : null;
+        private object Value(int c, int r) => CellAt(c, r, false)?.Value;
+        internal Editor EditorAt(int c, int r) => Valid(c, r) ? CellAt(c, r, false)?.Editor ?? rows[r].Editor ?? cols[c].Editor : null;
+        internal bool IsEnabled(int c, int r) => !Valid(c, r) || (CellAt(c, r, false)?.Enabled ?? (rows[r].Enabled && cols[c].Enabled));
+        internal bool IsLocked(int c, int r) => Valid(c, r) && (CellAt(c, r, false)?.Lock ?? cols[c].Lock);
+        internal static Editor Copy(Editor e) => (Editor)e?.Clone();
 
         internal void ForColumn(int c, Action<CellData> a) {
             foreach (Row r in rows) {
@@ -339,48 +307,25 @@ namespace GrapeCity.Win.ElTabelleSheet {
             Changed(false);
         }
 
-        internal static Editor Copy(Editor e) { return e == null ? null : (Editor)e.Clone(); }
-
         /// <summary>The text a cell shows.</summary>
         internal string TextOf(int c, int r) {
             object v = Value(c, r);
             Editor ed = EditorAt(c, r);
-            if (ed is NumberEditor) {
-                string s = ((NumberEditor)ed).Show(v);
-                if (s != null) return s;
-            }
-            else if (ed is SuperiorComboEditor) {
-                foreach (ComboItem i in ((SuperiorComboEditor)ed).Items) if (Equals(i.Value, v)) return i.Content ?? "";
-            }
-            else if (ed is RadioGroupEditor && v is int) {
-                var items = ((RadioGroupEditor)ed).Items;
-                if ((int)v >= 0 && (int)v < items.Count) return items[(int)v];
-            }
-            else if (v == null && ed is LabelEditor) return ((LabelEditor)ed).Text ?? "";
+            string s = (ed as NumberEditor)?.Show(v);
+            if (s != null) return s;
+            if (ed is SuperiorComboEditor sc)
+                foreach (ComboItem i in sc.Items) if (Equals(i.Value, v)) return i.Content ?? "";
+            if (v == null && ed is LabelEditor le) return le.Text ?? "";
             return v == null || v is Image ? "" : Convert.ToString(v, CultureInfo.CurrentCulture);
         }
 
-        /// <summary>The value a text gives in a cell with this editor (old when the text is no value).</summary>
+        /// <summary>The value a text gives in a cell with this editor (old when the text gives none).</summary>
         internal object Parse(Editor ed, string text, object old) {
-            if (ed is NumberEditor) {
-                decimal? v;
-                return ((NumberEditor)ed).TryRead(text, out v) ? (object)v : old;
-            }
-            if (ed is CheckBoxEditor) {
-                bool b;
-                return bool.TryParse(text, out b) ? b : text == "1";
-            }
-            if (ed is DateEditor) {
-                DateTime t;
-                return DateTime.TryParse(text, out t) ? (object)t : text;
-            }
-            if (ed is SuperiorComboEditor) {
-                foreach (ComboItem i in ((SuperiorComboEditor)ed).Items) if (i.Content == text) return i.Value;
+            if (ed is NumberEditor ne) return ne.TryRead(text, out decimal? v) ? v : old;
+            if (ed is CheckBoxEditor) return bool.TryParse(text, out bool b) ? b : text == "1";
+            if (ed is SuperiorComboEditor sc) {
+                foreach (ComboItem i in sc.Items) if (i.Content == text) return i.Value;
                 return old;
-            }
-            if (ed is RadioGroupEditor) {
-                int i = ((RadioGroupEditor)ed).Items.IndexOf(text);
-                return i >= 0 ? (object)i : old;
             }
             return text;
         }
@@ -391,12 +336,12 @@ namespace GrapeCity.Win.ElTabelleSheet {
         }
 
         private static int Compare(object a, object b) {
-            if (a == null || b == null) return a == null ? (b == null ? 0 : 1) : -1;
-            if (a.GetType() == b.GetType() && a is IComparable) return ((IComparable)a).CompareTo(b);
+            if (a == null || b == null) return a == null ? 1 : -1;
+            if (a.GetType() == b.GetType() && a is IComparable x) return x.CompareTo(b);
             return string.Compare(a.ToString(), b.ToString(), StringComparison.CurrentCulture);
         }
 
-        private Range RowRange(int top, int bottom = -1) { return new Range(0, top, cols.Count - 1, bottom < 0 ? top : bottom); }
+        private Range RowRange(int top, int bottom = -1) => new Range(0, top, cols.Count - 1, bottom < 0 ? top : bottom);
 
         private void Clamp() {
             _active = new Position(Math.Max(0, Math.Min(_active.Column, cols.Count - 1)), Math.Max(0, Math.Min(_active.Row, rows.Count - 1)));
@@ -406,36 +351,31 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         private void MoveTo(int c, int r) {
             if (c == _active.Column && r == _active.Row) return;
-            if (LeaveCell != null) LeaveCell(this, new LeaveCellEventArgs());
+            LeaveCell?.Invoke(this, new LeaveCellEventArgs());
             _active = new Position(c, r);
-            if (EnteredCell != null) EnteredCell(this, EventArgs.Empty);
+            EnteredCell?.Invoke(this, EventArgs.Empty);
         }
 
-        private bool Live { get { return _viewMode == ViewMode.Normal || _viewMode == ViewMode.AlwaysEnabled; } }
-
-        private bool CanChange(int c, int r) {
-            return Live && Enabled && r >= 0 && r < rows.Count && c >= 0 && c < cols.Count && IsEnabled(c, r) && !IsLocked(c, r);
-        }
+        private bool Live => _viewMode == ViewMode.Normal || _viewMode == ViewMode.AlwaysEnabled;
+        private bool CanChange(int c, int r) => Live && Enabled && Valid(c, r) && IsEnabled(c, r) && !IsLocked(c, r);
 
         private void Apply(SheetData d) {
             EndEdit(false);
             _data = d;
-            int n = Math.Max(0, d.Int("cols", 4));
-            string[] widths = d.List("widths", n), edits = d.List("edit", n), tags = d.List("tags", n);
+            int n = Math.Max(0, d.Int("cols", 4)), lines = Math.Max(1, d.Int("hrows", 1));
+            string[] widths = d.List("widths", n), edits = d.List("edit", n), tags = d.List("tags", n), heights = d.List("hheight", lines);
             cols.Clear();
             rows.Clear();
             for (int c = 0; c < n; c++) {
-                var col = new Column(this, widths != null && c < widths.Length ? SheetData.ToInt(widths[c], 64) : 64);
+                var col = new Column(this, SheetData.ToInt(widths, c, 64));
                 cols.Add(col);
                 if (edits != null && c < edits.Length) col.Editor = SheetData.ToEditor(edits[c]);
                 if (tags != null && c < tags.Length) col.Tag = tags[c];
             }
             defaultHeight = d.Int("height", 20);
             for (int r = d.Int("rows", 0); r > 0; r--) rows.Add(new Row(this, defaultHeight));
-            int lines = Math.Max(0, d.Int("hrows", 1));
-            string[] heights = d.List("hheight", lines);
             headHeights.Clear();
-            for (int i = 0; i < lines; i++) headHeights.Add(heights != null && i < heights.Length ? SheetData.ToInt(heights[i], 20) : 20);
+            for (int i = 0; i < lines; i++) headHeights.Add(SheetData.ToInt(heights, i, 20));
             headWidths.Clear();
             headWidths.Add(d.Int("hwidth", 40));
             _colHeads.captions.Clear();
@@ -447,31 +387,27 @@ namespace GrapeCity.Win.ElTabelleSheet {
             if (d["corner"] != null) _corner.captions[HeaderSection.Key(0, 0)] = d["corner"];
             foreach (string m in d.List("merge", 0) ?? new string[0]) {
                 string[] p = m.Split(',');
-                if (p.Length == 4) _colHeads.merges.Add(new Range(SheetData.ToInt(p[0], 0), SheetData.ToInt(p[1], 0), SheetData.ToInt(p[2], 0), SheetData.ToInt(p[3], 0)));
+                if (p.Length == 4) _colHeads.merges.Add(new Range(SheetData.ToInt(p, 0, 0), SheetData.ToInt(p, 1, 0), SheetData.ToInt(p, 2, 0), SheetData.ToInt(p, 3, 0)));
             }
             _rowSelect = string.Equals(d["select"], "row", StringComparison.OrdinalIgnoreCase);
             foreach (string item in d.List("cells", 0) ?? new string[0]) {
                 string[] p = item.Split(new[] { ',' }, 3);
-                if (p.Length < 3) continue;
-                int c = SheetData.ToInt(p[0], -1), r = SheetData.ToInt(p[1], -1);
-                CellData cd = CellAt(c, r, true);
+                int c = SheetData.ToInt(p, 0, -1), r = SheetData.ToInt(p, 1, -1);
+                CellData cd = p.Length == 3 ? CellAt(c, r, true) : null;
                 if (cd != null) cd.Value = Parse(EditorAt(c, r), p[2], null);
             }
             _active = new Position(0, 0);
-            _sel = _rowSelect && cols.Count > 0 ? RowRange(0) : _active.ToRange();
+            _sel = _rowSelect && n > 0 ? RowRange(0) : _active.ToRange();
             _top = _left = 0;
             Changed(true);
         }
 
-        private static void Captions(HeaderSection h, string[] texts, int fixedIndex, bool along) {
-            if (texts == null) return;
-            for (int i = 0; i < texts.Length; i++)
-                h.captions[along ? HeaderSection.Key(i, fixedIndex) : HeaderSection.Key(fixedIndex, i)] = texts[i];
+        private static void Captions(HeaderSection h, string[] texts, int at, bool along) {
+            for (int i = 0; i < (texts?.Length ?? 0); i++) h.captions[along ? HeaderSection.Key(i, at) : HeaderSection.Key(at, i)] = texts[i];
         }
 
         private string SaveText() {
-            var b = new StringBuilder(_data == null ? "" : _data.ToString());
-            b.Append("\nrows=").Append(rows.Count).Append("\ncells=");
+            var b = new StringBuilder(_data?.ToString()).Append("\nrows=").Append(rows.Count).Append("\ncells=");
             string sep = "";
             for (int r = 0; r < rows.Count; r++)
                 for (int c = 0; c < cols.Count; c++) {
@@ -488,60 +424,41 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         #region Geometry
 
-        internal int ColWidth(int c) { return c >= 0 && c < cols.Count && !cols[c].Hidden ? cols[c].Width : 0; }
-        internal int RowHeight(int r) { return r >= 0 && r < rows.Count && !rows[r].Hidden ? rows[r].Height : 0; }
-        private int HeadW { get { int w = 0; foreach (int x in headWidths) w += x; return w; } }
-        private int HeadH { get { int h = 0; foreach (int y in headHeights) h += y; return h; } }
+        internal int ColWidth(int c) => c >= 0 && c < cols.Count && !cols[c].Hidden ? cols[c].Width : 0;
+        internal int RowHeight(int r) => r >= 0 && r < rows.Count && !rows[r].Hidden ? rows[r].Height : 0;
+        private static int Sum(List<int> sizes) { int s = 0; foreach (int x in sizes) s += x; return s; }
 
-        private Rectangle View {
-            get {
-                return Rectangle.FromLTRB(HeadW, HeadH, ClientSize.Width - (_vbar.Visible ? _vbar.Width : 0),
-                                          ClientSize.Height - (_hbar.Visible ? _hbar.Height : 0));
-            }
-        }
+        private Rectangle View => Rectangle.FromLTRB(Sum(headWidths), Sum(headHeights),
+            ClientSize.Width - (_vbar.Visible ? _vbar.Width : 0), ClientSize.Height - (_hbar.Visible ? _hbar.Height : 0));
 
-        /// <summary>The column under x, -1 left of the cells, -2 right of the last column.</summary>
-        private int ColAt(int x) {
-            if (x < HeadW) return -1;
-            for (int c = _left, p = HeadW; c < cols.Count; c++) if (x < (p += ColWidth(c))) return c;
+        /// <summary>The column (row) at a pixel: -1 before the cells, -2 after the last one.</summary>
+        private static int At(int p, int start, int first, int count, Func<int, int> size) {
+            if (p < start) return -1;
+            for (int i = first; i < count; i++) if (p < (start += size(i))) return i;
             return -2;
         }
+        private int ColAt(int x) => At(x, Sum(headWidths), _left, cols.Count, ColWidth);
+        private int RowAt(int y) => At(y, Sum(headHeights), _top, rows.Count, RowHeight);
 
-        private int RowAt(int y) {
-            if (y < HeadH) return -1;
-            for (int r = _top, p = HeadH; r < rows.Count; r++) if (y < (p += RowHeight(r))) return r;
-            return -2;
+        /// <summary>The column (row) whose far border is within 3 pixels, or -1.</summary>
+        private static int Edge(int p, int start, int first, int count, Func<int, int> size) {
+            for (int i = first; i < count; i++)
+                if (size(i) > 0 && Math.Abs(p - (start += size(i))) <= 3) return i;
+            return -1;
         }
+        private int ColEdge(int x) => Edge(x, Sum(headWidths), _left, cols.Count, ColWidth);
+        private int RowEdge(int y) => Edge(y, Sum(headHeights), _top, rows.Count, RowHeight);
 
         private Rectangle CellRect(int c, int r) {
             if (c < _left || r < _top) return Rectangle.Empty;
-            int x = HeadW, y = HeadH;
+            int x = Sum(headWidths), y = Sum(headHeights);
             for (int i = _left; i < c; i++) x += ColWidth(i);
             for (int i = _top; i < r; i++) y += RowHeight(i);
             return new Rectangle(x, y, ColWidth(c), RowHeight(r));
         }
 
-        /// <summary>The column whose right border is at x (within 3 pixels), or -1.</summary>
-        private int ColEdge(int x) {
-            for (int c = _left, p = HeadW; c < cols.Count; c++) {
-                if (ColWidth(c) == 0) continue;
-                p += ColWidth(c);
-                if (Math.Abs(x - p) <= 3) return c;
-            }
-            return -1;
-        }
-
-        private int RowEdge(int y) {
-            for (int r = _top, p = HeadH; r < rows.Count; r++) {
-                if (RowHeight(r) == 0) continue;
-                p += RowHeight(r);
-                if (Math.Abs(y - p) <= 3) return r;
-            }
-            return -1;
-        }
-
         private void NeedBars(out bool v, out bool h) {
-            int tw = 0, th = 0, aw = ClientSize.Width - HeadW, ah = ClientSize.Height - HeadH;
+            int tw = 0, th = 0, aw = ClientSize.Width - Sum(headWidths), ah = ClientSize.Height - Sum(headHeights);
             for (int c = 0; c < cols.Count; c++) tw += ColWidth(c);
             for (int r = 0; r < rows.Count; r++) th += RowHeight(r);
             v = th > ah;
@@ -549,7 +466,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             if (h && !v) v = th > ah - _hbar.Height;
         }
 
-        /// <summary>The first index from which all items up to the end fit into size.</summary>
+        /// <summary>The first index from which all items to the end fit into room.</summary>
         private static int LastFirst(int count, Func<int, int> size, int room) {
             int i = count, sum = 0;
             while (i > 0 && sum + size(i - 1) <= room) sum += size(--i);
@@ -565,8 +482,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         private void UpdateBars() {
             _dirty = false;
-            bool v, h;
-            NeedBars(out v, out h);
+            NeedBars(out bool v, out bool h);
             int w = ClientSize.Width, ht = ClientSize.Height;
             _vbar.SetBounds(w - _vbar.Width, 0, _vbar.Width, ht - (h ? _hbar.Height : 0));
             _hbar.SetBounds(0, ht - _hbar.Height, w - (v ? _vbar.Width : 0), _hbar.Height);
@@ -574,16 +490,14 @@ namespace GrapeCity.Win.ElTabelleSheet {
             _hbar.Visible = h;
             Rectangle view = View;
             int lastRow = LastFirst(rows.Count, RowHeight, view.Height), lastCol = LastFirst(cols.Count, ColWidth, view.Width);
-            _top = v ? Math.Min(_top, lastRow) : 0;
-            _left = h ? Math.Min(_left, lastCol) : 0;
-            int top = _top, left = _left;
+            int top = _top = v ? Math.Min(_top, lastRow) : 0, left = _left = h ? Math.Min(_left, lastCol) : 0;
             SetBar(_vbar, rows.Count, lastRow, top);
             SetBar(_hbar, cols.Count, lastCol, left);
         }
 
         /// <summary>Redraws now, or after the last EndUpdate; geometry also resizes the scroll bars.</summary>
         internal void Changed(bool geometry) {
-            if (geometry) _dirty = true;
+            _dirty |= geometry;
             if (_updating > 0 || !_redraw) return;
             if (_dirty) UpdateBars();
             Invalidate();
@@ -601,8 +515,6 @@ namespace GrapeCity.Win.ElTabelleSheet {
         protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); Changed(true); }
         protected override void OnFontChanged(EventArgs e) { base.OnFontChanged(e); Changed(true); }
 
-        private Size Measure(string s) { return string.IsNullOrEmpty(s) ? Size.Empty : TextRenderer.MeasureText(s, Font); }
-
         #endregion
 
         #region Drawing
@@ -611,7 +523,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             Graphics g = e.Graphics;
             g.Clear(BackColor);
             Rectangle view = View;
-            int hw = HeadW, hh = HeadH;
+            int hw = view.Left, hh = view.Top;
             var vc = new List<int[]>();
             var vr = new List<int[]>();
             for (int c = _left, x = hw; c < cols.Count && x < view.Right; c++)
@@ -620,46 +532,45 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 if (RowHeight(r) > 0) { vr.Add(new[] { r, y, RowHeight(r) }); y += RowHeight(r); }
 
             g.SetClip(view);
+            Rectangle sel = Rectangle.Empty;
             foreach (int[] r in vr)
-                foreach (int[] c in vc) DrawCell(g, c[0], r[0], new Rectangle(c[1], r[1], c[2], r[2]));
-            if (Live && vr.Count > 0 && vc.Count > 0) {
-                Rectangle sel = Rectangle.Empty;
-                foreach (int[] r in vr)
-                    foreach (int[] c in vc)
-                        if (_sel.Contains(c[0], r[0])) sel = sel.IsEmpty ? new Rectangle(c[1], r[1], c[2], r[2]) : Rectangle.Union(sel, new Rectangle(c[1], r[1], c[2], r[2]));
-                if (!sel.IsEmpty && !_sel.IsSingle)
+                foreach (int[] c in vc) {
+                    var rc = new Rectangle(c[1], r[1], c[2], r[2]);
+                    DrawCell(g, c[0], r[0], rc);
+                    if (_sel.Contains(c[0], r[0])) sel = sel.IsEmpty ? rc : Rectangle.Union(sel, rc);
+                }
+            if (Live && !sel.IsEmpty) {
+                if (!_sel.IsSingle)
                     using (var b = new SolidBrush(Color.FromArgb(60, SystemColors.Highlight))) g.FillRectangle(b, sel);
                 Rectangle act = CellRect(_active.Column, _active.Row);
-                if (!act.IsEmpty && act.Width > 0 && act.Height > 0)
+                if (act.Width > 0 && act.Height > 0)
                     using (var p = new Pen(SystemColors.WindowText, 2)) g.DrawRectangle(p, act.X + 1, act.Y + 1, act.Width - 2, act.Height - 2);
             }
 
-            Font hf = _colHeads.Font ?? Font;
             g.SetClip(Rectangle.FromLTRB(hw, 0, view.Right, hh));
-            for (int line = 0, y = 0; line < headHeights.Count; y += headHeights[line++]) {
+            for (int line = 0, y = 0; line < headHeights.Count; y += headHeights[line++])
                 foreach (int[] c in vc) {
-                    Range? m = _colHeads.Merged(c[0], line);
-                    Rectangle rc = new Rectangle(c[1], y, c[2], headHeights[line]);
+                    var rc = new Rectangle(c[1], y, c[2], headHeights[line]);
                     int cc = c[0], cl = line;
+                    Range? m = _colHeads.Merged(cc, line);
                     if (m != null) {
                         Range mr = m.Value;
-                        if (line != mr.TopRow || (c[0] != mr.LeftColumn && c[0] != _left)) continue;
-                        for (int i = c[0] + 1; i <= mr.RightColumn; i++) rc.Width += ColWidth(i);
+                        if (line != mr.TopRow || (cc != mr.LeftColumn && cc != _left)) continue;
+                        for (int i = cc + 1; i <= mr.RightColumn; i++) rc.Width += ColWidth(i);
                         for (int i = line + 1; i <= mr.BottomRow && i < headHeights.Count; i++) rc.Height += headHeights[i];
                         cc = mr.LeftColumn;
                         cl = mr.TopRow;
                     }
-                    string t = _colHeads.captions.Count == 0 ? (line == headHeights.Count - 1 ? ColName(cc) : "") : _colHeads[cc, cl].Caption;
-                    DrawHeader(g, rc, t, hf, Live && cc >= _sel.LeftColumn && cc <= _sel.RightColumn);
+                    string t = _colHeads.captions.Count > 0 ? _colHeads[cc, cl].Caption : line == headHeights.Count - 1 ? ColName(cc) : "";
+                    DrawHeader(g, rc, t, _colHeads.Font, Live && cc >= _sel.LeftColumn && cc <= _sel.RightColumn);
                 }
-            }
             g.SetClip(Rectangle.FromLTRB(0, hh, hw, view.Bottom));
             foreach (int[] r in vr) {
-                string t = _rowHeads.captions.Count == 0 ? (r[0] + 1).ToString(CultureInfo.CurrentCulture) : _rowHeads[0, r[0]].Caption;
-                DrawHeader(g, new Rectangle(0, r[1], hw, r[2]), t, _rowHeads.Font ?? Font, Live && r[0] >= _sel.TopRow && r[0] <= _sel.BottomRow);
+                string t = _rowHeads.captions.Count > 0 ? _rowHeads[0, r[0]].Caption : (r[0] + 1).ToString(CultureInfo.CurrentCulture);
+                DrawHeader(g, new Rectangle(0, r[1], hw, r[2]), t, _rowHeads.Font, Live && r[0] >= _sel.TopRow && r[0] <= _sel.BottomRow);
             }
             g.ResetClip();
-            if (hw > 0 && hh > 0) DrawHeader(g, new Rectangle(0, 0, hw, hh), _corner[0, 0].Caption, _corner.Font ?? Font, false);
+            DrawHeader(g, new Rectangle(0, 0, hw, hh), _corner[0, 0].Caption, _corner.Font, false);
             base.OnPaint(e);
         }
 
@@ -673,7 +584,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             if (rc.Width <= 0 || rc.Height <= 0) return;
             g.FillRectangle(lit ? SystemBrushes.ControlDark : SystemBrushes.Control, rc);
             g.DrawRectangle(SystemPens.ControlDarkDark, rc.X, rc.Y, rc.Width - 1, rc.Height - 1);
-            TextRenderer.DrawText(g, text, font, rc, SystemColors.ControlText,
+            TextRenderer.DrawText(g, text, font ?? Font, rc, SystemColors.ControlText,
                 TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter | TextFormatFlags.WordBreak | TextFormatFlags.NoPrefix);
         }
 
@@ -684,37 +595,34 @@ namespace GrapeCity.Win.ElTabelleSheet {
             if (!en && !d.DisBack.IsEmpty) back = d.DisBack;
             Color fore = en ? (d.Fore.IsEmpty ? ForeColor : d.Fore) : (d.DisFore.IsEmpty ? SystemColors.GrayText : d.DisFore);
             using (var b = new SolidBrush(back)) g.FillRectangle(b, rc);
-            g.DrawLine(Pens.Silver, rc.Right - 1, rc.Top, rc.Right - 1, rc.Bottom - 1);
-            g.DrawLine(Pens.Silver, rc.Left, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1);
+            g.DrawLines(Pens.Silver, new[] { new Point(rc.Right - 1, rc.Top), new Point(rc.Right - 1, rc.Bottom - 1), new Point(rc.Left, rc.Bottom - 1) });
             Editor ed = EditorAt(c, r);
-            Image img = d.Value as Image;
-            if (img != null) {
+            if (d.Value is Image img) {
                 int w = Math.Min(img.Width, rc.Width - 2), h = Math.Min(img.Height, rc.Height - 2);
                 if (w > 0 && h > 0) g.DrawImage(img, new Rectangle(rc.X + 1, rc.Y + 1, w, h), new Rectangle(0, 0, w, h), GraphicsUnit.Pixel);
             }
-            else if (ed is CheckBoxEditor) DrawCheck(g, (CheckBoxEditor)ed, rc, IsTrue(d.Value), fore);
-            else if (ed is ButtonEditor) {
+            else if (ed is CheckBoxEditor cb) DrawCheck(g, cb, rc, IsTrue(d.Value), fore);
+            else if (ed is ButtonEditor be) {
                 ControlPaint.DrawButton(g, Rectangle.Inflate(rc, -1, -1), ButtonState.Normal);
-                DrawText(g, ((ButtonEditor)ed).Text ?? TextOf(c, r), rc, fore, TextFormatFlags.HorizontalCenter);
+                DrawText(g, be.Text ?? TextOf(c, r), rc, fore, TextFormatFlags.HorizontalCenter);
             }
             else DrawText(g, TextOf(c, r), Rectangle.Inflate(rc, -3, 0), fore, ed is NumberEditor ? TextFormatFlags.Right : TextFormatFlags.Left);
         }
 
-        private void DrawText(Graphics g, string text, Rectangle rc, Color color, TextFormatFlags align) {
+        private void DrawText(Graphics g, string text, Rectangle rc, Color color, TextFormatFlags align) =>
             TextRenderer.DrawText(g, text, Font, rc, color, align | TextFormatFlags.VerticalCenter | TextFormatFlags.NoPrefix | TextFormatFlags.EndEllipsis);
-        }
 
         private void DrawCheck(Graphics g, CheckBoxEditor ed, Rectangle rc, bool on, Color fore) {
             const int S = 13;
             string align = ed.CheckAlign.ToString();
-            bool hasText = !string.IsNullOrEmpty(ed.Text);
-            int x = align.EndsWith("Right") ? rc.Right - S - 3 : align.EndsWith("Left") || hasText ? rc.X + 3 : rc.X + (rc.Width - S) / 2;
+            bool text = !string.IsNullOrEmpty(ed.Text);
+            int x = align.EndsWith("Right") ? rc.Right - S - 3 : align.EndsWith("Left") || text ? rc.X + 3 : rc.X + (rc.Width - S) / 2;
             int y = rc.Y + (rc.Height - S) / 2;
             g.FillRectangle(Brushes.White, x, y, S, S);
             using (var p = new Pen(fore)) g.DrawRectangle(p, x, y, S - 1, S - 1);
             if (on)
                 using (var p = new Pen(fore, 2)) g.DrawLines(p, new[] { new Point(x + 3, y + 6), new Point(x + 5, y + 9), new Point(x + 10, y + 3) });
-            if (hasText) DrawText(g, ed.Text, Rectangle.FromLTRB(x + S + 2, rc.Y, rc.Right, rc.Bottom), fore, TextFormatFlags.Left);
+            if (text) DrawText(g, ed.Text, Rectangle.FromLTRB(x + S + 2, rc.Y, rc.Right, rc.Bottom), fore, TextFormatFlags.Left);
         }
 
         #endregion
@@ -726,42 +634,41 @@ namespace GrapeCity.Win.ElTabelleSheet {
             EndEdit(true);
             if (!Focused) Focus();
             if (e.Button != MouseButtons.Left) return;
-            if (e.Y < HeadH && e.X >= HeadW && _colHeads.AllowResize && (_resizeCol = ColEdge(e.X)) >= 0) {
+            Rectangle view = View;
+            if (e.Y < view.Top && e.X >= view.Left && _colHeads.AllowResize && (_resizeCol = ColEdge(e.X)) >= 0) {
                 _resizeFrom = e.X;
                 _resizeSize = cols[_resizeCol].Width;
                 return;
             }
-            if (e.X < HeadW && e.Y >= HeadH && _rowHeads.AllowResize && (_resizeRow = RowEdge(e.Y)) >= 0) {
+            if (e.X < view.Left && e.Y >= view.Top && _rowHeads.AllowResize && (_resizeRow = RowEdge(e.Y)) >= 0) {
                 _resizeFrom = e.Y;
                 _resizeSize = rows[_resizeRow].Height;
                 return;
             }
             Range hit = new Range();
             SheetArea area = HitTest(e.Location, ref hit);
-            if (rows.Count == 0 || cols.Count == 0) {
-                if (area == SheetArea.ColumnHeader) _colHeads.OnHeaderClick(new ClickEventArgs(hit.LeftColumn, hit.TopRow));
-                return;
-            }
+            int c = hit.LeftColumn, r = hit.TopRow;
+            if (area == SheetArea.ColumnHeader) _colHeads.OnHeaderClick(new ClickEventArgs(c, r));
+            else if (area == SheetArea.RowHeader) _rowHeads.OnHeaderClick(new ClickEventArgs(0, r));
+            else if (area == SheetArea.CornerHeader) _corner.OnHeaderClick(new ClickEventArgs(0, 0));
+            if (rows.Count == 0 || cols.Count == 0) return;
             switch (area) {
                 case SheetArea.Cell:
                     _down = hit.Position;
                     _selAtDown = _sel;
-                    if (IsEnabled(hit.LeftColumn, hit.TopRow)) MoveTo(hit.LeftColumn, hit.TopRow);
-                    _sel = _rowSelect ? RowRange(hit.TopRow) : hit;
+                    if (IsEnabled(c, r)) MoveTo(c, r);
+                    _sel = _rowSelect ? RowRange(r) : hit;
                     Invalidate();
                     break;
                 case SheetArea.ColumnHeader:
-                    _colHeads.OnHeaderClick(new ClickEventArgs(hit.LeftColumn, hit.TopRow));
-                    MoveTo(hit.LeftColumn, 0);
-                    Select(new Range(hit.LeftColumn, 0, hit.LeftColumn, rows.Count - 1), true);
+                    MoveTo(c, 0);
+                    Select(new Range(c, 0, c, rows.Count - 1), true);
                     break;
                 case SheetArea.RowHeader:
-                    _rowHeads.OnHeaderClick(new ClickEventArgs(0, hit.TopRow));
-                    MoveTo(0, hit.TopRow);
-                    Select(RowRange(hit.TopRow), true);
+                    MoveTo(0, r);
+                    Select(RowRange(r), true);
                     break;
                 case SheetArea.CornerHeader:
-                    _corner.OnHeaderClick(new ClickEventArgs(0, 0));
                     MoveTo(0, 0);
                     Select(new Range(0, 0, cols.Count - 1, rows.Count - 1), true);
                     break;
@@ -774,13 +681,12 @@ namespace GrapeCity.Win.ElTabelleSheet {
             if (_resizeRow >= 0) { rows[_resizeRow].Height = Math.Max(4, _resizeSize + e.Y - _resizeFrom); return; }
             if (_down != null) {
                 int c = ColAt(e.X), r = RowAt(e.Y);
-                if (!_rowSelect && c >= 0 && r >= 0) {
-                    var range = new Range(_down.Value.Column, _down.Value.Row, c, r);
-                    if (!range.Equals(_sel)) { _sel = range; Invalidate(); }
-                }
+                var range = new Range(_down.Value.Column, _down.Value.Row, c, r);
+                if (!_rowSelect && c >= 0 && r >= 0 && !range.Equals(_sel)) { _sel = range; Invalidate(); }
                 return;
             }
-            bool head = e.Y < HeadH, side = e.X < HeadW;
+            Rectangle view = View;
+            bool head = e.Y < view.Top, side = e.X < view.Left;
             Cursor = head && !side && _colHeads.AllowResize && ColEdge(e.X) >= 0 ? Cursors.VSplit
                    : side && !head && _rowHeads.AllowResize && RowEdge(e.Y) >= 0 ? Cursors.HSplit
                    : !head && !side ? CrossCursor ?? Cursors.Default : Cursors.Default;
@@ -792,20 +698,17 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 bool col = _resizeCol >= 0;
                 int i = col ? _resizeCol : _resizeRow;
                 _resizeCol = _resizeRow = -1;
-                var args = new ResizedEventArgs(new SpanSize(i, 1, col ? cols[i].Width : rows[i].Height));
-                ResizedEventHandler h = col ? ColumnWidthChanged : RowHeightChanged;
-                if (h != null) h(this, args);
+                (col ? ColumnWidthChanged : RowHeightChanged)?.Invoke(this, new ResizedEventArgs(new SpanSize(i, 1, col ? cols[i].Width : rows[i].Height)));
                 return;
             }
             if (_down == null) return;
             Position p = _down.Value;
             _down = null;
-            Range now = _sel;
+            Range now = _sel, hit = new Range();
             _sel = _selAtDown;
             Select(now, false);
-            Range hit = new Range();
             if (HitTest(e.Location, ref hit) == SheetArea.Cell && hit.LeftColumn == p.Column && hit.TopRow == p.Row) {
-                if (CellClick != null) CellClick(this, new ClickEventArgs(p.Column, p.Row));
+                CellClick?.Invoke(this, new ClickEventArgs(p.Column, p.Row));
                 Press(p.Column, p.Row);
             }
         }
@@ -814,7 +717,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             base.OnMouseDoubleClick(e);
             Range hit = new Range();
             if (HitTest(e.Location, ref hit) != SheetArea.Cell) return;
-            if (CellDoubleClick != null) CellDoubleClick(this, new ClickEventArgs(hit.LeftColumn, hit.TopRow));
+            CellDoubleClick?.Invoke(this, new ClickEventArgs(hit.LeftColumn, hit.TopRow));
             if (_active.Column == hit.LeftColumn && _active.Row == hit.TopRow) BeginEdit(null);
         }
 
@@ -823,35 +726,27 @@ namespace GrapeCity.Win.ElTabelleSheet {
             if (_vbar.Visible) _vbar.Value = Math.Max(0, Math.Min(_vbar.Maximum - _vbar.LargeChange + 1, _top - e.Delta / 40));
         }
 
-        /// <summary>A user click on a check box, button or choice cell.</summary>
+        /// <summary>A user click (or Space) on a check box or button cell.</summary>
         private void Press(int c, int r) {
             if (!CanChange(c, r)) return;
             Editor ed = EditorAt(c, r);
+            if (ed is ButtonEditor) Notify(CellNotifyEvents.OnUserButtonClicked, c, r);
+            if (!(ed is CheckBoxEditor)) return;
             CellData d = CellAt(c, r, true);
-            if (ed is CheckBoxEditor) {
-                d.Value = !IsTrue(d.Value);
-                Invalidate();
-                Notify(CellNotifyEvents.OnUserButtonClicked, c, r);
-                Notify(CellNotifyEvents.CheckBoxChanged, c, r);
-                UserChanged(c, r);
-            }
-            else if (ed is ButtonEditor) Notify(CellNotifyEvents.OnUserButtonClicked, c, r);
-            else if (ed is RadioGroupEditor && ((RadioGroupEditor)ed).Items.Count > 0) {
-                d.Value = d.Value is int ? ((int)d.Value + 1) % ((RadioGroupEditor)ed).Items.Count : 0;
-                UserChanged(c, r);
-            }
+            d.Value = !IsTrue(d.Value);
+            Invalidate();
+            Notify(CellNotifyEvents.OnUserButtonClicked, c, r);
+            Notify(CellNotifyEvents.CheckBoxChanged, c, r);
+            UserChanged(c, r);
         }
 
         protected override bool IsInputKey(Keys keyData) {
-            switch (keyData & Keys.KeyCode) {
-                case Keys.Up: case Keys.Down: case Keys.Left: case Keys.Right: case Keys.Enter:
-                    return true;
-            }
-            return base.IsInputKey(keyData);
+            Keys k = keyData & Keys.KeyCode;
+            return k == Keys.Up || k == Keys.Down || k == Keys.Left || k == Keys.Right || k == Keys.Enter || base.IsInputKey(keyData);
         }
 
         protected override void OnKeyDown(KeyEventArgs e) {
-            bool editing = _edit != null;
+            bool editing = _editing;
             base.OnKeyDown(e);
             if (e.Handled || editing || rows.Count == 0 || cols.Count == 0) return;
             switch (e.KeyCode) {
@@ -867,15 +762,15 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         protected override void OnKeyPress(KeyPressEventArgs e) {
             base.OnKeyPress(e);
-            if (!e.Handled && _edit == null && !char.IsControl(e.KeyChar) && e.KeyChar != ' ') BeginEdit(e.KeyChar.ToString());
+            if (!e.Handled && !_editing && !char.IsControl(e.KeyChar) && e.KeyChar != ' ') BeginEdit(e.KeyChar.ToString());
         }
 
         /// <summary>Moves the active cell, passing hidden and disabled cells.</summary>
         private void Step(int dc, int dr) {
             int c = _active.Column, r = _active.Row;
             do { c += dc; r += dr; }
-            while (c >= 0 && r >= 0 && c < cols.Count && r < rows.Count && (ColWidth(c) == 0 || RowHeight(r) == 0 || !IsEnabled(c, r)));
-            if (c < 0 || r < 0 || c >= cols.Count || r >= rows.Count) return;
+            while (Valid(c, r) && (ColWidth(c) == 0 || RowHeight(r) == 0 || !IsEnabled(c, r)));
+            if (!Valid(c, r)) return;
             MoveTo(c, r);
             EnsureVisible(c, r);
             Select(_rowSelect ? RowRange(r) : new Range(c, r, c, r), false);
@@ -885,47 +780,33 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
         #region Editing
 
+        /// <summary>Text, number, date, mask and list cells are typed into a text box over the cell.</summary>
         private void BeginEdit(string typed) {
             int c = _active.Column, r = _active.Row;
             Editor ed = EditorAt(c, r);
             if (!CanChange(c, r) || ed is CheckBoxEditor || ed is LabelEditor || ed is ButtonEditor || ed is RadioGroupEditor) return;
-            if (EnterEdit != null) EnterEdit(this, new EnterEditEventArgs());
+            EnterEdit?.Invoke(this, new EnterEditEventArgs());
             EnsureVisible(c, r);
+            if (_box == null) {
+                _box = new TextBox { BorderStyle = BorderStyle.None, Visible = false };
+                _box.KeyDown += EditKeyDown;
+                _box.Leave += (s, e) => EndEdit(true, false);
+                Controls.Add(_box);
+            }
+            var ne = ed as NumberEditor;
+            _box.Font = Font;
+            _box.TextAlign = ne != null ? HorizontalAlignment.Right : HorizontalAlignment.Left;
+            _box.MaxLength = (ed as TextEditor)?.MaxLength > 0 ? ((TextEditor)ed).MaxLength : 32767;
+            _box.Text = typed ?? ne?.EditText(Value(c, r)) ?? TextOf(c, r);
+            _box.SelectionStart = _box.Text.Length;
             Rectangle rc = CellRect(c, r);
-            if (ed is ComboBoxEditor || ed is SuperiorComboEditor) {
-                if (_combo == null) _combo = (ComboBox)EditControl(new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList });
-                _combo.Items.Clear();
-                if (ed is ComboBoxEditor) foreach (string s in ((ComboBoxEditor)ed).Items) _combo.Items.Add(s);
-                else foreach (ComboItem i in ((SuperiorComboEditor)ed).Items) _combo.Items.Add(i.Content ?? "");
-                _combo.SelectedIndex = _combo.Items.IndexOf(TextOf(c, r));
-                _edit = _combo;
-                rc.Height = _combo.Height;
-            }
-            else {
-                if (_box == null) _box = (TextBox)EditControl(new TextBox { BorderStyle = BorderStyle.None });
-                _box.TextAlign = ed is NumberEditor ? HorizontalAlignment.Right : HorizontalAlignment.Left;
-                _box.MaxLength = ed is TextEditor && ((TextEditor)ed).MaxLength > 0 ? ((TextEditor)ed).MaxLength : 32767;
-                _box.Text = typed ?? (ed is NumberEditor ? ((NumberEditor)ed).EditText(Value(c, r)) : TextOf(c, r));
-                _box.SelectionStart = _box.Text.Length;
-                _edit = _box;
-                rc = new Rectangle(rc.X + 3, rc.Y + (rc.Height - _box.Height) / 2, rc.Width - 6, _box.Height);
-            }
+            _box.Bounds = new Rectangle(rc.X + 3, rc.Y + (rc.Height - _box.Height) / 2, rc.Width - 6, _box.Height);
             _editPos = new Position(c, r);
-            _edit.Font = Font;
-            _edit.Bounds = rc;
-            _edit.Visible = true;
-            _edit.Focus();
+            _editing = _box.Visible = true;
+            _box.Focus();
         }
 
-        private Control EditControl(Control ctl) {
-            ctl.Visible = false;
-            ctl.KeyDown += EditKeyDown;
-            ctl.Leave += (s, e) => EndEdit(true, false);
-            Controls.Add(ctl);
-            return ctl;
-        }
-
-        /// <summary>Enter keeps, Esc drops the typing; other keys also reach the sheet's KeyDown handlers.</summary>
+        /// <summary>Enter keeps, Esc drops the typing; Up and Down also reach the sheet's KeyDown handlers.</summary>
         private void EditKeyDown(object sender, KeyEventArgs e) {
             if (e.KeyCode == Keys.Enter || e.KeyCode == Keys.Escape) {
                 EndEdit(e.KeyCode == Keys.Enter);
@@ -935,22 +816,15 @@ namespace GrapeCity.Win.ElTabelleSheet {
         }
 
         private void EndEdit(bool keep, bool refocus = true) {
-            Control ctl = _edit;
-            if (ctl == null) return;
-            _edit = null;
-            bool focused = ctl.Focused;
-            ctl.Visible = false;
+            if (!_editing) return;
+            _editing = false;
+            bool focused = _box.Focused;
+            _box.Visible = false;
             if (refocus && focused) Focus();
             int c = _editPos.Column, r = _editPos.Row;
             CellData d = CellAt(c, r, true);
             if (!keep || d == null) return;
-            Editor ed = EditorAt(c, r);
-            object value;
-            if (ctl == _combo) {
-                int i = _combo.SelectedIndex;
-                value = i < 0 ? d.Value : ed is SuperiorComboEditor ? ((SuperiorComboEditor)ed).Items[i].Value : _combo.Items[i];
-            }
-            else value = Parse(ed, _box.Text, d.Value);
+            object value = Parse(EditorAt(c, r), _box.Text, d.Value);
             if (Equals(value, d.Value)) return;
             d.Value = value;
             UserChanged(c, r);

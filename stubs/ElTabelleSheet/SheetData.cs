@@ -55,10 +55,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             }
         }
 
-        internal int Int(string key, int deflt) {
-            int v;
-            return int.TryParse(this[key], NumberStyles.Integer, CultureInfo.InvariantCulture, out v) ? v : deflt;
-        }
+        internal int Int(string key, int deflt) => ToInt(new[] { this[key] }, 0, deflt);
 
         /// <summary>The key's list, or null; a single item is repeated to <paramref name="count"/> items.</summary>
         internal string[] List(string key, int count) {
@@ -72,10 +69,9 @@ namespace GrapeCity.Win.ElTabelleSheet {
             return items;
         }
 
-        internal static int ToInt(string s, int deflt) {
-            int v;
-            return int.TryParse(s, NumberStyles.Integer, CultureInfo.InvariantCulture, out v) ? v : deflt;
-        }
+        /// <summary>Item i of a list as a number, or deflt.</summary>
+        internal static int ToInt(string[] list, int i, int deflt) =>
+            list != null && i < list.Length && int.TryParse(list[i], NumberStyles.Integer, CultureInfo.InvariantCulture, out int v) ? v : deflt;
 
         internal static Editor ToEditor(string spec) {
             spec = (spec ?? "").Trim();
@@ -88,7 +84,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             string[] a = arg == null ? new string[0] : arg.Split(',');
             switch (name.ToLowerInvariant()) {
                 case "text":
-                    return new TextEditor { MaxLength = a.Length > 0 ? ToInt(a[0], 0) : 0 };
+                    return new TextEditor { MaxLength = ToInt(a, 0, 0) };
                 case "number":
                     var n = new NumberEditor();
                     if (a.Length > 1) {
@@ -96,7 +92,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
                         n.MaxValue = decimal.Parse(a[1], CultureInfo.InvariantCulture);
                     }
                     if (a.Length > 2) {
-                        int dec = ToInt(a[2], 0);
+                        int dec = ToInt(a, 2, 0);
                         n.DisplayFormat = new NumberFormat(dec > 0 ? "#,##0." + new string('0', dec) : "#,##0", "", "", "-");
                     }
                     return n;

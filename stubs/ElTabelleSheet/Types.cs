@@ -9,7 +9,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
         public Position(int column, int row) { Column = column; Row = row; }
         public int Column { get; set; }
         public int Row { get; set; }
-        public Range ToRange() { return new Range(Column, Row, Column, Row); }
+        public Range ToRange() => new Range(Column, Row, Column, Row);
     }
 
     /// <summary>A block of cells, corners inclusive. RangeStyle.All stands for the whole sheet.</summary>
@@ -25,9 +25,9 @@ namespace GrapeCity.Win.ElTabelleSheet {
         public int RightColumn { get; set; }
         public int BottomRow { get; set; }
         public RangeStyle Style { get; set; }
-        public Position Position { get { return new Position(LeftColumn, TopRow); } }
-        internal bool Contains(int c, int r) { return c >= LeftColumn && c <= RightColumn && r >= TopRow && r <= BottomRow; }
-        internal bool IsSingle { get { return LeftColumn == RightColumn && TopRow == BottomRow; } }
+        public Position Position => new Position(LeftColumn, TopRow);
+        internal bool Contains(int c, int r) => c >= LeftColumn && c <= RightColumn && r >= TopRow && r <= BottomRow;
+        internal bool IsSingle => LeftColumn == RightColumn && TopRow == BottomRow;
     }
 
     public class SortItem {
@@ -53,27 +53,27 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
     public class ClickEventArgs : EventArgs {
         public ClickEventArgs(int column, int row) { Column = column; Row = row; }
-        public int Column { get; private set; }
-        public int Row { get; private set; }
+        public int Column { get; }
+        public int Row { get; }
     }
 
     public class BlockSelectedEventArgs : EventArgs {
         public BlockSelectedEventArgs(Range range) { Range = range; }
-        public Range Range { get; private set; }
+        public Range Range { get; }
     }
 
     public class CellNotifyEventArgs : EventArgs {
         public CellNotifyEventArgs(CellNotifyEvents name, Position position, object cellEvent) {
             Name = name; Position = position; CellEvent = cellEvent;
         }
-        public CellNotifyEvents Name { get; private set; }
-        public Position Position { get; private set; }
-        public object CellEvent { get; private set; }
+        public CellNotifyEvents Name { get; }
+        public Position Position { get; }
+        public object CellEvent { get; }
     }
 
     public class ValueChangedEventArgs : EventArgs {
         public ValueChangedEventArgs(Position position) { Position = position; }
-        public Position Position { get; private set; }
+        public Position Position { get; }
     }
 
     public class EnterEditEventArgs : EventArgs { }
@@ -81,14 +81,14 @@ namespace GrapeCity.Win.ElTabelleSheet {
 
     public class SpanSize {
         public SpanSize(int start, int count, int size) { Start = start; Count = count; Size = size; }
-        public int Start { get; private set; }
-        public int Count { get; private set; }
-        public int Size { get; private set; }
+        public int Start { get; }
+        public int Count { get; }
+        public int Size { get; }
     }
 
     public class ResizedEventArgs : EventArgs {
         public ResizedEventArgs(SpanSize spanSize) { SpanSize = spanSize; }
-        public SpanSize SpanSize { get; private set; }
+        public SpanSize SpanSize { get; }
     }
 
     public delegate void ClickEventHandler(object sender, ClickEventArgs e);
