@@ -308,8 +308,8 @@ Namespace UI.Forms.Control.MetaDraw
         ''' <remarks></remarks>
         Private Sub DrawImage(ByVal drawUnit As DrawUnitEntity)
             If Not Me._objectList.ContainsKey(drawUnit.Name) Then
-                Dim img As Image = Image.FromFile(String.Format("{0}\{1}\{2}", AppUtils.GetAppPath(),
-                                                                Me._metaDirectory, drawUnit.ImageFile))
+                Dim img As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(String.Format("{0}\{1}\{2}", AppUtils.GetAppPath(),
+                                                                Me._metaDirectory, drawUnit.ImageFile))))
                 Me._drawArea.LoadPicture(img, BTIS.MetaDraw.PictureSource.FromFile)
 
                 Me._drawArea.AddObject(ObjectTypes.PicObject, New Rectangle(New Point(drawUnit.PositionX, drawUnit.PositionY), img.Size))
