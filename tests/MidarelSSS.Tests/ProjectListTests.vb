@@ -1,0 +1,64 @@
+Imports System.IO
+Imports GrapeCity.Win.ElTabelleSheet
+Imports Midarel.SSS.Entity.ProjectGroup
+Imports Midarel.SSS.Manager
+
+<Collection("forms")>
+Public Class ProjectListTests
+
+    <Fact>
+    Public Sub StartupDataLoadsFromTheShippedFiles()
+        Using main As MainWindow = TestForms.Prepare(Of MainWindow)()
+            Assert.Equal(0, main.Settings.SettingNo)
+            Assert.NotEmpty(main.Constants.Constants)
+            Assert.True(main.CountryInformationCollection.Country.Count >= 2)
+            For Each country In main.CountryInformationCollection.Country
+                Assert.All(country.City, Sub(city) Assert.Equal(8760, city.Temperature.Count))
+            Next
+            Assert.False(String.IsNullOrEmpty(main.MessageManager.GetMessage(11)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HistoryProjectsAreListedAndTheHistoryIsTrimmedOnSave()
+        Dim paths As New List(Of String)
+        Dim history As New ProjectListEntity()
+        For i As Integer = 1 To 3
+            Dim project As New ProjectEntity(Path.Combine(Path.GetTempPath(), String.Format("list{0}.xml", i)))
+            project.ProjectData.ProjectName = "Project " & i
+            Call New ProjectFileManager().Write(project)
+            history.ProjectHistory.Add(project.GetHistory())
+            paths.Add(project.FilePath)
+        Next
+        history.ProjectHistory.Add(New ProjectHistoryEntity() With {.FilePath = Path.Combine(Path.GetTempPath(), "missing.xml")})
+
+        Using main As MainWindow = TestForms.Prepare(Of MainWindow)()
+            main.HistoryList = history
+            main.Show()
+            Dim sheet As Sheet = TestForms.Member(Of Sheet)(main, "shtProject")
+            ' the unreadable entry is dropped
+            Assert.Equal(3, sheet.MaxRows)
+            Assert.Equal("Project 2", sheet(0, 1).Value)
+        End Using
+
+        history.ProjectHistory.MaxLengthProject(2)
+        Call New ProjectHistoryManager(history).Write()
+        Dim reread As New ProjectHistoryManager()
+        reread.Read()
+        Assert.Equal(paths.Take(2), reread.HistoryList.ProjectHistory.ProjectItem.Select(Function(p) p.FilePath))
+    End Sub
+
+    <Fact>
+    Public Sub AgreeingKeepsTheAgreementInTheHistory()
+        Dim manager As New ProjectHistoryManager()
+        Using dlg As New AgreementWindow() With {.ProjectHistory = manager}
+            dlg.Show()
+            TestForms.Member(Of System.Windows.Forms.Button)(dlg, "btnAgree").PerformClick()
+            Assert.Equal(System.Windows.Forms.DialogResult.OK, dlg.DialogResult)
+        End Using
+        Dim reread As New ProjectHistoryManager()
+        reread.Read()
+        Assert.True(reread.HistoryList.AgreeNoDisp)
+    End Sub
+
+End Class
