@@ -61,4 +61,44 @@ Public Class ProjectListTests
         Assert.True(reread.HistoryList.AgreeNoDisp)
     End Sub
 
+    <Fact>
+    Public Sub NewProjectNeedsANameIsSavedAndListed()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "newproject.xml")
+        Using main As MainWindow = TestForms.Prepare(Of MainWindow)()
+            main.HistoryList = New ProjectListEntity()
+            main.Show()
+            Dim info As ProjectInformation = TestForms.Prepare(Of ProjectInformation)()
+            info.ShowProject = New ProjectEntity(file)
+            info.IsNewProject = True
+            info.MainForm = main
+            info.Show()
+            Dim failure = Assert.Throws(Of Reflection.TargetInvocationException)(Sub() TestForms.Invoke(info, "InputCheck"))
+            Assert.Equal(main.MessageManager.GetMessage(142), failure.InnerException.Message)
+
+            TestForms.Member(Of System.Windows.Forms.TextBox)(info, "txtProjectName").Text = "New house"
+            TestForms.Invoke(info, "InputCheck")
+            Assert.True(CBool(TestForms.Invoke(info, "UpdateProject")))
+            info.Close()
+
+            Assert.Equal("New house", TestForms.Member(Of Sheet)(main, "shtProject")(0, 0).Value)
+            Assert.Equal("New house", New ProjectFileManager().Read(file).ProjectName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopiedProjectIsIndependentAndADuplicatePathIsFound()
+        Dim original As New ProjectEntity(Path.Combine(Path.GetTempPath(), "original.xml"))
+        original.ProjectData.ProjectName = "Original"
+        Dim copy As New ProjectEntity(original.ProjectData) With {.FilePath = Path.Combine(Path.GetTempPath(), "copy.xml")}
+        copy.ProjectData.ProjectName = "Copy"
+        Call New ProjectFileManager().Write(copy)
+
+        Assert.Equal("Original", original.ProjectData.ProjectName)
+        Assert.Equal("Copy", New ProjectFileManager().Read(copy.FilePath).ProjectName)
+        Dim history As New ProjectCollection()
+        history.Add(copy.GetHistory())
+        Assert.True(history.SameProjectCheck(copy.FilePath))
+        Assert.False(history.SameProjectCheck(original.FilePath))
+    End Sub
+
 End Class
