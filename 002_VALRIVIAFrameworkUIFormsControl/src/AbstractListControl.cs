@@ -44,7 +44,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		/// <summary>
 		/// コントロールを配置しなおします。
 		/// </summary>
-		protected void RelocateControls()
+		protected internal void RelocateControls()
 		{
 			for (int i = 0; i < Controls.Count; i++)
 			{
@@ -159,6 +159,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		{
 			// Every addition or removal restacks all children so no gaps or overlaps remain.
 			RelocateControls();
+			// A click lands on the child, not here, so it is handed to the click handler at the child's place.
+			e.Control.Click += delegate { OnMouseClick(new MouseEventArgs(MouseButtons.Left, 1, e.Control.Left, e.Control.Top, 0)); };
 		}
 
 		/// <summary>

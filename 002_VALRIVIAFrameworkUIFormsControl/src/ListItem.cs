@@ -356,8 +356,10 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		/// <param name="value">値</param>
 		private void _Insert(int index, object value)
 		{
-			// Inserting adds no child control, so the list and the owner's controls drift out of
-			// step from this index onward.
+			// The child control is added last, then moved to the item's index, so both stay in step.
+			_owner.AddControl((ListItem)value);
+			_owner.Controls.SetChildIndex(_owner.Controls[_owner.Controls.Count - 1], index);
+			_owner.RelocateControls();
 			_list.Insert(index, value);
 		}
 
@@ -431,9 +433,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		/// <param name="item">値</param>
 		public void Remove(string item)
 		{
-			// Builds a new ListItem, which no stored item equals by reference, so this removes
-			// nothing.
-			Remove(new ListItem(item));
+			// Removes the first item with this text.
+			Remove(FindByText(item));
 		}
 
 		/// <summary>

@@ -106,7 +106,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 
 			// 種別ごとに比較する
 			int ret = 0;
-			switch (_type)
+			switch (_items[_columnIndex])
 			{
 			case CompareTypes.DateTime:
 				ret = DateTime.Compare(DateTime.Parse(x.SubItems[_columnIndex].Text), DateTime.Parse(y.SubItems[_columnIndex].Text));
