@@ -210,6 +210,8 @@ Namespace Controller
 
         Public Sub SetImage(ByVal col As Integer, ByVal row As Integer, ByVal width As Single, ByVal height As Single, ByVal aspect As Boolean, ByVal image As System.Drawing.Image)
 
+            ' A new Bitmap has the screen's resolution, but 0 under mono's libgdiplus.
+            If image.HorizontalResolution = 0 Then DirectCast(image, System.Drawing.Bitmap).SetResolution(96, 96)
             '画像を取得
             Dim imageConverter As System.Drawing.ImageConverter = New System.Drawing.ImageConverter()
             Dim imageByte As Byte() = CType(imageConverter.ConvertTo(image, GetType(Byte())), Byte())
@@ -387,12 +389,11 @@ Namespace Controller
                 ' releases it.
                 _viewer.GetLock()
                 If preview = True Then
-                    ' This prints the workbook's active sheet, which is not set from _worksheet
-                    ' here.
-                    _viewer.PrintPreview(SpreadsheetGear.Printing.PrintWhat.ActiveSheet)
+                    ' Every sheet of the report, not only the template's active one.
+                    _viewer.PrintPreview(SpreadsheetGear.Printing.PrintWhat.Workbook)
                 Else
                     '警告を出さずそのままプリント
-                    _viewer.Print(SpreadsheetGear.Printing.PrintWhat.ActiveSheet, False)
+                    _viewer.Print(SpreadsheetGear.Printing.PrintWhat.Workbook, False)
                 End If
             Finally
                 _viewer.ReleaseLock()
