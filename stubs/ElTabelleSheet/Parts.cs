@@ -153,7 +153,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
         public HeaderCell this[int column, int row] => new HeaderCell(this, column, row);
         /// <summary>Column i of the column headers (row i of the row headers), first header line.</summary>
         public HeaderCell this[int index] => kind == HeaderKind.Rows ? this[0, index] : this[index, 0];
-        public Font Font { get => _font; set { _font = value; _s.Changed(false); } }
+        public Font Font { get => _font ?? _s.Font; set { _font = value; _s.Changed(false); } }
         /// <summary>Whether the user may drag the borders (column headers: widths; row headers: heights).</summary>
         public bool AllowResize { get; set; } = true;
         public event ClickEventHandler HeaderClick;

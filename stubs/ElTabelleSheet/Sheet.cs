@@ -164,7 +164,8 @@ namespace GrapeCity.Win.ElTabelleSheet {
         public void BeginInit() => BeginUpdate();
         public void EndInit() => EndUpdate();
         public void BeginUpdate() => _updating++;
-        public void EndUpdate() { if (_updating > 0) _updating--; Changed(false); }
+        /// <summary>Ends the update however many BeginUpdate calls came before (the forms do not pair them).</summary>
+        public void EndUpdate() { _updating = 0; Changed(false); }
 
         public void AutofitColumnWidth(int column) {
             int w = 0;
@@ -363,7 +364,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             EndEdit(false);
             _data = d;
             int n = Math.Max(0, d.Int("cols", 4)), lines = Math.Max(1, d.Int("hrows", 1));
-            string[] widths = d.List("widths", n), edits = d.List("edit", n), tags = d.List("tags", n), heights = d.List("hheight", lines);
+            string[] widths = d.List("widths", n), edits = d.List("edit", n), tags = d.List("tags", n), locks = d.List("lock", n), heights = d.List("hheight", lines);
             cols.Clear();
             rows.Clear();
             for (int c = 0; c < n; c++) {
@@ -371,6 +372,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
                 cols.Add(col);
                 if (edits != null && c < edits.Length) col.Editor = SheetData.ToEditor(edits[c]);
                 if (tags != null && c < tags.Length) col.Tag = tags[c];
+                if (locks != null && c < locks.Length) col.Lock = locks[c] == "1";
             }
             defaultHeight = d.Int("height", 20);
             for (int r = d.Int("rows", 0); r > 0; r--) rows.Add(new Row(this, defaultHeight));

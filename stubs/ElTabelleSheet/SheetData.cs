@@ -19,6 +19,7 @@
 //   edit=e|…          column editors: text, text(maxLength), number(min,max), number(min,max,decimals),
 //                     check, check(text), label, label(text), button(text), combo(a,b,…), date
 //   tags=t|…          column tags (text)
+//   lock=N|…          columns locked against editing (1) or not (0)
 //   select=row        a click selects the whole row (default: cells)
 //   cells=c,r,text|…  cell values, typed as text into the cell's editor
 // Values cannot hold ';', '|' or line breaks. Sheet.Save writes this form too.
