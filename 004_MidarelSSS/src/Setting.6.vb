@@ -239,7 +239,7 @@ Partial Public Class Setting
                 ' Electric valve entries are added after the local supply units. Each one grows
                 ' the sheet by one row and takes its name from _localUnitNameList. Its column 0 is
                 ' unlocked, and i and row advance together.
-                If costType = UnitCostTypes.LocalSupplyUnit Then
+                If costType = UnitCostTypes.LocalSupplyUnitType Then
                     Dim i As Integer = row
                     For Each cost As UnitCostEntity In .CostSettingList
                         If cost.EquipmentType = UnitCostTypes.ElectricValve Then

@@ -470,9 +470,8 @@ Partial Public Class Setting
         GetShowSettings(_showSetting)
         _newApplicationSetting.UseSettingNo = _showSetting.SettingNo
 
-        ' From here ApplicationSetting and _newApplicationSetting name the same object, so a later
-        ' ChangeCheck compares each item with itself.
-        Me.ApplicationSetting = _newApplicationSetting
+        ' ApplicationSetting keeps a copy of what is written, so a later ChangeCheck sees new edits.
+        Me.ApplicationSetting = _newApplicationSetting.Clone
 
         ' The file location is read from the "Settings" application setting.
         Dim obj As SettingManager = New SettingManager(VALRIVIA.Framework.Util.AppUtils.GetAppSetting("Settings"))

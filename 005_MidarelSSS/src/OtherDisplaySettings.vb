@@ -22,7 +22,7 @@ Public Enum OtherDisplaySettings
     ' 別名(呼び出し側の名前).
     <ValueAttribute("C")> 温度単位 = Temperature
     <ValueAttribute("kW")> 能力単位 = Ability
-    <ValueAttribute("kW")> KW = Ability
+    <ValueAttribute("kg")> KW = Weight
     <ValueAttribute("kWh")> 能力計算単位 = Calorie
     <ValueAttribute("kWh")> H = Calorie
     <ValueAttribute("From Monday")> StartWeekDay = WeekDisplay
