@@ -136,7 +136,7 @@ Public Class BaseWindow
         MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
-    Public Sub ShowApplicationException(ex As ApplicationException)
+    Public Sub ShowApplicationException(ex As Exception)
         MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 

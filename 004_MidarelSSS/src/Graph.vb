@@ -238,6 +238,9 @@ Public Class Graph
                 _graphLegend.Hide()
             End If
 
+            ' Binding the combo raised no change with a graph value, so the selected graph is drawn now.
+            tlscboGraphSelect_SelectedIndexChanged(Me, EventArgs.Empty)
+
         Catch ex As Exception
             ShowException(ex)
         Finally

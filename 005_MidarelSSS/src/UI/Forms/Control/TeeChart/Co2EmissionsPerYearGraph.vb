@@ -181,7 +181,7 @@ Namespace UI.Forms.Control.TeeChart
                 roundValue = NumberUtils.RoundHarf(Settings.OtherFuelSetting.Gas.Co2EmissionCalculate(dbHeatingAbility), round)
                 _dummyLine.Add(0, _namePart3)
                 _bar.Add(roundValue)
-                _bar(1).Label = roundValue.ToString
+                _bar(_bar.Count - 1).Label = roundValue.ToString
 
             End If
             '暖房燃料使用の場合
@@ -189,7 +189,7 @@ Namespace UI.Forms.Control.TeeChart
                 roundValue = NumberUtils.RoundHarf(Settings.OtherFuelSetting.Oil.Co2EmissionCalculate(dbHeatingAbility), round)
                 _dummyLine.Add(0, _namePart4)
                 _bar.Add(roundValue)
-                _bar(2).Label = roundValue.ToString
+                _bar(_bar.Count - 1).Label = roundValue.ToString
 
             End If
             '暖房燃料使用の場合
@@ -197,7 +197,7 @@ Namespace UI.Forms.Control.TeeChart
                 roundValue = NumberUtils.RoundHarf(Settings.OtherFuelSetting.Wood.Co2EmissionCalculate(dbHeatingAbility), round)
                 _dummyLine.Add(0, _namePart5)
                 _bar.Add(roundValue)
-                _bar(3).Label = roundValue.ToString
+                _bar(_bar.Count - 1).Label = roundValue.ToString
 
             End If
 
@@ -206,7 +206,7 @@ Namespace UI.Forms.Control.TeeChart
                 roundValue = NumberUtils.RoundHarf(Settings.OtherFuelSetting.Coal.Co2EmissionCalculate(dbHeatingAbility), round)
                 _dummyLine.Add(0, _namePart6)
                 _bar.Add(roundValue)
-                _bar(4).Label = roundValue.ToString
+                _bar(_bar.Count - 1).Label = roundValue.ToString
 
             End If
 
@@ -214,7 +214,7 @@ Namespace UI.Forms.Control.TeeChart
                 roundValue = NumberUtils.RoundHarf(Settings.OtherFuelSetting.WoodPellets.Co2EmissionCalculate(dbHeatingAbility), round)
                 _dummyLine.Add(0, _namePart7)
                 _bar.Add(roundValue)
-                _bar(5).Label = roundValue.ToString
+                _bar(_bar.Count - 1).Label = roundValue.ToString
 
             End If
 
