@@ -49,7 +49,7 @@ Public Class GraphTests
         ' a message box (a graph that failed) is closed after a while, so the test fails instead of waiting
         Dim watch As New Timer() With {.Interval = 1000, .Enabled = True}
         AddHandler watch.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
-        AddHandler g.FormClosed, Sub() watch.Dispose()
+        AddHandler g.Disposed, Sub() watch.Dispose()
         g.Show()
         Return g
     End Function
