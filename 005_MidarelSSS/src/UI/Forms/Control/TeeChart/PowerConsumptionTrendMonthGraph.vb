@@ -37,6 +37,8 @@ Namespace UI.Forms.Control.TeeChart
             Dim series As Steema.TeeChart.Styles.Bar = New Bar(GraphArea.Chart)
             series.ShowInLegend = False
             series.Marks.Visible = False
+            ' Without a Calculation the graph keeps its titles and has no data.
+            If Calculation Is Nothing Then Return
 
             With GraphArea.Axes.Bottom
                 CType(.MinorTicks, ChartPen).Visible = False
