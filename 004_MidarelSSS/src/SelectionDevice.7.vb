@@ -471,7 +471,7 @@ Partial Public Class SelectionDevice
     Private Sub GetRunTimeList(ByVal list As List(Of RunInformationEntity), ByVal heatMode As Boolean)
         '曜日設定を確認
         Dim [set] As WeekDisplaySetting = Settings.DisplayAndUnitSetting.GetWeekDisplaySetting
-        ' When the week starts on Sunday, the last row holds the edited values for row 0. They are
+        ' When the week starts on Monday, the last row holds the edited values for row 0. They are
         ' copied back before reading. Both sheets are synced whatever the mode.
         If [set] = WeekDisplaySetting.日曜日 Then
             Try

@@ -14,6 +14,7 @@ Public Enum WeekDisplaySetting
     ' 別名(呼び出し側の名前).
     Monday = StartMonday
     Sunday = StartSunday
-    日曜日 = StartSunday
+    ' 日曜日: Sunday kept in the last row, shown when the week starts on Monday.
+    日曜日 = StartMonday
 
 End Enum
