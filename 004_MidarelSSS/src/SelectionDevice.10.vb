@@ -185,11 +185,12 @@ Partial Public Class SelectionDevice
 
                 Dim manager As CalculationManager
 
+                ' The first unit lists the running hours up again; the others share that Shared list.
                 manager = New CalculationManager(_getProjectData.EquipmentSelectionConditionsEntity.HeatingRunTimeStart.Year, _
                                                  _standard, _
                                                  _cityInformation.Temperature, _
                                                  hydroUnit, outdoorUnit, _getProjectData.EquipmentSelectionConditionsEntity, _waterTemperature, _waterTemperatureNightSetBack, _
-                                                 Constants.GetConstantCapacity(outdoorUnit), CoefficientCorrects.GetSeriesCoefficientCorrect(outdoorUnit.UnitSeries), Settings, False)
+                                                 Constants.GetConstantCapacity(outdoorUnit), CoefficientCorrects.GetSeriesCoefficientCorrect(outdoorUnit.UnitSeries), Settings, calculateIndex = 0)
 
                 lstCalculation.Add(manager)
             Next
