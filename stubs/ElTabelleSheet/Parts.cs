@@ -33,7 +33,11 @@ namespace GrapeCity.Win.ElTabelleSheet {
             _s.Changed(false);
         }
 
-        public object Value { get => Get()?.Value; set => Set(d => d.Value = value); }
+        /// <summary>A different value set from code raises the sheet's ValueChanged (no CellNotify), as the grid does.</summary>
+        public object Value {
+            get => Get()?.Value;
+            set { object old = Value; Set(d => d.Value = value); if (Get() != null && !Equals(old, value)) _s.OnValueChanged(_c, _r); }
+        }
         public string Text { get => _s.TextOf(_c, _r); set => Value = _s.Parse(Editor, value, Value); }
         public object Tag { get => Get()?.Tag; set => Set(d => d.Tag = value); }
         /// <summary>The cell's own editor, else its row's, else its column's. Setting stores a copy.</summary>

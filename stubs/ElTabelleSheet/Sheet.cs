@@ -19,8 +19,9 @@ namespace GrapeCity.Win.ElTabelleSheet {
     /// clicks check boxes and buttons.
     /// Events: a click without dragging raises CellClick; a changed selection of more than one cell, or any
     /// header selection, raises BlockSelected; a user change raises CellNotify ValueChanged, then
-    /// ValueChanged; a check box click raises CellNotify OnUserButtonClicked and CheckBoxChanged first.
-    /// Values set from code raise nothing.
+    /// ValueChanged; a check box click raises CellNotify OnUserButtonClicked first and CheckBoxChanged last
+    /// (the value is committed at once, so handlers of CheckBoxChanged see the ValueChanged work done).
+    /// A value set from code raises ValueChanged alone, when it differs.
     /// </summary>
     public class Sheet : Control, ISupportInitialize {
         internal readonly List<Column> cols = new List<Column>();
@@ -147,8 +148,10 @@ namespace GrapeCity.Win.ElTabelleSheet {
         private void UserChanged(int c, int r) {
             Invalidate();
             Notify(CellNotifyEvents.ValueChanged, c, r);
-            ValueChanged?.Invoke(this, new ValueChangedEventArgs(new Position(c, r)));
+            OnValueChanged(c, r);
         }
+
+        internal void OnValueChanged(int c, int r) => ValueChanged?.Invoke(this, new ValueChangedEventArgs(new Position(c, r)));
 
         private void Select(Range range, bool always) {
             bool changed = !range.Equals(_sel);
@@ -736,8 +739,8 @@ namespace GrapeCity.Win.ElTabelleSheet {
             d.Value = !IsTrue(d.Value);
             Invalidate();
             Notify(CellNotifyEvents.OnUserButtonClicked, c, r);
-            Notify(CellNotifyEvents.CheckBoxChanged, c, r);
             UserChanged(c, r);
+            Notify(CellNotifyEvents.CheckBoxChanged, c, r);
         }
 
         protected override bool IsInputKey(Keys keyData) {
