@@ -295,20 +295,20 @@ Public Class ProjectInformation
                 .CalorieUnitType = Settings.DisplayAndUnitSetting.GetCalorieUnitSetting
             End With
             With Me.ShowProject.ProjectData.EquipmentSelectionConditionsEntity
-                ' This applies only to new projects. Stored temperatures are converted from Kelvin
-                ' to Celsius unless the unit setting is Kelvin.
+                ' This applies only to new projects. The defaults are in Celsius (named Kelvin here)
+                ' and are converted to Fahrenheit when the unit setting is Fahrenheit.
                 If Me.ShowProject.ProjectData.UnitSetting.TemperatureUnitType <> TemperatureSetting.Kelvin Then
-                    .HeatingThermoOffTemperature = Common.UnitCalculate.TemperatureCalculate(.HeatingThermoOffTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .T1AirTemperature = Common.UnitCalculate.TemperatureCalculate(.T1AirTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .T1WaterTemperature = Common.UnitCalculate.TemperatureCalculate(.T1WaterTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .T3AirTemperature = Common.UnitCalculate.TemperatureCalculate(.T3AirTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .T3WaterTemperature = Common.UnitCalculate.TemperatureCalculate(.T3WaterTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .WaterTemperatureHigh = Common.UnitCalculate.TemperatureCalculate(.WaterTemperatureHigh, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .WaterTemperatureMiddle = Common.UnitCalculate.TemperatureCalculate(.WaterTemperatureMiddle, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .WaterTemperatureLow = Common.UnitCalculate.TemperatureCalculate(.WaterTemperatureLow, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .HeatingSetTemperature = Common.UnitCalculate.TemperatureCalculate(.HeatingSetTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .CoolingSetTemperature = Common.UnitCalculate.TemperatureCalculate(.CoolingSetTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
-                    .CoolingThermoOffTemperature = Common.UnitCalculate.TemperatureCalculate(.CoolingThermoOffTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Celsius)
+                    .HeatingThermoOffTemperature = Common.UnitCalculate.TemperatureCalculate(.HeatingThermoOffTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .T1AirTemperature = Common.UnitCalculate.TemperatureCalculate(.T1AirTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .T1WaterTemperature = Common.UnitCalculate.TemperatureCalculate(.T1WaterTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .T3AirTemperature = Common.UnitCalculate.TemperatureCalculate(.T3AirTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .T3WaterTemperature = Common.UnitCalculate.TemperatureCalculate(.T3WaterTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .WaterTemperatureHigh = Common.UnitCalculate.TemperatureCalculate(.WaterTemperatureHigh, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .WaterTemperatureMiddle = Common.UnitCalculate.TemperatureCalculate(.WaterTemperatureMiddle, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .WaterTemperatureLow = Common.UnitCalculate.TemperatureCalculate(.WaterTemperatureLow, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .HeatingSetTemperature = Common.UnitCalculate.TemperatureCalculate(.HeatingSetTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .CoolingSetTemperature = Common.UnitCalculate.TemperatureCalculate(.CoolingSetTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
+                    .CoolingThermoOffTemperature = Common.UnitCalculate.TemperatureCalculate(.CoolingThermoOffTemperature, TemperatureSetting.Kelvin, TemperatureSetting.Fahrenheit)
                 End If
                 ' For new projects, the required capacity is converted from Kcal to kW unless the
                 ' unit setting is Kcal.
