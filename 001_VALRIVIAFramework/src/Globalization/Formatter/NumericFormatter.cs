@@ -1,5 +1,3 @@
-using System;
-using System.ComponentModel;
 using System.Globalization;
 
 namespace VALRIVIA.Framework.Globalization.Formatter
@@ -7,11 +5,8 @@ namespace VALRIVIA.Framework.Globalization.Formatter
     /// <summary>
     /// 数値のフォーマッタです。パターンは数値の書式指定文字列です(空の場合は一般書式)。
     /// </summary>
-    [TypeConverter(typeof(ExpandableObjectConverter))]
-    public class NumericFormatter : IFormatter
+    public class NumericFormatter : AbstractFormatter
     {
-        private string _formatPattern;
-
         /// <summary>
         /// コンストラクタです。
         /// </summary>
@@ -25,48 +20,15 @@ namespace VALRIVIA.Framework.Globalization.Formatter
         /// </summary>
         /// <param name="formatPattern">パターン</param>
         protected NumericFormatter(string formatPattern)
+            : base(formatPattern)
         {
-            _formatPattern = formatPattern;
-        }
-
-        /// <summary>
-        /// フォーマットパターンを取得または設定します。
-        /// </summary>
-        public string FormatPattern
-        {
-            get { return _formatPattern; }
-            set { _formatPattern = value; }
-        }
-
-        /// <summary>
-        /// 数値を文字列にフォーマットします。
-        /// 文字列は数値に解析してからフォーマットし、解析できない場合はそのまま返します。
-        /// </summary>
-        public string Format(object value)
-        {
-            if (value == null)
-            {
-                return string.Empty;
-            }
-            if (value is string)
-            {
-                object number = Parse((string)value);
-                if (number == null)
-                {
-                    return (string)value;
-                }
-                value = number;
-            }
-
-            IFormattable formattable = value as IFormattable;
-            return formattable == null ? value.ToString() : formattable.ToString(_formatPattern, CultureInfo.CurrentCulture);
         }
 
         /// <summary>
         /// 文字列を数値(double)に解析します。桁区切りや通貨記号も受け付けます。
         /// </summary>
         /// <returns>数値(解析できない場合はnull)</returns>
-        public object Parse(string value)
+        public override object Parse(string value)
         {
             double number;
             if (double.TryParse(value, NumberStyles.Any, CultureInfo.CurrentCulture, out number))
