@@ -110,9 +110,9 @@ Public Class GraphTests
             Assert.Equal({Math.Round(0.5 * (heatLog.PCHoursSum + heatLog.PCHoursNightSetBackSum)), Math.Round(gas.Co2EmissionCalculate(heatLog.BLHoursSum + heatLog.BLHoursNightSetBackSum))}, Ys(chart.Series(1)))
 
             chart = Draw(g, GraphTypes.PowerConsumptionTrendMonth)
-            Assert.Equal(calc.GetResultMonth(1).YearPowerConsumption / 1000.0F, chart.Series(1).YValues(0), 6)
+            Assert.Equal(calc.GetResultAll().YearPowerConsumption, Ys(chart.Series(1)).Sum(), 6)
             Assert.Equal(0, chart.Series(1).YValues(5))
-            Assert.Equal(calc.GetResultWeek(2).YearPowerConsumption / 1000, Draw(g, GraphTypes.PowerConsumptionTrendWeek).Series(1).YValues(1))
+            Assert.Equal(calc.GetResultWeek(2).YearPowerConsumption, Draw(g, GraphTypes.PowerConsumptionTrendWeek).Series(1).YValues(1))
 
             chart = Draw(g, GraphTypes.EnergyCostTrendMonth)
             Assert.Equal(Enumerable.Range(1, 12).Select(Function(m) calc.GetElectricityBillMonth(m)).Sum(), Ys(chart.Series(1)).Sum(), 6)

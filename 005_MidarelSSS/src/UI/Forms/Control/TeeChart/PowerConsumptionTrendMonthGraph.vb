@@ -49,8 +49,7 @@ Namespace UI.Forms.Control.TeeChart
                 ' run periods are.
                 If RunInformation.UseAllYearCheck Then
                     For month As Integer = 1 To 12
-                        ' Example: a YearPowerConsumption of 2500 plots as 2.5.
-                        series.Add(month, Calculation.GetResultMonth(month).YearPowerConsumption / 1000.0F)
+                        series.Add(month, Calculation.GetResultMonth(month).YearPowerConsumption)
                     Next
                 Else
                     For month As Integer = 1 To 12
@@ -59,7 +58,7 @@ Namespace UI.Forms.Control.TeeChart
                         If (RunInformation.HeatingRunTimeStart.Month <= month AndAlso RunInformation.HeatingRunTimeEnd.Month >= month) OrElse
                            (RunInformation.HeatingRunTimeStart2.Month <= month AndAlso RunInformation.HeatingRunTimeEnd2.Month >= month) OrElse
                            (RunInformation.UseCoolingCheck = True AndAlso RunInformation.CoolingRunTimeStart.Month <= month AndAlso RunInformation.CoolingRunTimeEnd.Month >= month) Then
-                            series.Add(month, Calculation.GetResultMonth(month).YearPowerConsumption / 1000.0F)
+                            series.Add(month, Calculation.GetResultMonth(month).YearPowerConsumption)
                         Else
                             ' A zero point keeps all twelve months at x 1 to 12, so the bars stay
                             ' evenly spaced.

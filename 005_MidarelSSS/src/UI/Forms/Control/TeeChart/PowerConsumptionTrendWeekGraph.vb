@@ -65,8 +65,7 @@ Namespace UI.Forms.Control.TeeChart
             If Me.RunInformation.UseAllYearCheck Then
                 ' GetResultWeek must have a result for every index from 1 to yearWeeks.
                 For indexWeek As Integer = 1 To yearWeeks
-                    ' The result is divided by 1000 before plotting, e.g. 250000 becomes 250.
-                    lrBar.Add(indexWeek, (Me.Calculation.GetResultWeek(indexWeek).YearPowerConsumption) / 1000)
+                    lrBar.Add(indexWeek, Me.Calculation.GetResultWeek(indexWeek).YearPowerConsumption)
                 Next
             Else
                 For indexWeek As Integer = 1 To yearWeeks
@@ -75,7 +74,7 @@ Namespace UI.Forms.Control.TeeChart
                     If ((heatingStartWeek <= indexWeek AndAlso heatingEndWeek >= indexWeek) _
                     OrElse (heatingStartWeek2 <= indexWeek AndAlso heatingEndWeek2 >= indexWeek) _
                         OrElse (Me.RunInformation.UseCoolingCheck AndAlso coolingStartWeek <= indexWeek AndAlso coolingEndWeek >= indexWeek)) Then
-                        lrBar.Add(indexWeek, (Me.Calculation.GetResultWeek(indexWeek).YearPowerConsumption) / 1000)
+                        lrBar.Add(indexWeek, Me.Calculation.GetResultWeek(indexWeek).YearPowerConsumption)
                     Else
                         ' Zero bars keep one point per week, so each x position equals its week
                         ' number.
