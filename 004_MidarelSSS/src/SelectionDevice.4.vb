@@ -553,6 +553,8 @@ Partial Public Class SelectionDevice
         dtpHeatPeriodEnd2.ValueChanged, _
         dtpHeatPeriodStart.ValueChanged, _
         dtpHeatPeriodStart2.ValueChanged, _
+        dtpCoolPeriodStart.ValueChanged, _
+        dtpCoolPeriodEnd.ValueChanged, _
         nudRequiredCapacity.ValueChanged
 
         ' Period and capacity edits update the condition information immediately.
