@@ -75,6 +75,7 @@ Public Class ReportTests
         ' Monday 6 h of the heating run time is painted
         Assert.Equal(NPOI.SS.UserModel.FillPattern.SolidForeground, project.GetSheet("Equipment selection").GetRow(15).GetCell(8).CellStyle.FillPattern)
         Assert.Equal("Hydro unit 8 kW / 3 kW heater", Text(project, "Equipment cost", "C4"))
+        Assert.Equal("Outdoor unit", Text(project, "Equipment cost", "B5"))
         Assert.Equal("Total", Text(project, "Equipment cost", "C6"))
         Assert.Equal(2000 + 350 + 3100 + 550, project.GetSheet("Equipment cost").GetRow(5).GetCell(7).NumericCellValue)
         ' the graphs fill the cell areas they are set in (640 x 300 px from A3, A23, ...)
@@ -84,7 +85,7 @@ Public Class ReportTests
 
         Dim summary As HSSFWorkbook = Book(folder, "Summary")
         Assert.Equal("Performance details", summary.GetSheetName(2))
-        Assert.Equal("Capacity requirement [kW]", Text(summary, "Performance details", "A3"))
+        Assert.Equal("Capacity requirement [kWh]", Text(summary, "Performance details", "A3"))
         Assert.True(Double.Parse(Text(summary, "Performance details", "C4")) > 0)
         Assert.Equal("Uniform rate", Text(summary, "Operation cost", "C12"))
         Assert.Equal(4, Pictures(summary, "Schematic graphs").Count)

@@ -338,7 +338,7 @@ Namespace Controller
             End Select
 
             ' Labels are read once; a missing resource gives an empty label in the cost list.
-            _outdoorUnitLabelName = GetCultureText("SelectionDevice", "shtSelectUnit", "H0", "0")
+            _outdoorUnitLabelName = GetCultureText("SelectionDevice", "shtSelectUnit", "H1", "0")
             _hydroUnitLabelName = GetCultureText("SelectionDevice", "shtSelectUnit", "H2", "0")
             _tankUnitLabelName = GetCultureText("SelectionDevice", "lblHotWaterCylinder")
             _deviceLabelName = GetCultureText("SelectionDevice", "shtLocalSupplyDevice", "H0", "0")
