@@ -104,6 +104,10 @@ Public Class SelectionTests
             ' year-round use locks the periods and turns cooling off
             Dim cooling As CheckBox = TestForms.Member(Of CheckBox)(form, "chkUseCooling")
             cooling.Checked = True
+            ' the summary follows a moved cooling date
+            Dim coolEnd As DateTimePicker = TestForms.Member(Of DateTimePicker)(form, "dtpCoolPeriodEnd")
+            coolEnd.Value = coolEnd.Value.AddDays(1)
+            Assert.Contains(coolEnd.Text, TestForms.Member(Of Label)(form, "lblConditionInformation1").Text)
             TestForms.Member(Of CheckBox)(form, "chkYear").Checked = True
             Assert.False(cooling.Checked)
             Assert.False(cooling.Enabled)
@@ -265,7 +269,7 @@ Public Class SelectionTests
             Dim manager = TestForms.Member(Of CalculationManager())(form, "_calculationManagers")(1)
             Dim bars = TestForms.Member(Of Steema.TeeChart.TChart)(form, "tctMonthy").Series.OfType(Of Steema.TeeChart.Styles.Bar)().Single()
             Assert.Equal(12, bars.Count)
-            Assert.Equal(manager.GetResultMonth(1).YearPowerConsumption / 1000, bars.YValues(0), 4)
+            Assert.Equal(manager.GetResultMonth(1).YearPowerConsumption, bars.YValues(0), 4)
             Assert.Equal(0.0, bars.YValues(5))
         Finally
             Close(form)
@@ -322,6 +326,20 @@ Public Class SelectionTests
             TestForms.Invoke(outputs, "OnKeyDown", New KeyEventArgs(Keys.Space))
             Assert.True(shown("OutputBoard"))
             Assert.Equal({"Alarm output"}, TestForms.Member(Of Dictionary(Of String, List(Of String)))(draw, "_toolTipItem")("OutputBoard"))
+            ' a board with both inputs ticked is labelled once, and the label goes when both are unticked
+            Dim inputs As Sheet = TestForms.Member(Of Sheet)(form, "shtInputFunction")
+            Dim toggle = Sub()
+                             For row As Integer = 0 To 1
+                                 inputs.ActivePosition = New Position(0, row)
+                                 TestForms.Invoke(inputs, "OnKeyDown", New KeyEventArgs(Keys.Space))
+                             Next
+                         End Sub
+            Dim labels = Function() TestForms.Member(Of IEnumerable)(diagram, "_objs").Cast(Of Object)().Count(Function(o) "Inputs".Equals(o.GetType().GetField("Text").GetValue(o)))
+            toggle()
+            Assert.Equal(1, labels())
+            toggle()
+            Assert.False(shown("InputBoard"))
+            Assert.Equal(0, labels())
         Finally
             Close(form)
         End Try

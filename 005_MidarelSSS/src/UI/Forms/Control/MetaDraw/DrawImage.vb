@@ -389,7 +389,7 @@ Namespace UI.Forms.Control.MetaDraw
 
             For Each text As DrawTextEntity In draw.Texts
                 If visible Then
-                    Me.DrawText(draw, text)
+                    If text.ObjectHandle = 0 Then Me.DrawText(draw, text)
                 Else
                     If text.ObjectHandle <> 0 Then
                         Me._drawArea.RemoveObject(text.ObjectHandle)
