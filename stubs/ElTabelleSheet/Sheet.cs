@@ -282,7 +282,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
             return SheetArea.None;
         }
 
-        /// <summary>Writes the layout with the current row count and cell texts (see SheetData).</summary>
+        /// <summary>Writes the layout with the current rows, column widths (0 if hidden), locks, header captions and cell texts (see SheetData).</summary>
         public void Save(Stream stream) {
             using (var w = new StreamWriter(stream, new UTF8Encoding(false), 1024, true)) w.Write(SaveText());
         }
@@ -412,18 +412,29 @@ namespace GrapeCity.Win.ElTabelleSheet {
         }
 
         private string SaveText() {
-            var b = new StringBuilder(_data?.ToString()).Append("\nrows=").Append(rows.Count).Append("\ncells=");
+            var b = new StringBuilder(_data?.ToString()).Append("\nrows=").Append(rows.Count)
+                .Append("\nwidths=").Append(Join(c => ColWidth(c).ToString(CultureInfo.InvariantCulture))).Append("\nlock=").Append(Join(c => cols[c].Lock ? "1" : "0"));
+            for (int i = 0; i < headHeights.Count && _colHeads.captions.Count > 0; i++)
+                b.Append(i == 0 ? "\nhead=" : "\nhead" + i + "=").Append(Join(c => Plain(_colHeads[c, i].Caption)));
+            b.Append("\ncells=");
             string sep = "";
             for (int r = 0; r < rows.Count; r++)
                 for (int c = 0; c < cols.Count; c++) {
                     object v = Value(c, r);
                     if (v == null || v is Image) continue;
-                    string t = TextOf(c, r).Replace(';', ' ').Replace('|', ' ').Replace('\r', ' ').Replace('\n', ' ');
-                    b.Append(sep).Append(c).Append(',').Append(r).Append(',').Append(t);
+                    b.Append(sep).Append(c).Append(',').Append(r).Append(',').Append(Plain(TextOf(c, r)));
                     sep = "|";
                 }
             return b.ToString();
         }
+
+        private string Join(Func<int, string> item) {
+            var items = new string[cols.Count];
+            for (int c = 0; c < items.Length; c++) items[c] = item(c);
+            return string.Join("|", items);
+        }
+
+        private static string Plain(string t) => (t ?? "").Replace(';', ' ').Replace('|', ' ').Replace('\r', ' ').Replace('\n', ' ');
 
         #endregion
 

@@ -98,9 +98,11 @@ namespace Framework.Tests
         public void CloneCopiesLayoutAndTexts()
         {
             UnitSheet sheet = new UnitSheet();
+            sheet.ColumnHeaders[1, 0].Caption = "Power";
             BasicSheet clone = sheet.Clone();
             sheet.SetText(0, 0, "x");
 
+            Assert.Equal("Power", clone.ColumnHeaders[1, 0].Caption);
             Assert.Equal(3, clone.MaxRows);
             Assert.Equal("b", clone.GetText(0, 0));
             Assert.Equal("9", clone.GetText(1, 2));
