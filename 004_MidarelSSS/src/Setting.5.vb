@@ -382,9 +382,10 @@ Partial Public Class Setting
                 ' outside the control's Minimum to Maximum range. This applies to the tariff boxes
                 ' above as well, and the exception ends the refill.
                 nudNightSetBackTemperature.Value = CDec(.NightSetBackSetting.NightSetBackTemperature)
+                ' The grid is cleared first, as a new profile's list holds only its Yes hours; cells
+                ' of the previous profile that the list does not name would keep their values.
+                shtNightSetBack.Clear(New Range(0, 0, shtNightSetBack.MaxColumns - 1, shtNightSetBack.MaxRows - 1), DataTransferMode.All)
                 For Each item As NightSetBackListEntity In .NightSetBackSetting.NightSetBackList
-                    ' Unlike the tariff grid, unselected slots are written explicitly as empty, so
-                    ' setback cells from the previous profile are cleared.
                     Select Case item.NightSetBack
                     Case NightSetBackTypes.Unselected
                         shtNightSetBack.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), String.Empty)

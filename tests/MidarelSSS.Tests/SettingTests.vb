@@ -183,6 +183,10 @@ Public Class SettingTests
             Control(Of NumericUpDown)(f, "nudNightSetBackTemperature").Value = 15
             TestForms.Invoke(f, "shtNightSetBack_CellClick", Nothing, New ClickEventArgs(0, 5))
             Answer(Sub() Click(f, "mnusubUpdate"), DialogResult.OK)
+            TestForms.Invoke(f, "shtNightSetBack_CellClick", Nothing, New ClickEventArgs(12, 3))
+            Click(f, "mnusubNewSetting")
+            Dim grid As Sheet = Control(Of Sheet)(f, "shtNightSetBack")
+            Assert.Equal(Enumerable.Range(0, 8 * 24).Select(Function(i) i Mod 24 < 7 OrElse i Mod 24 > 21), Enumerable.Range(0, 8 * 24).Select(Function(i) grid(i Mod 24, i \ 24).Text = "N"))
         End Using
         Dim saved As SettingEntity = Reread()
         Assert.Equal(15, saved.NightSetBackSetting.NightSetBackTemperature)
