@@ -376,9 +376,10 @@ Public Class SelectionTests
         Try
             TestForms.Member(Of ComboBox)(form, "cboCountry").SelectedItem = "UK"
             Nud(form, "nudRequiredCapacity").Value = 6
-            ' the room thermostat (row 1) ticked with the keyboard
+            ' the cylinder brings its 3-way valve (a hidden row); the room thermostat (row 0) ticked with the keyboard
+            TestForms.Member(Of ComboBox)(form, "cboHotWaterCylinder").SelectedValue = "TC150"
             Dim devices As Sheet = TestForms.Member(Of Sheet)(form, "shtLocalSupplyDevice")
-            devices.ActivePosition = New Position(0, 1)
+            devices.ActivePosition = New Position(0, 0)
             TestForms.Invoke(devices, "OnKeyDown", New KeyEventArgs(Keys.Space))
             Assert.Equal(1, Answer(DialogResult.OK, Sub() TestForms.Invoke(form, "mnusubUpdate_Click", Nothing, EventArgs.Empty)))
             Dim saved As ProjectFileEntity = New ProjectFileManager().Read(project.FilePath)
@@ -403,6 +404,7 @@ Public Class SelectionTests
         form = Open(New ProjectEntity(project.FilePath, New ProjectFileManager().Read(project.FilePath)))
         Try
             Assert.True(TestForms.Member(Of EquipmentInformationEntity)(form, "_currentUnitCost").GetLocalSupplyDevice("LP-02").UseCheck)
+            Assert.True(TestForms.Member(Of EquipmentInformationEntity)(form, "_currentUnitCost").GetLocalSupplyDevice("LP-01").UseCheck)
         Finally
             Close(form)
         End Try
