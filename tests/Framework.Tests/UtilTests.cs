@@ -30,6 +30,14 @@ namespace Framework.Tests
         }
 
         [Fact]
+        public void ToLocalizeFormatsSignedAndDecimalNumbers()
+        {
+            Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture;
+            Assert.Equal("-1.50", StringUtils.ToLocalize(typeof(double), "-1.5", "0.00"));
+            Assert.Equal("2.5", StringUtils.ToLocalize("2.5"));
+        }
+
+        [Fact]
         public void AppUtilsReadsAppSettingsAndAppPath()
         {
             Assert.Equal(@"config\settings.xml", AppUtils.GetAppSetting("Settings"));

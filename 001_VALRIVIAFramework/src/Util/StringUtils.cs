@@ -374,11 +374,11 @@ namespace VALRIVIA.Framework.Util
             DateTime dateTemp;
 
             // コンバート
-            if (float.TryParse(value, NumberStyles.None, provider, out fTemp))
+            if (float.TryParse(value, NumberStyles.Float | NumberStyles.AllowThousands, provider, out fTemp))
             {
                 returnValue = ToLocalize(typeof(float), value, format);
             }
-            else if (double.TryParse(value, NumberStyles.None, provider, out dTemp))
+            else if (double.TryParse(value, NumberStyles.Float | NumberStyles.AllowThousands, provider, out dTemp))
             {
                 returnValue = ToLocalize(typeof(double), value, format);
             }
@@ -416,13 +416,13 @@ namespace VALRIVIA.Framework.Util
             IFormatProvider provider = CultureInfo.InvariantCulture;
             if (object.ReferenceEquals(type, typeof(float)))
             {
-                // Unlike ToGlobalize, there is no TryParse guard here. Invalid text, or a value
-                // with a sign or decimal point, throws a FormatException.
-                returnValue = float.Parse(value, NumberStyles.None, provider).ToString(format);
+                // Unlike ToGlobalize, there is no TryParse guard here. Invalid text throws a
+                // FormatException.
+                returnValue = float.Parse(value, NumberStyles.Float | NumberStyles.AllowThousands, provider).ToString(format);
             }
             else if (object.ReferenceEquals(type, typeof(double)))
             {
-                returnValue = double.Parse(value, NumberStyles.None, provider).ToString(format);
+                returnValue = double.Parse(value, NumberStyles.Float | NumberStyles.AllowThousands, provider).ToString(format);
             }
             else if (object.ReferenceEquals(type, typeof(DateTime)))
             {
