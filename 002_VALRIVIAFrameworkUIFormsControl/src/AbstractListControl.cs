@@ -108,8 +108,12 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 					// object.Equals handles a null value and null item values without throwing.
 					if (object.Equals(value, item.Value))
 					{
-						// Other items are not cleared here, so more than one item can end up
-						// flagged as selected.
+						// Other items are cleared first, so at most one item stays flagged as
+						// selected.
+						foreach (ListItem other in _items)
+						{
+							other.Selected = false;
+						}
 						item.Selected = true;
 						break;
 					}

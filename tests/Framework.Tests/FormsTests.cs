@@ -158,6 +158,8 @@ namespace Framework.Tests
 
                 ((RadioButton)list.Controls[1]).PerformClick();
                 Assert.Equal("F", list.SelectedValue);
+                list.SelectedValue = "K";
+                Assert.Equal("Kelvin", list.SelectedItem.Text);
                 Assert.Equal("Fahrenheit", list.Controls[1].Text);
                 Assert.Equal(2 * list.Controls[2].Height, list.Controls[2].Top);
 
