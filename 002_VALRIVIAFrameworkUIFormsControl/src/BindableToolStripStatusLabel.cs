@@ -7,7 +7,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 	/// バインド可能な <see cref="ToolStripStatusLabel" /> の代替となるコンポーネントです。 
 	/// </summary>
 	[ToolStripItemDesignerAvailability(ToolStripItemDesignerAvailability.ToolStrip | ToolStripItemDesignerAvailability.MenuStrip | ToolStripItemDesignerAvailability.ContextMenuStrip)]
-	public class BindableToolStripStatusLabel : ToolStripMenuItem, IBindableComponent
+	public class BindableToolStripStatusLabel : ToolStripStatusLabel, IBindableComponent
 	{
 		private BindingContext _bindingContext;
 		private ControlBindingsCollection _dataBindings;
