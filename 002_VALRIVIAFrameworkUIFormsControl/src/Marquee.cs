@@ -18,6 +18,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
         private System.Timers.Timer _timer;
         private bool _showBackgroundImage;
         private bool _isMouseDown;
+        private bool _scrollEnabled = true;
         #endregion
 
         #region property
@@ -29,17 +30,34 @@ namespace VALRIVIA.Framework.UI.Forms.Control
         public MarqueeItemCollection Items
         {
             get { return _items; }
-            set { _items = value; }
+            set
+            {
+                if (_items != null)
+                {
+                    _items.CollectionChanged -= new EventHandler(Items_OnCollectionChanged);
+                }
+                _items = value;
+                if (_items != null)
+                {
+                    _items.CollectionChanged += new EventHandler(Items_OnCollectionChanged);
+                    RecalculateItems();
+                }
+                Invalidate();
+            }
         }
 
 
         [DefaultValue(true), Description(""), Category("フレームワーク拡張")]
         public bool ScrollEnabled
         {
-            // This maps straight onto the timer. Pressing the mouse stops it and releasing it
-            // always starts it again, whatever was set here.
-            get { return _timer.Enabled; }
-            set { _timer.Enabled = value; }
+            // This maps onto the timer. Pressing the mouse stops it and releasing it starts it
+            // again only if scrolling is enabled here.
+            get { return _scrollEnabled; }
+            set
+            {
+                _scrollEnabled = value;
+                _timer.Enabled = value;
+            }
         }
 
         [Description(""), Category("フレームワーク拡張"), DefaultValue(25)]
@@ -85,18 +103,34 @@ namespace VALRIVIA.Framework.UI.Forms.Control
                      | ControlStyles.OptimizedDoubleBuffer
                      | ControlStyles.UserPaint, true);
 
-            // The collection is created here and subscribed to once. If a new collection is
-            // assigned through Items, it has no handler, so its changes do not trigger a relayout.
+            // The collection is created here and subscribed to. A collection assigned later
+            // through Items is subscribed to by the setter, so its changes trigger a relayout.
             _items = new MarqueeItemCollection();
             _items.CollectionChanged += new EventHandler(Items_OnCollectionChanged);
-            // System.Timers.Timer raises Elapsed on a thread-pool thread, not the UI thread, so
-            // PositionItems runs there during automatic scrolling.
+            // SynchronizingObject marshals Elapsed onto the UI thread, so PositionItems runs
+            // there during automatic scrolling.
             _timer = new System.Timers.Timer();
+            _timer.SynchronizingObject = this;
             _timer.Elapsed += new ElapsedEventHandler(Timer_Elapsed);
             // Each tick moves every item by one pixel. With 25 ms that is about 40 pixels per
             // second.
             _timer.Interval = 25;
             _timer.Enabled = true;
+        }
+
+        /// <summary>
+        /// 使用されているリソースを解放します。
+        /// </summary>
+        /// <param name="disposing">マネージ リソースを解放する場合は true</param>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && _timer != null)
+            {
+                _timer.Stop();
+                _timer.Elapsed -= new ElapsedEventHandler(Timer_Elapsed);
+                _timer.Dispose();
+            }
+            base.Dispose(disposing);
         }
 
         private void Items_OnCollectionChanged(object sender, EventArgs e)
@@ -190,7 +224,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
             _isMouseDown = false;
             // Reset to Up so the resumed timer scrolls in the normal direction.
             _movingDirection = ArrowDirection.Up;
-            _timer.Enabled = true;
+            _timer.Enabled = _scrollEnabled;
             this.Cursor = Cursors.Default;
 
         }
@@ -218,7 +252,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
             else
             {
                 // Drawn once at its own size from the top-left corner, neither scaled nor tiled.
-                // Any area it does not cover keeps whatever the buffer held.
+                // Any area it does not cover shows the background colour.
+                g.Clear(BackColor);
                 g.DrawImageUnscaled(this.BackgroundImage, 0, 0);
             }
 

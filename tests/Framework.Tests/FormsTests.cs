@@ -197,10 +197,16 @@ namespace Framework.Tests
                 Func<int, RectangleF> at = i => (RectangleF)rectangle.GetValue(marquee.Items[i], null);
                 Assert.Equal(40, at(0).Y);
 
+                // The timer moves the items on the thread that made the control, through its messages.
                 marquee.ScrollEnabled = true;
-                Thread.Sleep(300);
+                for (int i = 0; i < 30; i++)
+                {
+                    Thread.Sleep(10);
+                    Application.DoEvents();
+                }
                 marquee.ScrollEnabled = false;
                 Thread.Sleep(50);
+                Application.DoEvents();
                 Assert.True(at(0).Y < 40);
                 Assert.Equal(at(0).Bottom, at(1).Y);
             }
