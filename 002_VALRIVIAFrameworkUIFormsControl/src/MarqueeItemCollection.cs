@@ -12,9 +12,9 @@ namespace VALRIVIA.Framework.UI.Forms.Control
         public MarqueeItem this[int index]
         {
             get { return (MarqueeItem)InnerList[index]; }
-            // Replacing an item through the indexer raises no CollectionChanged, so the layout is
-            // not recalculated.
-            set { InnerList[index] = value; }
+            // Replacing an item through the indexer raises CollectionChanged, so the layout is
+            // recalculated.
+            set { InnerList[index] = value; OnCollectionChanged(this, new EventArgs()); }
         }
         #region event
         /// <summary>
@@ -52,8 +52,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
         /// <returns>追加されたインデックス</returns>
         public int Add(MarqueeItem value)
         {
-            // Only Add, InsertAt and Remove raise CollectionChanged. The inherited RemoveAt and
-            // Clear do not, and leave the layout stale.
+            // Add, InsertAt, Remove and the indexer raise CollectionChanged. The inherited RemoveAt
+            // and Clear raise it through OnRemoveComplete and OnClearComplete.
             int index = InnerList.Add(value);
             OnCollectionChanged(this, new EventArgs());
             return index;
@@ -98,6 +98,18 @@ namespace VALRIVIA.Framework.UI.Forms.Control
             // Removing an item that is not present changes nothing but still raises the event,
             // which triggers a relayout.
             InnerList.Remove(value);
+            OnCollectionChanged(this, new EventArgs());
+        }
+
+        protected override void OnRemoveComplete(int index, object value)
+        {
+            base.OnRemoveComplete(index, value);
+            OnCollectionChanged(this, new EventArgs());
+        }
+
+        protected override void OnClearComplete()
+        {
+            base.OnClearComplete();
             OnCollectionChanged(this, new EventArgs());
         }
         #endregion
