@@ -20,6 +20,21 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 			_timer = new System.Timers.Timer();
 			_timer.Elapsed += new ElapsedEventHandler(OnTimerElapsed);
 		}
+
+		/// <summary>
+		/// 使用されているリソースを解放します。
+		/// </summary>
+		/// <param name="disposing">マネージ リソースを解放する場合は true</param>
+		protected override void Dispose(bool disposing)
+		{
+			if (disposing && _timer != null)
+			{
+				_timer.Stop();
+				_timer.Elapsed -= new ElapsedEventHandler(OnTimerElapsed);
+				_timer.Dispose();
+			}
+			base.Dispose(disposing);
+		}
 		
 		/// <summary>
 		/// イベントを発生させる必要があるかどうかを示す値を取得または設定します。
