@@ -727,6 +727,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 
                     if (entity.LengthAsByte != null)
                         editor.LengthAsByte = (bool)entity.LengthAsByte;
+
+                    column.Editor = editor;
                 }
             }
             else if (column.Editor is GrapeCity.Win.ElTabelleSheet.Editors.NumberEditor)

@@ -120,12 +120,13 @@ namespace Framework.Tests
                 ResourceCollection resource = new ResourceCollection();
                 resource.Add(new ResourceEntity("Main", "shtUnits", "H1", "0") { Text = "Power" });
                 resource.Add(new ResourceEntity("Main", "shtUnits", "0", "2") { Text = "Unit A" });
-                resource.Add(new ResourceEntity("Main", "shtUnits", "1", "*") { Visible = false });
+                resource.Add(new ResourceEntity("Main", "shtUnits", "1", "*") { Visible = false, MaxLength = 4 });
 
                 new ControlManager(mappings, resource).Load();
                 Assert.Equal("Power", sheet.ColumnHeaders[1, 0].Caption);
                 Assert.Equal("Unit A", sheet.GetText(0, 2));
                 Assert.True(sheet.Columns[1].Hidden);
+                Assert.Equal(4, ((TextEditor)sheet.Columns[1].Editor).MaxLength);
             }
         }
     }
