@@ -191,7 +191,7 @@ Partial Public Class SelectionDevice
                         Me._isReCalculate = False
                     End If
                 Case 2
-                    ' Feature1043 グラフを復活させる
+                    ' グラフを復活させる
                     Me._drawImage.Draw()
                 Case 3
                     Me.SetCostSetting()
@@ -535,7 +535,7 @@ Partial Public Class SelectionDevice
             ' While calculation is stopped, for example during a settings change, the temperature
             ' graph is not redrawn.
             If Not _isCalculateStop Then
-                '④ 国、都市が変わった時に気温データがグラフに反映されない [Feature#206 2014/1/22]
+                '④ 国、都市が変わった時に気温データがグラフに反映されない
                 Me.UpdateTemperatureGraph()
             End If
         Catch ex As Exception

@@ -206,7 +206,7 @@ Partial Public Class SelectionDevice
             shtOutputFunction.EndUpdate()
             shtCost.EndUpdate()
 
-            '（ボタン2回クリックされる）JIRA1032
+            '（ボタン2回クリックされる）
             MainForm.Hide()
         End Try
     End Sub

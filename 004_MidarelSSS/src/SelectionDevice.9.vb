@@ -86,18 +86,18 @@ Partial Public Class SelectionDevice
                     ' The current selection is updated too, but only when its unit has this cost
                     ' entry's ID.
                     If _currentUnitCost.HydroUnit.UnitID = _unitCost.EquipmentID Then
-                        'Start 2013/07/09 No57
+                        'Start 2013/07/09
                         With _currentUnitCost.HydroUnit
                             .EquipmentCost = _unitCost.EquipmentCost
                             .MaterialCost = _unitCost.MaterialCost
                             .InstallCost = _unitCost.InstallCost
                         End With
-                        'End 2013/07/09 No57
+                        'End 2013/07/09
                     End If
 
-                    '2016/09/26　No.12 (3) Start
+                    '2016/09/26　Start
                 Case UnitCostTypes.OutdoorUnit
-                    '2016/09/26　No.12 (3) End
+                    '2016/09/26　End
 
                     Dim _unit As OutdoorUnitEntity = _showUnitList.GetOutdoorUnit(_unitCost.EquipmentID)
                     With _unit
@@ -107,13 +107,13 @@ Partial Public Class SelectionDevice
                     End With
 
                     If _currentUnitCost.OutdoorUnit.UnitID = _unitCost.EquipmentID Then
-                        'Start 2013/07/09 No57
+                        'Start 2013/07/09
                         With _currentUnitCost.OutdoorUnit
                             .EquipmentCost = _unitCost.EquipmentCost
                             .MaterialCost = _unitCost.MaterialCost
                             .InstallCost = _unitCost.InstallCost
                         End With
-                        'End 2013/07/09 No57
+                        'End 2013/07/09
                     End If
 
                 Case UnitCostTypes.HotWaterCylinder
@@ -125,13 +125,13 @@ Partial Public Class SelectionDevice
                     End With
 
                     If _currentUnitCost.HotWaterCylinder.UnitID = _unitCost.EquipmentID Then
-                        'Start 2013/07/09 No57
+                        'Start 2013/07/09
                         With _currentUnitCost.HotWaterCylinder
                             .EquipmentCost = _unitCost.EquipmentCost
                             .MaterialCost = _unitCost.MaterialCost
                             .InstallCost = _unitCost.InstallCost
                         End With
-                        'End 2013/07/09 No57
+                        'End 2013/07/09
                     End If
                 ' A remote cost is applied to up to four places: the shown IO entry, the current
                 ' IO entry, the shown other unit entry and the current second remote.
@@ -151,13 +151,13 @@ Partial Public Class SelectionDevice
                     ' updated.
                     Dim _unitCostIo As IoEntity = _currentUnitCost.GetIo(_unitCost.EquipmentID)
                     If _unitCostIo IsNot Nothing Then
-                        'Start 2013/07/09 No57
+                        'Start 2013/07/09
                         With _unitCostIo
                             .EquipmentCost = _unitCost.EquipmentCost
                             .MaterialCost = _unitCost.MaterialCost
                             .InstallCost = _unitCost.InstallCost
                         End With
-                        'End 2013/07/09 No57
+                        'End 2013/07/09
                     End If
 
                     '2012/11/15 リモコン(ワイヤード、ワイヤレス)の初期値が「なし」の時にコスト設定の数値がセットされない不具合の対応　-------- START
@@ -172,13 +172,13 @@ Partial Public Class SelectionDevice
                     '2012/11/15 リモコン(ワイヤード、ワイヤレス)の初期値が「なし」の時にコスト設定の数値がセットされない不具合の対応　-------- END
 
                     If _currentUnitCost.SecondRemote.UnitID = _unitCost.EquipmentID Then
-                        'Start 2013/07/09 No57
+                        'Start 2013/07/09
                         With _currentUnitCost.SecondRemote
                             .EquipmentCost = _unitCost.EquipmentCost
                             .MaterialCost = _unitCost.MaterialCost
                             .InstallCost = _unitCost.InstallCost
                         End With
-                        'End 2013/07/09 No57
+                        'End 2013/07/09
                     End If
                 Case UnitCostTypes.LocalSupplyDevice
                     Dim _unit As LocalSupplyDevice = _showUnitList.GetLocalSupplyDevice(_unitCost.EquipmentID)
@@ -340,7 +340,7 @@ Partial Public Class SelectionDevice
         End If
     End Sub
 
-    '2014/02/14 SPEC-GL-HSHB-flop-004対応(日本語翻訳対応) ADD START
+    '2014/02/14 日本語翻訳対応 ADD START
     ''' <summary>
     ''' 自動カーブのグラフを初期状態(初期値)に戻す
     ''' </summary>
@@ -453,7 +453,7 @@ Partial Public Class SelectionDevice
         ' Called last, because it runs after the curve and all handle points have been rebuilt.
         ChangeLimitAutoCurveTemperature()
     End Sub
-    '2014/02/14 SPEC-GL-HSHB-flop-004対応(日本語翻訳対応) ADD END
+    '2014/02/14 日本語翻訳対応 ADD END
 
     ''' <summary>
     ''' 自動カーブのグラフを更新
