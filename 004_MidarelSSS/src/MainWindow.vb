@@ -69,7 +69,7 @@ Partial Public Class MainWindow
     Private Sub MainWindow_FormCloing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             ' 閉じるか確認する
-            Dim result As DialogResult = ShowConfirmMessage(11, MessageBoxButtons.YesNo)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoMainWindow.MessageApplicationClose, MessageBoxButtons.YesNo)
             ' Only Yes lets the window close. Because mnusubClose calls Close, the menu and
             ' toolbar exit ask the same question.
             If result <> DialogResult.Yes Then
@@ -148,7 +148,7 @@ Partial Public Class MainWindow
             ' history just rebuilt from the sheet.
             If HistoryList.ProjectHistory.SameProjectCheck(xmlPath) Then
                 ' 既に同名のプロジェクトが存在している
-                ShowWarningMessage(43)
+                ShowWarningMessage(MessageNoMainWindow.ErrorMessageSameProject)
                 Return
             End If
 
@@ -167,7 +167,7 @@ Partial Public Class MainWindow
             GetProjectHistory()
 
         Catch ex As Exception
-            ShowErrorMessage(41, ex)
+            ShowErrorMessage(MessageNoMainWindow.ErrorMessageProjectRead, ex)
         Finally
             Me.shtProject.EndUpdate()
         End Try
@@ -215,7 +215,7 @@ Partial Public Class MainWindow
 
             ' プロジェクトをコピーしますか
             Dim projectName As String = Me.shtProject.GetText(0, Me.shtProject.ActivePosition.Row)
-            Dim result As DialogResult = ShowConfirmMessage(13, projectName)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoMainWindow.MessageProjectCopy, projectName)
             If result <> DialogResult.OK Then
                 Exit Sub
             End If
@@ -235,7 +235,7 @@ Partial Public Class MainWindow
             ' instead of the general handler.
             If HistoryList.ProjectHistory.SameProjectCheck(savePath) Then
                 ' 既に同名のプロジェクトが存在している
-                Throw New ApplicationException(Me.MessageManager.GetMessage(43))
+                Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoMainWindow.ErrorMessageSameProject))
             End If
 
             ' プロジェクトの書き込み
@@ -275,7 +275,7 @@ Partial Public Class MainWindow
 
             ' プロジェクトを削除しますか
             Dim projectName As String = Me.shtProject.GetText(0, Me.shtProject.ActivePosition.Row)
-            Dim result As DialogResult = ShowConfirmMessage(12, projectName)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoMainWindow.MessageProjectDelete, projectName)
             If result <> DialogResult.OK Then
                 Exit Sub
             End If
@@ -299,7 +299,7 @@ Partial Public Class MainWindow
         Try
             ' プロジェクト情報を出力しますか
             Dim projectName As String = Me.shtProject.GetText(0, Me.shtProject.ActivePosition.Row)
-            Dim result As DialogResult = ShowConfirmMessage(14, projectName)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoMainWindow.MessageProjectOutput, projectName)
             If result <> DialogResult.OK Then
                 Exit Sub
             End If
@@ -321,7 +321,7 @@ Partial Public Class MainWindow
 
             Using progress As ProgressDialog = New ProgressDialog
                 progress.Text = Me.Text
-                progress.Message = Me.MessageManager.GetMessage(2)
+                progress.Message = Me.MessageManager.GetMessage(MessageNoMainWindow.MessageOutputProcessing)
                 Dim statusMessages As Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer) = _
                     New Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer)
                 ' Each processing state is mapped to the message number shown for it.
@@ -347,7 +347,7 @@ Partial Public Class MainWindow
             End Using
 
         Catch ex As Exception
-            ShowErrorMessage(42, ex)
+            ShowErrorMessage(MessageNoMainWindow.ErrorMessageProjectOutput, ex)
         End Try
     End Sub
 
@@ -358,7 +358,7 @@ Partial Public Class MainWindow
         Try
             ' プロジェクトを印刷しますか
             Dim projectName As String = Me.shtProject.GetText(0, Me.shtProject.ActivePosition.Row)
-            Dim result As DialogResult = ShowConfirmMessage(16, projectName)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoMainWindow.MessageProjectPreview, projectName)
             If result <> DialogResult.OK Then
                 Exit Sub
             End If
@@ -378,7 +378,7 @@ Partial Public Class MainWindow
         Try
             ' プロジェクトを印刷しますか
             Dim projectName As String = Me.shtProject.GetText(0, Me.shtProject.ActivePosition.Row)
-            Dim result As DialogResult = ShowConfirmMessage(15, projectName)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoMainWindow.MessageProjectPrint, projectName)
             If result <> DialogResult.OK Then
                 Exit Sub
             End If
@@ -830,9 +830,9 @@ Partial Public Class MainWindow
             progress.Text = Me.Text
             If preview Then
                 ' The progress message differs between preview and print.
-                progress.Message = Me.MessageManager.GetMessage(6)
+                progress.Message = Me.MessageManager.GetMessage(MessageNoMainWindow.MessageOutputPreviewReady)
             Else
-                progress.Message = Me.MessageManager.GetMessage(4)
+                progress.Message = Me.MessageManager.GetMessage(MessageNoMainWindow.MessageOutputPrintReady)
             End If
             Dim statusMessages As Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer) = _
                 New Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer)

@@ -69,7 +69,7 @@ Public Class ProjectInformation
             If Me.ChangeCheck = False Then
                 Exit Sub
             End If
-            Dim confirmResult As System.Windows.Forms.DialogResult = Me.ShowConfirmMessage(111, _
+            Dim confirmResult As System.Windows.Forms.DialogResult = Me.ShowConfirmMessage(MessageNoProjectInformation.MessageCloseCheck, _
                                                                                            MessageBoxButtons.YesNoCancel)
             If confirmResult = System.Windows.Forms.DialogResult.Yes Then
                 ' A failed check throws ApplicationException, which the handler below catches and
@@ -118,7 +118,7 @@ Public Class ProjectInformation
         Try
             Me.InputCheck()
             ' The project is saved only when the confirmation returns OK.
-            If Me.ShowConfirmMessage(112) = System.Windows.Forms.DialogResult.OK Then
+            If Me.ShowConfirmMessage(MessageNoProjectInformation.MessageSaveCheck) = System.Windows.Forms.DialogResult.OK Then
                 Me.UpdateProject()
             End If
         Catch itex As ApplicationException
@@ -207,7 +207,7 @@ Public Class ProjectInformation
                     '同一プロジェクトがリストに存在するかチェック
                     If Me.MainForm.HistoryList.ProjectHistory.SameProjectCheck(Me.ShowProject.FilePath) = True Then
                         Me.ShowProject.FilePath = String.Empty
-                        Throw New ApplicationException(Me.MessageManager.GetMessage(144))
+                        Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoProjectInformation.ErrorMessageSameProject))
                     End If
                 End If
             End If
@@ -229,7 +229,7 @@ Public Class ProjectInformation
         Catch ex As Exception
             Midarel.SSS.Common.Trace.Write(ex)
             ' The original exception is kept as the inner exception.
-            Throw New Exception(Me.MessageManager.GetMessage(141), ex)
+            Throw New Exception(Me.MessageManager.GetMessage(MessageNoProjectInformation.ErrorMessageProjectWrite), ex)
         End Try
     End Function
     Private Function ChangeCheck() As Boolean
@@ -256,13 +256,13 @@ Public Class ProjectInformation
         ' A name of only spaces passes this check.
         If String.IsNullOrEmpty(Me.txtProjectName.Text) Then
             '必須入力チェク
-            Throw New ApplicationException(Me.MessageManager.GetMessage(142))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoProjectInformation.ErrorMessageProjectName))
         End If
         ' Equal dates pass. The comparison uses the full picker values, so the time of day counts
         ' as well as the date.
         If Me.dtpInstalledDate.Value > Me.dtpTrialDate.Value Then
             '据付は試運転日より前の日付でなければならない
-            Throw New ApplicationException(Me.MessageManager.GetMessage(143))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoProjectInformation.ErrorMessageTrialDate))
         End If
     End Sub
 

@@ -265,9 +265,9 @@ Partial Public Class SelectionDevice
         Using dialog As New ProgressDialog
             dialog.Text = Me.Text
             If preview = True Then
-                dialog.Message = MessageManager.GetMessage(206)
+                dialog.Message = MessageManager.GetMessage(MessageNoSelectionDevice.MessageReportPreviewReady)
             Else
-                dialog.Message = MessageManager.GetMessage(204)
+                dialog.Message = MessageManager.GetMessage(MessageNoSelectionDevice.MessageReportPrintReady)
             End If
 
             Dim statusMessage As New Dictionary(Of ProcessState, Integer)
@@ -367,7 +367,7 @@ Partial Public Class SelectionDevice
                 '制限が変わっていた場合
 
                 ' 制限温度を越えています
-                ShowWarningMessage(278)
+                ShowWarningMessage(MessageNoSelectionDevice.CautionMessageChangeCoolingTemperature)
 
                 ' コントロールを使用不可とする
                 Me.SetInformationSheet()
@@ -505,7 +505,7 @@ Partial Public Class SelectionDevice
             ' arrows count.
             If (chkUseAutoCurve.Checked = False AndAlso limitHeatingStartTemperatureMaxDown <> False) OrElse (chkUseAutoCurve.Checked = True AndAlso limitDragHeatingStartTemperatureMaxDown <> False) Then
                 ' 制限温度を越えています
-                ShowWarningMessage(279)
+                ShowWarningMessage(MessageNoSelectionDevice.CautionMessageChangeAutoCurveTemperature)
 
                 ' コントロールを使用不可とする
                 Me.SetInformationSheet()

@@ -71,7 +71,7 @@ Partial Public Class SelectionDevice
             If e.CloseReason = CloseReason.UserClosing Then
                 ' OrElse skips ChangeCheck when IsProjectChange is already set.
                 If IsProjectChange OrElse ChangeCheck() Then
-                    Dim msgResult As DialogResult = ShowConfirmMessage(211, MessageBoxButtons.YesNoCancel)
+                    Dim msgResult As DialogResult = ShowConfirmMessage(MessageNoSelectionDevice.MessageCloseCheck, MessageBoxButtons.YesNoCancel)
                     '確認メッセージ表示で「はい」の場合入力チェック後ファイルを保存する
                     If msgResult = Windows.Forms.DialogResult.Yes Then
                         ' An invalid input raises an ApplicationException here. The handler below
@@ -116,7 +116,7 @@ Partial Public Class SelectionDevice
             ' the user is asked.
             InputCheck()
             '上書き保存します。OKですか？
-            If ShowConfirmMessage(212) = Windows.Forms.DialogResult.OK Then
+            If ShowConfirmMessage(MessageNoSelectionDevice.MessageSaveCheck) = Windows.Forms.DialogResult.OK Then
                 'ファイル保存処理
                 SaveFile()
             End If
@@ -140,7 +140,7 @@ Partial Public Class SelectionDevice
             ' at either step writes nothing.
             InputCheck()
             '出力ファイルを作成します。Ok?
-            If ShowConfirmMessage(213) <> DialogResult.OK Then
+            If ShowConfirmMessage(MessageNoSelectionDevice.MessageReportOutput) <> DialogResult.OK Then
                 Exit Sub
             End If
             Dim filePath As String = String.Empty
@@ -163,7 +163,7 @@ Partial Public Class SelectionDevice
             '帳票コントローラー
             Using dlg As New ProgressDialog
                 dlg.Text = Me.Text
-                dlg.Message = MessageManager.GetMessage(202)
+                dlg.Message = MessageManager.GetMessage(MessageNoSelectionDevice.MessageReportProcessing)
 
                 ' Maps each process state to the message ID the progress dialog shows for it.
                 Dim messages As New Dictionary(Of VALRIVIA.Framework.UI.Forms.Control.ProcessState, Integer)
@@ -203,7 +203,7 @@ Partial Public Class SelectionDevice
         Catch ex As Exception
             ' Any failure during the export is reported with message 247, the same ID used for the
             ' Outputing state.
-            ShowErrorMessage(247, ex)
+            ShowErrorMessage(MessageNoSelectionDevice.ErrorMessageReportOutputNG, ex)
         End Try
     End Sub
 
@@ -255,7 +255,7 @@ Partial Public Class SelectionDevice
         Try
             InputCheck()
             'プレビュー印刷をします。OKですか？
-            If ShowConfirmMessage(215) <> DialogResult.OK Then
+            If ShowConfirmMessage(MessageNoSelectionDevice.MessageReportPreview) <> DialogResult.OK Then
                 Exit Sub
             End If
 
@@ -283,7 +283,7 @@ Partial Public Class SelectionDevice
         Try
             InputCheck()
             '印刷を行います。Ok?
-            If ShowConfirmMessage(214) <> DialogResult.OK Then
+            If ShowConfirmMessage(MessageNoSelectionDevice.MessageReportPrint) <> DialogResult.OK Then
                 Exit Sub
             End If
 

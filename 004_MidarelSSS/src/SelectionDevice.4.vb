@@ -57,7 +57,7 @@ Partial Public Class SelectionDevice
                 ' waits until tab 1 is next opened, through _isReCalculate.
                 Dim index As Integer = Me.tabMain.SelectedIndex
                 Select Case index
-                    Case 1
+                    Case SelectionDeviceTabIndex.Information
                         SetInformationSheet()
                         Me._isReCalculate = False
                     Case Else
@@ -182,7 +182,7 @@ Partial Public Class SelectionDevice
             ' 選択されたタブ
             Dim index As Integer = Me.tabMain.SelectedIndex
             Select Case index
-                Case 1
+                Case SelectionDeviceTabIndex.Information
                     ' The information sheet is rebuilt only when an input has flagged
                     ' recalculation. The graph on tab 2 and the cost settings on tab 3 are
                     ' refreshed on every visit.
@@ -190,10 +190,10 @@ Partial Public Class SelectionDevice
                         Me.SetInformationSheet()
                         Me._isReCalculate = False
                     End If
-                Case 2
+                Case SelectionDeviceTabIndex.SystemImage
                     ' グラフを復活させる
                     Me._drawImage.Draw()
-                Case 3
+                Case SelectionDeviceTabIndex.Cost
                     Me.SetCostSetting()
             End Select
         Catch ex As Exception

@@ -392,7 +392,7 @@ Partial Public Class SelectionDevice
                 If MainForm.HistoryList.ProjectHistory.SameProjectCheck(ShowProject.FilePath) Then
                     ' The path is cleared again so the next save asks for a new file name.
                     ShowProject.FilePath = String.Empty
-                    Throw New ApplicationException(Me.MessageManager.GetMessage(144))
+                    Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoProjectInformation.ErrorMessageSameProject))
                 End If
             End If
 
@@ -418,7 +418,7 @@ Partial Public Class SelectionDevice
             Throw
         Catch ex As Exception
             Trace.Write(ex)
-            Throw New Exception(Me.MessageManager.GetMessage(241), ex)
+            Throw New Exception(Me.MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageSaveProject), ex)
         End Try
     End Function
 

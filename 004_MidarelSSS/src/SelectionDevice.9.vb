@@ -292,11 +292,11 @@ Partial Public Class SelectionDevice
         If String.IsNullOrEmpty(cboCountry.Text) = True Then
             ' Each failed check throws an ApplicationException carrying a message ID, so only the
             ' first failing rule is reported.
-            Throw New ApplicationException(MessageManager.GetMessage(242))
+            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageCountry))
         End If
         '都市未選択
         If String.IsNullOrEmpty(cboCity.Text) = True Then
-            Dim ex As New ApplicationException(MessageManager.GetMessage(243))
+            Dim ex As New ApplicationException(MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageCity))
             Throw ex
         End If
 
@@ -305,7 +305,7 @@ Partial Public Class SelectionDevice
         If nudOutdoorTemperatureMax.Value < nudOutdoorTemperatureMin.Value Then
             ' Equal minimum and maximum outdoor temperatures pass; only a maximum below the
             ' minimum is rejected.
-            Throw New ApplicationException(MessageManager.GetMessage(273))
+            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageRunTemperature))
         End If
         '入力情報の終了時刻が開始時刻より前に設定されている場合(年月が一致しても比較は行われる)
         If dtpHeatPeriodStart.Value >= dtpHeatPeriodEnd.Value OrElse dtpHeatPeriodStart2.Value >= dtpHeatPeriodEnd2.Value _
@@ -318,12 +318,12 @@ Partial Public Class SelectionDevice
             ' Both heating periods must end strictly after they start. All four dates must share
             ' the year of the first start, and they must lie between 1 January and 31 December of
             ' that year.
-            Throw New ApplicationException(MessageManager.GetMessage(275))
+            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageHeatingRunTime))
         End If
         ' The first heating period must end strictly before the second starts, so touching or
         ' overlapping periods are rejected.
         If dtpHeatPeriodEnd.Value >= dtpHeatPeriodStart2.Value Then
-            Throw New ApplicationException(MessageManager.GetMessage(276))
+            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageHeatingDate))
         End If
         If chkUseCooling.Checked Then
             ' Cooling is validated only when enabled. Its period must increase strictly, stay
@@ -335,7 +335,7 @@ Partial Public Class SelectionDevice
                 Convert.ToDateTime(String.Format("{0}/1/1", dtpCoolPeriodStart.Value.Year.ToString), System.Globalization.CultureInfo.InvariantCulture) _
              OrElse dtpCoolPeriodEnd.Value > _
                 Convert.ToDateTime(String.Format("{0}/12/31", dtpCoolPeriodStart.Value.Year.ToString), System.Globalization.CultureInfo.InvariantCulture) Then
-                Throw New ApplicationException(MessageManager.GetMessage(277))
+                Throw New ApplicationException(MessageManager.GetMessage(MessageNoSelectionDevice.ErrorMessageCoolingRunTime))
             End If
         End If
     End Sub

@@ -40,7 +40,7 @@ Partial Public Class Setting
                 If Not ChangeCheck() Then
                     Return
                 End If
-                Dim result As DialogResult = ShowConfirmMessage(611, MessageBoxButtons.YesNoCancel)
+                Dim result As DialogResult = ShowConfirmMessage(MessageNoSettings.MessageCloseCheck, MessageBoxButtons.YesNoCancel)
                 ' Yes validates first. A failing check throws ApplicationException, which is shown
                 ' and cancels the close so the input can be corrected. No closes without saving.
                 If result = Windows.Forms.DialogResult.Yes Then
@@ -57,7 +57,7 @@ Partial Public Class Setting
             e.Cancel = True
         Catch ex As Exception
             ' Any other error is shown, but the close goes ahead.
-            ShowErrorMessage(641, ex)
+            ShowErrorMessage(MessageNoSettings.ErrorMessageSaveSettings, ex)
         End Try
     End Sub
 
@@ -68,7 +68,7 @@ Partial Public Class Setting
             '[^̍X
             SettingCheck()
 
-            If ShowConfirmMessage(612) <> Windows.Forms.DialogResult.OK Then
+            If ShowConfirmMessage(MessageNoSettings.MessageSaveCheck) <> Windows.Forms.DialogResult.OK Then
                 Return
             End If
 
@@ -77,7 +77,7 @@ Partial Public Class Setting
         Catch ex As ApplicationException
             ShowApplicationException(ex)
         Catch ex As Exception
-            ShowErrorMessage(641, ex)
+            ShowErrorMessage(MessageNoSettings.ErrorMessageSaveSettings, ex)
         End Try
     End Sub
 
@@ -127,7 +127,7 @@ Partial Public Class Setting
                 Return
             End If
 
-            Dim result As DialogResult = ShowConfirmMessage(615, tlscboSetting.Text)
+            Dim result As DialogResult = ShowConfirmMessage(MessageNoSettings.MessageSettingDeleteCheck, tlscboSetting.Text)
             If result <> Windows.Forms.DialogResult.OK Then
                 Return
             End If
@@ -157,7 +157,7 @@ Partial Public Class Setting
             '1000ȏ̏ꍇޯ޳
             If String.IsNullOrEmpty(equipmentid) Then
                 ' An empty ID means no free device ID is left, so nothing is added.
-                ShowWarningMessage(672)
+                ShowWarningMessage(MessageNoSettings.WarningMessageLocalIdMax)
                 Return
             End If
 
@@ -225,7 +225,7 @@ Partial Public Class Setting
                         ' Only the Device entry at the active row's position is deleted, and only
                         ' after confirmation 614. Cancelling leaves every list unchanged.
                         If activeRow = Holder Then
-                            Dim result As DialogResult = ShowConfirmMessage(614, Me.Name)
+                            Dim result As DialogResult = ShowConfirmMessage(MessageNoSettings.MessageChargeDeleteCheck, Me.Name)
                             If result <> Windows.Forms.DialogResult.OK Then
                                 Exit Sub
                             End If
@@ -352,7 +352,7 @@ Partial Public Class Setting
                 ' edits are saved and the electricity initial cost is recomputed before the value
                 ' goes to column 1, row 0 of shtInitialCost. DirectCast throws if Electricity is
                 ' not an EnergyTemplateEntity, and the error is then shown.
-                Case 4
+                Case SettingsMainTabIndex.OtherFuel
                     '݂̃VgĂP[gp[ۑ
                     UpdateCostList()
 
@@ -389,7 +389,7 @@ Partial Public Class Setting
 
                     '\
                     shtDisplayItem.ActiveCell.Value = CInt(DisplayType.show)
-                    ShowWarningMessage(671)
+                    ShowWarningMessage(MessageNoSettings.WarningMessageDisplayItem)
                 End If
 
             End If
@@ -528,7 +528,7 @@ Partial Public Class Setting
                     ' During initialisation the type switches without asking.
                     If Not _isInitial Then
                         '\ύX˗
-                        Dim ans As DialogResult = ShowConfirmMessage(613)
+                        Dim ans As DialogResult = ShowConfirmMessage(MessageNoSettings.MessageTypeChangeCheck)
                         ' Re-checking the previous button fires that button's handler.
                         ' _oldAccountType still equals that type, so the handler returns without a
                         ' second prompt and the new type is abandoned.
@@ -584,7 +584,7 @@ Partial Public Class Setting
                 If _oldAccountType <> AccountTypes.Weekday Then
                     If Not _isInitial Then
                         '\ύX˗
-                        Dim ans As DialogResult = ShowConfirmMessage(613)
+                        Dim ans As DialogResult = ShowConfirmMessage(MessageNoSettings.MessageTypeChangeCheck)
                         ' Cancel restores the previous button exactly as in
                         ' rdoAccountType1_CheckedChanged.
                         If ans = Windows.Forms.DialogResult.Cancel Then
@@ -635,7 +635,7 @@ Partial Public Class Setting
                 If _oldAccountType <> AccountTypes.Day Then
                     If Not _isInitial Then
                         '\ύX˗
-                        Dim ans As DialogResult = ShowConfirmMessage(613)
+                        Dim ans As DialogResult = ShowConfirmMessage(MessageNoSettings.MessageTypeChangeCheck)
                         ' Cancel restores the previous button exactly as in
                         ' rdoAccountType1_CheckedChanged.
                         If ans = Windows.Forms.DialogResult.Cancel Then

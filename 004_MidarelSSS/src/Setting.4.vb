@@ -178,7 +178,7 @@ Partial Public Class Setting
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         Try
             ' 確認メッセージから「OK」が押された場合
-            If Me.ShowConfirmMessage(614) <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If Me.ShowConfirmMessage(MessageNoSettings.MessageChargeDeleteCheck) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
             ' 変動費計算方式の行をアクティブセルから削除
             shtQuantityAccountType.RemoveRow(shtQuantityAccountType.ActivePosition.Row, False)

@@ -37,7 +37,7 @@ Partial Public Class Setting
 
             ' This assumes at least one profile exists. An empty collection throws here, the Catch
             ' below shows the error, and none of the later handlers are attached.
-            Me._newApplicationSetting.SettingCollection(0).SettingName = Me.MessageManager.GetMessage(601)
+            Me._newApplicationSetting.SettingCollection(0).SettingName = Me.MessageManager.GetMessage(MessageNoSettings.NormalMessageDefaultName)
 
             'コンボボックス
             tlscboSetting.ComboBox.DataSource = Me._newApplicationSetting.SettingCollection.ToArray

@@ -153,7 +153,7 @@ Partial Public Class Setting
     ''' </summary>
     Private Sub SettingCheck()
         If String.IsNullOrEmpty(txtCurrency.Text) Then
-            Throw New ApplicationException(MessageManager.GetMessage(642))
+            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageCurrencySettings))
         End If
         Select Case True
             'アカウント数増減なしの場合
@@ -164,18 +164,18 @@ Partial Public Class Setting
                         ' Equal thresholds pass because only High below Low fails. For example,
                         ' Low 10 and High 10 is accepted.
                         If nudAccountType2High.Value < nudAccountType2Low.Value Then
-                            Throw New ApplicationException(MessageManager.GetMessage(644))
+                            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageAccount2LH))
                         End If
                     Case rdoAccountType3.Checked
                         ' The three-tier checks run in this order: Middle against Low, then High
                         ' against Low, then High against Middle. For example, Low 10, Middle 20
                         ' and High 15 fails on the last check with message 645.
                         If nudAccountType3Middle.Value < nudAccountType3Low.Value Then
-                            Throw New ApplicationException(MessageManager.GetMessage(643))
+                            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageAccount1LM))
                         ElseIf nudAccountType3High.Value < nudAccountType3Low.Value Then
-                            Throw New ApplicationException(MessageManager.GetMessage(644))
+                            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageAccount2LH))
                         ElseIf nudAccountType3High.Value < nudAccountType3Middle.Value Then
-                            Throw New ApplicationException(MessageManager.GetMessage(645))
+                            Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageAccount3MH))
                         End If
                 End Select
         End Select
@@ -190,7 +190,7 @@ Partial Public Class Setting
                     ' values fails with message 646. Rows are checked top down and stop at the
                     ' first bad one.
                     If decreasingLow >= decreasingHigh Then
-                        Throw New ApplicationException(MessageManager.GetMessage(646))
+                        Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageQuantityCharge))
                     End If
                     'アカウント数が減少する場合
                     Select Case True
@@ -199,15 +199,15 @@ Partial Public Class Setting
                             ' Column 3 must be at least column 5. With three tiers, column 4 must
                             ' also be at least column 5, and column 3 at least column 4.
                             If Not (Convert.ToDouble(shtQuantityAccountType(3, row).Value) >= Convert.ToDouble(shtQuantityAccountType(5, row).Value)) Then
-                                Throw New ApplicationException(MessageManager.GetMessage(648))
+                                Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageQuantity2LH))
                             End If
                         Case rdoAccountType3.Checked
                             If Not (Convert.ToDouble(shtQuantityAccountType(4, row).Value) >= Convert.ToDouble(shtQuantityAccountType(5, row).Value)) Then
-                                Throw New ApplicationException(MessageManager.GetMessage(647))
+                                Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageQuantity1LM))
                             ElseIf Not (Convert.ToDouble(shtQuantityAccountType(3, row).Value) >= Convert.ToDouble(shtQuantityAccountType(5, row).Value)) Then
-                                Throw New ApplicationException(MessageManager.GetMessage(648))
+                                Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageQuantity2LH))
                             ElseIf Not (Convert.ToDouble(shtQuantityAccountType(3, row).Value) >= Convert.ToDouble(shtQuantityAccountType(4, row).Value)) Then
-                                Throw New ApplicationException(MessageManager.GetMessage(649))
+                                Throw New ApplicationException(MessageManager.GetMessage(MessageNoSettings.ErrorMessageQuantity3MH))
                             End If
                     End Select
                 Next

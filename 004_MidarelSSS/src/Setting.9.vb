@@ -11,7 +11,7 @@ Partial Public Class Setting
         ' The device menu and the device toolbar buttons show only when the second main tab
         ' and the fifth cost tab are both selected. Any other tab combination hides them and
         ' also disables the delete item.
-        If tabMain.SelectedIndex = 1 AndAlso tabCost.SelectedIndex = 4 Then
+        If tabMain.SelectedIndex = SettingsMainTabIndex.Cost AndAlso tabCost.SelectedIndex = SettingsCostTabIndex.LocalSupplyDevice Then
             mnuDevice.Enabled = True
             mnusubAddDevice.Enabled = True
             tlssepDevice.Available = True

@@ -32,7 +32,7 @@ Partial Public Class TemperatureExport
 
             Using dlg As New ProgressDialog
                 dlg.Text = Me.Text
-                dlg.Message = Me.MessageManager.GetMessage(502)
+                dlg.Message = Me.MessageManager.GetMessage(MessageNoTemperatureExport.NormalMessageExport)
 
                 controller = New TemperatureController(Me.CountryInformationCollection, Me.MessageManager)
                 controller.SynchronizingObject = Me
@@ -165,32 +165,32 @@ Partial Public Class TemperatureExport
 
     Private Sub CheckBeforeExport()
         If String.IsNullOrEmpty(Me.cboExportType.Text) Then
-            Throw New ApplicationException(Me.MessageManager.GetMessage(541))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureExport.ErrorMessageExportType))
         End If
 
         ' Which fields are required depends on their Enabled state, which
         ' cboExportType_SelectedIndexChanged sets from the export type.
         If Me.cboCountry.Enabled Then
             If String.IsNullOrEmpty(Me.cboCountry.Text) Then
-                Throw New ApplicationException(Me.MessageManager.GetMessage(542))
+                Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureExport.ErrorMessageCountry))
             End If
         End If
 
         If Me.cboCity.Enabled Then
             If String.IsNullOrEmpty(Me.cboCity.Text) Then
-                Throw New ApplicationException(Me.MessageManager.GetMessage(543))
+                Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureExport.ErrorMessageCity))
             End If
         End If
 
         ' The text box is read-only, so a path comes only from the save dialog.
         If Me.txtExportFile.Enabled Then
             If String.IsNullOrEmpty(Me.txtExportFile.Text) Then
-                Throw New ApplicationException(Me.MessageManager.GetMessage(544))
+                Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureExport.ErrorMessageExportFile))
             End If
         End If
 
         If Me.CountryInformationCollection.Country Is Nothing Then
-            Throw New ApplicationException(Me.MessageManager.GetMessage(545))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureExport.ErrorMessageCountryInformationFile))
         End If
     End Sub
 #End Region

@@ -48,7 +48,7 @@ Public Class TemperatureImport
             Using dialog As ProgressDialog = New ProgressDialog()
 
                 dialog.Text = Me.Text
-                dialog.Message = Me.MessageManager.GetMessage(402)
+                dialog.Message = Me.MessageManager.GetMessage(MessageNoTemperatureImport.NormalMessageImport)
 
                 Dim temperatureController As Controller.TemperatureController = New Controller.TemperatureController(CountryInformationCollection, Me.MessageManager)
 
@@ -216,15 +216,15 @@ Public Class TemperatureImport
     Private Sub CheckBeforeImport()
 
         If String.IsNullOrEmpty(Me.cboCountry.Text) Then
-            Throw New ApplicationException(Me.MessageManager.GetMessage(441))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureImport.ErrorMessageCountry))
         End If
 
         If String.IsNullOrEmpty(Me.cboCity.Text) Then
-            Throw New ApplicationException(Me.MessageManager.GetMessage(442))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureImport.ErrorMessageCity))
         End If
 
         If String.IsNullOrEmpty(Me.txtImportFile.Text) Then
-            Throw New ApplicationException(Me.MessageManager.GetMessage(443))
+            Throw New ApplicationException(Me.MessageManager.GetMessage(MessageNoTemperatureImport.ErrorMessageImportFile))
         End If
 
     End Sub

@@ -91,17 +91,17 @@ Public Class TemperatureController
             End Select
 
             '保存処理
-            SetProgress(Message.GetMessage(503))
+            SetProgress(Message.GetMessage(MessageNoTemperatureExport.NormalMessageExportSave))
             ' An exception in any copy above skips this save, so a failed export writes no file at
             ' all.
             _excelController.ExcelSave(Filepath)
             SetProgress()
 
             '成功イベント
-            OnProcessStateChange(ProcessState.Successful, Message.GetMessage(501))
+            OnProcessStateChange(ProcessState.Successful, Message.GetMessage(MessageNoTemperatureExport.NormalMessageExportFinish))
         Catch ex As Exception
             '例外イベント
-            OnProcessStateChange(ProcessState.Exception, Message.GetMessage(547), ex)
+            OnProcessStateChange(ProcessState.Exception, Message.GetMessage(MessageNoTemperatureExport.ErrorMessageExport), ex)
         Finally
             _excelController.Dispose()
         End Try
@@ -149,7 +149,7 @@ Public Class TemperatureController
             temperatures.Add(temperature.Temperature.ToString)
         Next
 
-        _excelController.SetValues(1, 3, temperatures.ToArray())
+        _excelController.SetValues(TemperatureExcelRow.StartDataRow, TemperatureExcelColumn.Temperature, temperatures.ToArray())
         SetProgress()
     End Sub
 
@@ -168,10 +168,10 @@ Public Class TemperatureController
                 SetProgress()
 
                 ' ヘッダーの内容を確認する
-                If Not (Convert.ToString(Excel.GetValue(0, 0)).Equals("Month", StringComparison.InvariantCulture) _
-                        AndAlso Convert.ToString(Excel.GetValue(1, 0)).Equals("Day", StringComparison.InvariantCulture) _
-                        AndAlso Convert.ToString(Excel.GetValue(2, 0)).Equals("Hour", StringComparison.InvariantCulture) _
-                        AndAlso Convert.ToString(Excel.GetValue(3, 0)).Equals("DBT (C)", StringComparison.InvariantCulture)) Then
+                If Not (Convert.ToString(Excel.GetValue(TemperatureExcelColumn.Month, TemperatureExcelRow.Header)).Equals("Month", StringComparison.InvariantCulture) _
+                        AndAlso Convert.ToString(Excel.GetValue(TemperatureExcelColumn.Day, TemperatureExcelRow.Header)).Equals("Day", StringComparison.InvariantCulture) _
+                        AndAlso Convert.ToString(Excel.GetValue(TemperatureExcelColumn.Hour, TemperatureExcelRow.Header)).Equals("Hour", StringComparison.InvariantCulture) _
+                        AndAlso Convert.ToString(Excel.GetValue(TemperatureExcelColumn.Temperature, TemperatureExcelRow.Header)).Equals("DBT (C)", StringComparison.InvariantCulture)) Then
                     ' The header must match exactly and case-sensitively, and a blank cell
                     ' converts to an empty string and fails. ApplicationException sends this case
                     ' to the Warning branch with message 445, not to message 444.
@@ -184,15 +184,15 @@ Public Class TemperatureController
                 SetProgress()
 
                 'Month(8760) / Day(366) / Hour(8784) / DBT(8784)
-                Dim values As Array = Excel.GetValues(1, 8760, 0, 4)
+                Dim values As Array = Excel.GetValues(TemperatureExcelRow.StartDataRow, TemperatureExcelRow.RowCount, TemperatureExcelColumn.Month, 4)
                 For i As Integer = 0 To values.GetLength(0) - 1
                     Dim temperature As New TemperatureEntity()
                     ' Convert turns an empty cell (Nothing) into 0 instead of failing, and text
                     ' cells are parsed with the current culture.
-                    temperature.Month = Convert.ToInt32(values.GetValue(i, 0))
-                    temperature.Day = Convert.ToInt32(values.GetValue(i, 1))
-                    temperature.Hour = Convert.ToInt32(values.GetValue(i, 2))
-                    temperature.Temperature = Convert.ToDouble(values.GetValue(i, 3))
+                    temperature.Month = Convert.ToInt32(values.GetValue(i, TemperatureExcelColumn.Month))
+                    temperature.Day = Convert.ToInt32(values.GetValue(i, TemperatureExcelColumn.Day))
+                    temperature.Hour = Convert.ToInt32(values.GetValue(i, TemperatureExcelColumn.Hour))
+                    temperature.Temperature = Convert.ToDouble(values.GetValue(i, TemperatureExcelColumn.Temperature))
 
                     cityInformationEntity.Temperature.Add(temperature)
                 Next
@@ -224,14 +224,14 @@ Public Class TemperatureController
             End Using
 
             '成功イベント
-            OnProcessStateChange(ProcessState.Successful, Message.GetMessage(401))
+            OnProcessStateChange(ProcessState.Successful, Message.GetMessage(MessageNoTemperatureImport.NormalMessageImportFinish))
 
         Catch ex As ApplicationException
             '例外イベント
-            OnProcessStateChange(ProcessState.Warning, Message.GetMessage(445), ex)
+            OnProcessStateChange(ProcessState.Warning, Message.GetMessage(MessageNoTemperatureImport.ErrorMessageNotTemperatureFile), ex)
         Catch ex As Exception
             '例外イベント
-            OnProcessStateChange(ProcessState.Exception, Message.GetMessage(444), ex)
+            OnProcessStateChange(ProcessState.Exception, Message.GetMessage(MessageNoTemperatureImport.ErrorMessageImport), ex)
         End Try
     End Sub
 
