@@ -704,8 +704,8 @@ Partial Public Class SelectionDevice
             Me._currentUnitCost.OutdoorUnit.UseCheck = True
             ' 選択した列の情報を表示する
             Me.lblUnitInformation.Text = String.Empty
-            Me.lblUnitInformation.Text &= String.Format("[{0}] {1} ", Me.shtSelectUnit.ColumnHeaders(1, 0).Value.ToString(), _currentUnitCost.OutdoorUnit.UnitName)
-            Me.lblUnitInformation.Text &= String.Format(" [{0}] {1}", Me.shtSelectUnit.ColumnHeaders(2, 0).Value.ToString(), _currentUnitCost.HydroUnit.UnitName)
+            Me.lblUnitInformation.Text &= String.Format("[{0}] {1} ", Me.shtSelectUnit.ColumnHeaders(SelectUnitColumn.Outdoor, 0).Value.ToString(), _currentUnitCost.OutdoorUnit.UnitName)
+            Me.lblUnitInformation.Text &= String.Format(" [{0}] {1}", Me.shtSelectUnit.ColumnHeaders(SelectUnitColumn.Hydro, 0).Value.ToString(), _currentUnitCost.HydroUnit.UnitName)
 
             ' シートの情報更新
             Me.SetInformationSheet(e.Range.Position.Row)

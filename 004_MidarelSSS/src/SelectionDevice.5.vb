@@ -357,12 +357,12 @@ Partial Public Class SelectionDevice
                         ' Row i is read from manager i, so the sheet must have no more rows than
                         ' there are managers.
                         Dim unit As New DisplayResultCalculater(Settings, _calculationManagers(i))
-                        shtSelectUnit.SetValue(3, i, unit.GetCapacityRequirementFormat(addPriceFlag)) '暖房最大負荷
-                        shtSelectUnit.SetValue(5, i, unit.GetPowerConsumptionFormat(addPriceFlag)) '消費電力
-                        shtSelectUnit.SetValue(7, i, unit.GetSeasonalCopFormat(addPriceFlag)) 'シーズンCOP
-                        shtSelectUnit.SetValue(8, i, unit.GetSpareCapacityFormat) '余力
-                        shtSelectUnit.SetValue(4, i, unit.GetCapacityCoveredHpFormat) '必要能力
-                        shtSelectUnit.SetValue(6, i, unit.GetEnergyCostElectricityFormat(addPriceFlag)) '消費エネルギー
+                        shtSelectUnit.SetValue(SelectUnitColumn.CapacityRequirement, i, unit.GetCapacityRequirementFormat(addPriceFlag)) '暖房最大負荷
+                        shtSelectUnit.SetValue(SelectUnitColumn.PowerConsumption, i, unit.GetPowerConsumptionFormat(addPriceFlag)) '消費電力
+                        shtSelectUnit.SetValue(SelectUnitColumn.SeasonalCOP, i, unit.GetSeasonalCopFormat(addPriceFlag)) 'シーズンCOP
+                        shtSelectUnit.SetValue(SelectUnitColumn.SpareCapacity, i, unit.GetSpareCapacityFormat) '余力
+                        shtSelectUnit.SetValue(SelectUnitColumn.CapacityCoveredByHP, i, unit.GetCapacityCoveredHpFormat) '必要能力
+                        shtSelectUnit.SetValue(SelectUnitColumn.EnergyCost, i, unit.GetEnergyCostElectricityFormat(addPriceFlag)) '消費エネルギー
 
                         ' Units that are not recommended stay in the list but are greyed out.
                         shtSelectUnit.Rows(i).BackColor = If(unit.IsRecommend, SystemColors.Window, Color.LightGray)

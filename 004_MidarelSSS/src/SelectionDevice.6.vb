@@ -179,8 +179,8 @@ Partial Public Class SelectionDevice
             SheetAdjust.AdjustSheetHeight(shtOutputFunction, shtOutputFunction.MaxRows)
             SheetAdjust.AdjustSheetWidth(shtCost)
             '选择配置宽度调整
-            shtSelectUnit.Columns(8).Width += shtSelectUnit.Columns(0).Width - Convert.ToInt32(shtSelectUnit.Columns(0).Tag)
-            shtSelectUnit.Columns(0).Width = Convert.ToInt32(shtSelectUnit.Columns(0).Tag)
+            shtSelectUnit.Columns(SelectUnitColumn.SpareCapacity).Width += shtSelectUnit.Columns(SelectUnitColumn.Radio).Width - Convert.ToInt32(shtSelectUnit.Columns(SelectUnitColumn.Radio).Tag)
+            shtSelectUnit.Columns(SelectUnitColumn.Radio).Width = Convert.ToInt32(shtSelectUnit.Columns(SelectUnitColumn.Radio).Tag)
 
             shtSelectUnit.AutofitRowHeight()
 
@@ -227,15 +227,15 @@ Partial Public Class SelectionDevice
             shtSelectUnit(1, iRowIndex).Tag = iUnit.Outdoor.UnitID
             shtSelectUnit(2, iRowIndex).Tag = iUnit.Hydro.UnitID
 
-            shtSelectUnit.SetValue(1, iRowIndex, iUnit.Outdoor.UnitName)
-            shtSelectUnit.SetValue(2, iRowIndex, iUnit.Hydro.UnitName)
+            shtSelectUnit.SetValue(SelectUnitColumn.Outdoor, iRowIndex, iUnit.Outdoor.UnitName)
+            shtSelectUnit.SetValue(SelectUnitColumn.Hydro, iRowIndex, iUnit.Hydro.UnitName)
 
-            shtSelectUnit.SetValue(3, iRowIndex, "-")
-            shtSelectUnit.SetValue(5, iRowIndex, "-")
-            shtSelectUnit.SetValue(7, iRowIndex, "-")
-            shtSelectUnit.SetValue(8, iRowIndex, "-")
-            shtSelectUnit.SetValue(4, iRowIndex, "-")
-            shtSelectUnit.SetValue(6, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.CapacityRequirement, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.PowerConsumption, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.SeasonalCOP, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.SpareCapacity, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.CapacityCoveredByHP, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.EnergyCost, iRowIndex, "-")
 
             shtSelectUnit.Rows(iRowIndex).BackColor = System.Drawing.SystemColors.Window
         Next

@@ -58,7 +58,7 @@ Partial Public Class SelectionDevice
             Next
         End If
 
-        shtSelectUnit.ColumnHeaders(6, 2).Value = currency
+        shtSelectUnit.ColumnHeaders(SelectUnitColumn.EnergyCost, 2).Value = currency
 
         For Each item As OtherDisplaySettingEntity In Settings.DisplayAndUnitSetting.OtherDisplaySettingList
             Select Case item.ItemNo
@@ -114,7 +114,7 @@ Partial Public Class SelectionDevice
                 Case OtherDisplaySettings.能力単位
                     Me.lblRequiredCapacityUnit.Text = item.SelectItemName
 
-                    shtSelectUnit.ColumnHeaders(8, 2).Value = item.SelectItemName
+                    shtSelectUnit.ColumnHeaders(SelectUnitColumn.SpareCapacity, 2).Value = item.SelectItemName
 
                     ' This has the same order rule as temperature: convert from the old unit
                     ' first, then store the new one.
@@ -128,8 +128,8 @@ Partial Public Class SelectionDevice
                     End If
 
                 Case OtherDisplaySettings.能力計算単位
-                    shtSelectUnit.ColumnHeaders(3, 2).Value = item.SelectItemName
-                    shtSelectUnit.ColumnHeaders(5, 2).Value = item.SelectItemName
+                    shtSelectUnit.ColumnHeaders(SelectUnitColumn.CapacityRequirement, 2).Value = item.SelectItemName
+                    shtSelectUnit.ColumnHeaders(SelectUnitColumn.PowerConsumption, 2).Value = item.SelectItemName
                     'Kw・/・Kw
                     Dim checkNumberEdit As New NumberEditor
                     SheetAdjust.SetNumberEditSeparator(checkNumberEdit, separator, pieriod)
@@ -247,16 +247,16 @@ Partial Public Class SelectionDevice
             checkMoneyNumberEditor.DisplayFormat = New NumberFormat("###,###,##0" & digitFormatRight, "$ ", "", "$ -", "", "\" & currency & " 0" & digitFormatCurrency, "\" & currency & " 0" & digitFormatCurrency)
             ' Columns 3 to 6 share one currency editor. Column 2 takes whole numbers only and
             ' shows "-" for zero.
-            shtCost.Columns(4).Editor = checkMoneyNumberEditor
-            shtCost.Columns(5).Editor = checkMoneyNumberEditor
-            shtCost.Columns(3).Editor = checkMoneyNumberEditor
-            shtCost.Columns(6).Editor = checkMoneyNumberEditor
+            shtCost.Columns(TotalCostColumn.MaterialCost).Editor = checkMoneyNumberEditor
+            shtCost.Columns(TotalCostColumn.InstallCost).Editor = checkMoneyNumberEditor
+            shtCost.Columns(TotalCostColumn.EquipmentCost).Editor = checkMoneyNumberEditor
+            shtCost.Columns(TotalCostColumn.TotalCost).Editor = checkMoneyNumberEditor
 
             checkMoneyNumberEditor = New NumberEditor
             SheetAdjust.SetNumberEditSeparator(checkMoneyNumberEditor, separator, pieriod)
             checkMoneyNumberEditor.Format = New NumberFormat("###,###,###", "", "", "-", "", "", "")
             checkMoneyNumberEditor.DisplayFormat = New NumberFormat("###,###,##0", "", "", "-", "", "-", "-")
-            shtCost.Columns(2).Editor = checkMoneyNumberEditor
+            shtCost.Columns(TotalCostColumn.UnitQuantity).Editor = checkMoneyNumberEditor
 
             ' Cost values are refreshed here only while the cost tab is shown.
             If tabMain.SelectedTab.Equals(tpgCost) Then

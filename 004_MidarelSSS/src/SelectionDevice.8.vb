@@ -187,12 +187,12 @@ Partial Public Class SelectionDevice
             If _currentUnitCost.HydroUnit.UseCheck Then
                 ' The type text is taken from the selection sheet headers: column 2 for the
                 ' hydro unit, column 1 for the outdoor unit.
-                _currentUnitCost.HydroUnit.UnitTypeName = shtSelectUnit.ColumnHeaders(2, 0).Value.ToString()
+                _currentUnitCost.HydroUnit.UnitTypeName = shtSelectUnit.ColumnHeaders(SelectUnitColumn.Hydro, 0).Value.ToString()
                 _currentUnitCost.HydroUnit.UnitQuantity = 1
                 costSheetList.Add(_currentUnitCost.HydroUnit)
             End If
             If _currentUnitCost.OutdoorUnit.UseCheck Then
-                _currentUnitCost.OutdoorUnit.UnitTypeName = shtSelectUnit.ColumnHeaders(1, 0).Value.ToString()
+                _currentUnitCost.OutdoorUnit.UnitTypeName = shtSelectUnit.ColumnHeaders(SelectUnitColumn.Outdoor, 0).Value.ToString()
                 _currentUnitCost.OutdoorUnit.UnitQuantity = 1
                 costSheetList.Add(_currentUnitCost.OutdoorUnit)
             End If
@@ -303,14 +303,14 @@ Partial Public Class SelectionDevice
                 shtCost.MaxRows += 1
                 Dim rowIndex As Integer = shtCost.MaxRows - 1
 
-                shtCost.SetValue(0, rowIndex, Unit.UnitTypeName)
-                shtCost.SetValue(1, rowIndex, Unit.UnitName)
-                shtCost.SetValue(2, rowIndex, Unit.UnitQuantity)
-                shtCost.SetValue(3, rowIndex, Unit.EquipmentCost * Unit.UnitQuantity)
-                shtCost.SetValue(4, rowIndex, Unit.MaterialCost * Unit.UnitQuantity)
-                shtCost.SetValue(5, rowIndex, Unit.InstallCost * Unit.UnitQuantity)
+                shtCost.SetValue(TotalCostColumn.UnitType, rowIndex, Unit.UnitTypeName)
+                shtCost.SetValue(TotalCostColumn.UnitName, rowIndex, Unit.UnitName)
+                shtCost.SetValue(TotalCostColumn.UnitQuantity, rowIndex, Unit.UnitQuantity)
+                shtCost.SetValue(TotalCostColumn.EquipmentCost, rowIndex, Unit.EquipmentCost * Unit.UnitQuantity)
+                shtCost.SetValue(TotalCostColumn.MaterialCost, rowIndex, Unit.MaterialCost * Unit.UnitQuantity)
+                shtCost.SetValue(TotalCostColumn.InstallCost, rowIndex, Unit.InstallCost * Unit.UnitQuantity)
                 ' Column 6 is filled only on the summary row, so it is disabled on item rows.
-                shtCost.Item(6, rowIndex).Enabled = False
+                shtCost.Item(TotalCostColumn.TotalCost, rowIndex).Enabled = False
                 equipmentCost += Unit.EquipmentCost * Unit.UnitQuantity
                 materialCost += Unit.MaterialCost * Unit.UnitQuantity
                 installCost += Unit.InstallCost * Unit.UnitQuantity
@@ -320,17 +320,17 @@ Partial Public Class SelectionDevice
             ' case every sum is 0.
             shtCost.MaxRows += 1
             Dim cRowsIndex As Integer = shtCost.MaxRows - 1
-            shtCost.Item(0, cRowsIndex).Enabled = False
-            shtCost.SetValue(1, cRowsIndex, shtCost.ColumnHeaders(6, 0).Value.ToString())
+            shtCost.Item(TotalCostColumn.UnitType, cRowsIndex).Enabled = False
+            shtCost.SetValue(TotalCostColumn.UnitName, cRowsIndex, shtCost.ColumnHeaders(TotalCostColumn.TotalCost, 0).Value.ToString())
             ' Quantity 0 on the summary row keeps it from reading as one more unit.
-            shtCost.SetValue(2, cRowsIndex, 0)
-            shtCost.SetValue(3, cRowsIndex, equipmentCost)
-            shtCost.SetValue(4, cRowsIndex, materialCost)
-            shtCost.SetValue(5, cRowsIndex, installCost)
+            shtCost.SetValue(TotalCostColumn.UnitQuantity, cRowsIndex, 0)
+            shtCost.SetValue(TotalCostColumn.EquipmentCost, cRowsIndex, equipmentCost)
+            shtCost.SetValue(TotalCostColumn.MaterialCost, cRowsIndex, materialCost)
+            shtCost.SetValue(TotalCostColumn.InstallCost, cRowsIndex, installCost)
             ' The same grand total is stored as the electric system's initial cost just below,
             ' so every rebuild of this sheet overwrites that setting. For example, 2000 + 300
             ' + 500 gives 2800 in both places.
-            shtCost.SetValue(6, cRowsIndex, equipmentCost + materialCost + installCost)
+            shtCost.SetValue(TotalCostColumn.TotalCost, cRowsIndex, equipmentCost + materialCost + installCost)
             '電気の金額を再設定する。
             Settings.OtherFuelSetting.Electricity.InitialCost = equipmentCost + materialCost + installCost
 
@@ -340,13 +340,13 @@ Partial Public Class SelectionDevice
 
             shtCost.ColumnHeaders.AllowResize = True
             ' All seven columns are locked, so the cost sheet is display-only.
-            shtCost.Columns(0).Lock = True
-            shtCost.Columns(1).Lock = True
-            shtCost.Columns(2).Lock = True
-            shtCost.Columns(3).Lock = True
-            shtCost.Columns(4).Lock = True
-            shtCost.Columns(5).Lock = True
-            shtCost.Columns(6).Lock = True
+            shtCost.Columns(TotalCostColumn.UnitType).Lock = True
+            shtCost.Columns(TotalCostColumn.UnitName).Lock = True
+            shtCost.Columns(TotalCostColumn.UnitQuantity).Lock = True
+            shtCost.Columns(TotalCostColumn.EquipmentCost).Lock = True
+            shtCost.Columns(TotalCostColumn.MaterialCost).Lock = True
+            shtCost.Columns(TotalCostColumn.InstallCost).Lock = True
+            shtCost.Columns(TotalCostColumn.TotalCost).Lock = True
             shtCost.ViewMode = ViewMode.Normal
         Finally
             shtCost.EndUpdate()
