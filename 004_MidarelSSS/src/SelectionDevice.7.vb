@@ -443,7 +443,7 @@ Partial Public Class SelectionDevice
 
             ' The last row is a copy of row 0 and is used when the week display starts on another
             ' day. It must be refreshed after the cells are coloured and before StartWeekSetting.
-            shtHeatingRunTime.Rows(0).Copy(shtHeatingRunTime.MaxRows - 1, CType(3, GrapeCity.Win.ElTabelleSheet.DataTransferMode))
+            shtHeatingRunTime.Rows(WeekSheetRow.Sunday1).Copy(shtHeatingRunTime.MaxRows - 1, GrapeCity.Win.ElTabelleSheet.DataTransferMode.All)
         Else
             '冷房
             For Each run As RunInformationEntity In list
@@ -454,7 +454,7 @@ Partial Public Class SelectionDevice
                 End If
             Next
 
-            shtCoolingRunTime.Rows(0).Copy(shtCoolingRunTime.MaxRows - 1, CType(3, GrapeCity.Win.ElTabelleSheet.DataTransferMode))
+            shtCoolingRunTime.Rows(WeekSheetRow.Sunday1).Copy(shtCoolingRunTime.MaxRows - 1, GrapeCity.Win.ElTabelleSheet.DataTransferMode.All)
         End If
 
         '曜日設定で開始曜日変更を反映

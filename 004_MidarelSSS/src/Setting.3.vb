@@ -359,7 +359,7 @@ Partial Public Class Setting
                     'UV[g
                     UpdateElectricityInitialCost()
                     '\ײقĂ
-                    shtInitialCost.SetValue(1, 0, DirectCast(_showSetting.OtherFuelSetting.Electricity, EnergyTemplateEntity).InitialCost)
+                    shtInitialCost.SetValue(InitialCostColumn.IniCost, 0, DirectCast(_showSetting.OtherFuelSetting.Electricity, EnergyTemplateEntity).InitialCost)
 
                 Case Else
             End Select

@@ -148,15 +148,15 @@ Partial Public Class Setting
             ' The new row's threshold column starts at the column editor's minimum so it stays
             ' inside the editor's allowed range. The cast throws if column 1 does not use a
             ' NumberEditor, and the Catch below reports it.
-            Dim minValue = CType(shtQuantityAccountType.Columns(1).Editor, Editors.NumberEditor).MinValue
+            Dim minValue = CType(shtQuantityAccountType.Columns(QuantityColumn.RentalEnd).Editor, Editors.NumberEditor).MinValue
 
             ' 項目値のセット
-            shtQuantityAccountType.SetValue(0, shtQuantityAccountType.MaxRows - 1, 0.0R)
-            shtQuantityAccountType.SetValue(1, shtQuantityAccountType.MaxRows - 1, minValue)
-            shtQuantityAccountType.SetValue(2, shtQuantityAccountType.MaxRows - 1, 0.0R)
-            shtQuantityAccountType.SetValue(3, shtQuantityAccountType.MaxRows - 1, 0.0R)
-            shtQuantityAccountType.SetValue(4, shtQuantityAccountType.MaxRows - 1, 0.0R)
-            shtQuantityAccountType.SetValue(5, shtQuantityAccountType.MaxRows - 1, 0.0R)
+            shtQuantityAccountType.SetValue(QuantityColumn.RentalStart, shtQuantityAccountType.MaxRows - 1, 0.0R)
+            shtQuantityAccountType.SetValue(QuantityColumn.RentalEnd, shtQuantityAccountType.MaxRows - 1, minValue)
+            shtQuantityAccountType.SetValue(QuantityColumn.Uniform, shtQuantityAccountType.MaxRows - 1, 0.0R)
+            shtQuantityAccountType.SetValue(QuantityColumn.High, shtQuantityAccountType.MaxRows - 1, 0.0R)
+            shtQuantityAccountType.SetValue(QuantityColumn.Middle, shtQuantityAccountType.MaxRows - 1, 0.0R)
+            shtQuantityAccountType.SetValue(QuantityColumn.Low, shtQuantityAccountType.MaxRows - 1, 0.0R)
 
             btnDelete.Enabled = True
 
@@ -388,7 +388,7 @@ Partial Public Class Setting
                     ' shtInitialCost so that both cost sheets keep the same set of active items.
                     Dim isActive As Boolean = Convert.ToBoolean(shtRunningCost.GetValue(e.Position))
 
-                    shtInitialCost.SetValue(0, e.Position.Row, isActive)
+                    shtInitialCost.SetValue(InitialCostColumn.Fuel, e.Position.Row, isActive)
 
                     Select Case e.Position.Row
                         ' Row 0 has no dependent cells to toggle. Row 1 leaves columns 5 and 6 as
@@ -459,7 +459,7 @@ Partial Public Class Setting
             shtInitialCost.BeginUpdate()
             ' The flag is mirrored back to the running cost sheet so the two sheets stay in step
             ' whichever one is edited.
-            shtRunningCost.SetValue(0, e.Position.Row, isActive)
+            shtRunningCost.SetValue(RunningCostColumn.Fuel, e.Position.Row, isActive)
 
             shtInitialCost(1, e.Position.Row).Enabled = isActive
             shtInitialCost(2, e.Position.Row).Enabled = isActive

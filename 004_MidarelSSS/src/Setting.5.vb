@@ -334,7 +334,7 @@ Partial Public Class Setting
                 Next
 
                 '土日と他の曜日は同じものをコピー
-                shtAccountType.Rows(0).Copy(shtAccountType.MaxRows - 1, CType(3, DataTransferMode))
+                shtAccountType.Rows(WeekSheetRow.Sunday1).Copy(shtAccountType.MaxRows - 1, DataTransferMode.All)
 
                 '表示する窓に合わせて並び替え
                 SheetAdjust.StartWeekSetting(shtAccountType, Me._showSetting.DisplayAndUnitSetting.GetWeekDisplaySetting)
@@ -359,12 +359,12 @@ Partial Public Class Setting
                     rowNum = 0
                     For Each item As QuantityConsumedAccountEntity In .ElectricityExpenseSetting.BlockChargeTypeSetting.QuantityConsumedAccountList
                         ' The column order is: start, end, flat rate, high, middle, low.
-                        shtQuantityAccountType.SetValue(0, rowNum, item.QuantityConsumedStart)
-                        shtQuantityAccountType.SetValue(1, rowNum, item.QuantityConsumedEnd)
-                        shtQuantityAccountType.SetValue(2, rowNum, item.Uniform)
-                        shtQuantityAccountType.SetValue(3, rowNum, item.High)
-                        shtQuantityAccountType.SetValue(4, rowNum, item.Middle)
-                        shtQuantityAccountType.SetValue(5, rowNum, item.Low)
+                        shtQuantityAccountType.SetValue(QuantityColumn.RentalStart, rowNum, item.QuantityConsumedStart)
+                        shtQuantityAccountType.SetValue(QuantityColumn.RentalEnd, rowNum, item.QuantityConsumedEnd)
+                        shtQuantityAccountType.SetValue(QuantityColumn.Uniform, rowNum, item.Uniform)
+                        shtQuantityAccountType.SetValue(QuantityColumn.High, rowNum, item.High)
+                        shtQuantityAccountType.SetValue(QuantityColumn.Middle, rowNum, item.Middle)
+                        shtQuantityAccountType.SetValue(QuantityColumn.Low, rowNum, item.Low)
                         rowNum += 1
                     Next
                     If rowNum > 0 Then
@@ -395,7 +395,7 @@ Partial Public Class Setting
                 Next
 
                 '土日と他の曜日は同じものをコピー
-                shtNightSetBack.Rows(0).Copy(shtNightSetBack.MaxRows - 1, CType(3, DataTransferMode))
+                shtNightSetBack.Rows(WeekSheetRow.Sunday1).Copy(shtNightSetBack.MaxRows - 1, DataTransferMode.All)
 
                 '表示する窓に合わせて並び替え
                 SheetAdjust.StartWeekSetting(shtNightSetBack, Me._showSetting.DisplayAndUnitSetting.GetWeekDisplaySetting)

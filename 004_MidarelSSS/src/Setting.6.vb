@@ -315,20 +315,20 @@ Partial Public Class Setting
             ' the middle rate.
             Select Case True
                 Case Me.rdoAccountType1.Checked
-                    Me.shtQuantityAccountType.Columns(2).Hidden = False
-                    Me.shtQuantityAccountType.Columns(3).Hidden = True
-                    Me.shtQuantityAccountType.Columns(4).Hidden = True
-                    Me.shtQuantityAccountType.Columns(5).Hidden = True
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Uniform).Hidden = False
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.High).Hidden = True
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Middle).Hidden = True
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Low).Hidden = True
                 Case Me.rdoAccountType2.Checked
-                    Me.shtQuantityAccountType.Columns(2).Hidden = True
-                    Me.shtQuantityAccountType.Columns(3).Hidden = False
-                    Me.shtQuantityAccountType.Columns(4).Hidden = True
-                    Me.shtQuantityAccountType.Columns(5).Hidden = False
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Uniform).Hidden = True
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.High).Hidden = False
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Middle).Hidden = True
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Low).Hidden = False
                 Case Me.rdoAccountType3.Checked
-                    Me.shtQuantityAccountType.Columns(2).Hidden = True
-                    Me.shtQuantityAccountType.Columns(3).Hidden = False
-                    Me.shtQuantityAccountType.Columns(4).Hidden = False
-                    Me.shtQuantityAccountType.Columns(5).Hidden = False
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Uniform).Hidden = True
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.High).Hidden = False
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Middle).Hidden = False
+                    Me.shtQuantityAccountType.Columns(QuantityColumn.Low).Hidden = False
             End Select
 
             ' Hidden tariff columns are set to 0.00. Columns 2 to 5 are read back as Uniform,
@@ -368,18 +368,18 @@ Partial Public Class Setting
         End If
         ' The fuel type value is used as the row index, so the grid rows must follow the
         ' FuelCostTypes order.
-        Me.shtRunningCost.SetValue(0, fuelType, fuelCosts.UseCheck)
+        Me.shtRunningCost.SetValue(RunningCostColumn.Fuel, fuelType, fuelCosts.UseCheck)
         If fuelCosts.UseCheck Then
             ' Values go in columns 1, 3, 5 and 7. An unused fuel shows 0 in each.
-            Me.shtRunningCost.SetValue(1, fuelType, fuelCosts.Co2Emission)
-            Me.shtRunningCost.SetValue(3, fuelType, fuelCosts.Price)
-            Me.shtRunningCost.SetValue(5, fuelType, fuelCosts.OutputEnergy)
-            Me.shtRunningCost.SetValue(7, fuelType, fuelCosts.Efficiency)
+            Me.shtRunningCost.SetValue(RunningCostColumn.Co2Emission, fuelType, fuelCosts.Co2Emission)
+            Me.shtRunningCost.SetValue(RunningCostColumn.Price, fuelType, fuelCosts.Price)
+            Me.shtRunningCost.SetValue(RunningCostColumn.OutputEnergy, fuelType, fuelCosts.OutputEnergy)
+            Me.shtRunningCost.SetValue(RunningCostColumn.Efficiency, fuelType, fuelCosts.Efficiency)
         Else
-            Me.shtRunningCost.SetValue(1, fuelType, 0)
-            Me.shtRunningCost.SetValue(3, fuelType, 0)
-            Me.shtRunningCost.SetValue(5, fuelType, 0)
-            Me.shtRunningCost.SetValue(7, fuelType, 0)
+            Me.shtRunningCost.SetValue(RunningCostColumn.Co2Emission, fuelType, 0)
+            Me.shtRunningCost.SetValue(RunningCostColumn.Price, fuelType, 0)
+            Me.shtRunningCost.SetValue(RunningCostColumn.OutputEnergy, fuelType, 0)
+            Me.shtRunningCost.SetValue(RunningCostColumn.Efficiency, fuelType, 0)
         End If
 
 
@@ -416,17 +416,17 @@ Partial Public Class Setting
     Private Sub SetInitialCostList(ByVal fuelCost As EnergyTemplateEntity, ByVal fuelType As FuelCostTypes)
         ' This uses the same row and column layout as the running cost grid. All eight value
         ' columns follow UseCheck.
-        Me.shtInitialCost.SetValue(0, fuelType, fuelCost.UseCheck)
+        Me.shtInitialCost.SetValue(InitialCostColumn.Fuel, fuelType, fuelCost.UseCheck)
         If fuelCost.UseCheck Then
-            Me.shtInitialCost.SetValue(1, fuelType, fuelCost.InitialCost)
-            Me.shtInitialCost.SetValue(3, fuelType, fuelCost.MaintenanceCost)
-            Me.shtInitialCost.SetValue(5, fuelType, fuelCost.OtherCost)
-            Me.shtInitialCost.SetValue(7, fuelType, fuelCost.OtherCostYear)
+            Me.shtInitialCost.SetValue(InitialCostColumn.IniCost, fuelType, fuelCost.InitialCost)
+            Me.shtInitialCost.SetValue(InitialCostColumn.Maintenance, fuelType, fuelCost.MaintenanceCost)
+            Me.shtInitialCost.SetValue(InitialCostColumn.Other, fuelType, fuelCost.OtherCost)
+            Me.shtInitialCost.SetValue(InitialCostColumn.OtherYear, fuelType, fuelCost.OtherCostYear)
         Else
-            Me.shtInitialCost.SetValue(1, fuelType, 0)
-            Me.shtInitialCost.SetValue(3, fuelType, 0)
-            Me.shtInitialCost.SetValue(5, fuelType, 0)
-            Me.shtInitialCost.SetValue(7, fuelType, 0)
+            Me.shtInitialCost.SetValue(InitialCostColumn.IniCost, fuelType, 0)
+            Me.shtInitialCost.SetValue(InitialCostColumn.Maintenance, fuelType, 0)
+            Me.shtInitialCost.SetValue(InitialCostColumn.Other, fuelType, 0)
+            Me.shtInitialCost.SetValue(InitialCostColumn.OtherYear, fuelType, 0)
         End If
 
         Me.shtInitialCost(1, fuelType).Enabled = fuelCost.UseCheck

@@ -119,25 +119,25 @@ Partial Public Class Setting
         setEdit.SpinOnKeys = False
 
 
-        shtHydroUnit.Columns(1).Editor = setEdit
-        shtHydroUnit.Columns(2).Editor = setEdit
-        shtHydroUnit.Columns(3).Editor = setEdit
+        shtHydroUnit.Columns(SetCostColumn.EquipmentCost).Editor = setEdit
+        shtHydroUnit.Columns(SetCostColumn.MaterialCost).Editor = setEdit
+        shtHydroUnit.Columns(SetCostColumn.InstallCost).Editor = setEdit
 
-        shtOutdoorUnit.Columns(1).Editor = setEdit
-        shtOutdoorUnit.Columns(2).Editor = setEdit
-        shtOutdoorUnit.Columns(3).Editor = setEdit
+        shtOutdoorUnit.Columns(SetCostColumn.EquipmentCost).Editor = setEdit
+        shtOutdoorUnit.Columns(SetCostColumn.MaterialCost).Editor = setEdit
+        shtOutdoorUnit.Columns(SetCostColumn.InstallCost).Editor = setEdit
 
-        shtHotWaterCylinder.Columns(1).Editor = setEdit
-        shtHotWaterCylinder.Columns(2).Editor = setEdit
-        shtHotWaterCylinder.Columns(3).Editor = setEdit
+        shtHotWaterCylinder.Columns(SetCostColumn.EquipmentCost).Editor = setEdit
+        shtHotWaterCylinder.Columns(SetCostColumn.MaterialCost).Editor = setEdit
+        shtHotWaterCylinder.Columns(SetCostColumn.InstallCost).Editor = setEdit
 
-        shtOther.Columns(1).Editor = setEdit
-        shtOther.Columns(2).Editor = setEdit
-        shtOther.Columns(3).Editor = setEdit
+        shtOther.Columns(SetCostColumn.EquipmentCost).Editor = setEdit
+        shtOther.Columns(SetCostColumn.MaterialCost).Editor = setEdit
+        shtOther.Columns(SetCostColumn.InstallCost).Editor = setEdit
 
-        shtLocalSupplyDevice.Columns(1).Editor = setEdit
-        shtLocalSupplyDevice.Columns(2).Editor = setEdit
-        shtLocalSupplyDevice.Columns(3).Editor = setEdit
+        shtLocalSupplyDevice.Columns(SetCostColumn.EquipmentCost).Editor = setEdit
+        shtLocalSupplyDevice.Columns(SetCostColumn.MaterialCost).Editor = setEdit
+        shtLocalSupplyDevice.Columns(SetCostColumn.InstallCost).Editor = setEdit
 
         ' 设置Sheet 数值限制
         SetNumberCellLimit(shtHydroUnit, setEdit, digit)
@@ -181,10 +181,10 @@ Partial Public Class Setting
         setEdit.DisplayFormat = (New NumberFormat("###,###,##0" + currencyFormat, "$ ", "", "$ -", "", "\" + currency + " 0" + currencyDigit, "\" + currency + " 0" + currencyDigit))
 
 
-        shtQuantityAccountType.Columns(2).Editor = setEdit
-        shtQuantityAccountType.Columns(3).Editor = setEdit
-        shtQuantityAccountType.Columns(4).Editor = setEdit
-        shtQuantityAccountType.Columns(5).Editor = setEdit
+        shtQuantityAccountType.Columns(QuantityColumn.Uniform).Editor = setEdit
+        shtQuantityAccountType.Columns(QuantityColumn.High).Editor = setEdit
+        shtQuantityAccountType.Columns(QuantityColumn.Middle).Editor = setEdit
+        shtQuantityAccountType.Columns(QuantityColumn.Low).Editor = setEdit
 
         ' 设置Sheet 数值限制
         Dim tagCap As InputLimitEntity = DirectCast(shtQuantityAccountType.Tag, InputLimitEntity)
@@ -209,12 +209,12 @@ Partial Public Class Setting
         ' setting.
         setEdit.DisplayFormat = (New NumberFormat("###,###,##0.0", "", "", "-", "", "0" + digitSeparator + "0", "0" + digitSeparator + "0"))
 
-        shtQuantityAccountType.Columns(0).Editor = setEdit
+        shtQuantityAccountType.Columns(QuantityColumn.RentalStart).Editor = setEdit
         ' This is set after column 0 gets the editor. Column 1's minimum is one step of the digit
         ' setting, for example 0.01 for digit = 2.
         setEdit.MinValue = increment
 
-        shtQuantityAccountType.Columns(1).Editor = setEdit
+        shtQuantityAccountType.Columns(QuantityColumn.RentalEnd).Editor = setEdit
 
         ' 设置Sheet 数值限制
         If tagCap IsNot Nothing Then
@@ -261,29 +261,29 @@ Partial Public Class Setting
 
 
         '运行成本计算依据表格中显示单位
-        shtRunningCost.SetValue(2, 0, kWh)
-        shtRunningCost.SetValue(2, 1, kWh)
-        shtRunningCost.SetValue(2, 2, kWh)
-        shtRunningCost.SetValue(2, 3, kWh)
-        shtRunningCost.SetValue(2, 4, kWh)
-        shtRunningCost.SetValue(2, 5, kWh)
+        shtRunningCost.SetValue(RunningCostColumn.Co2EmissionUnit, 0, kWh)
+        shtRunningCost.SetValue(RunningCostColumn.Co2EmissionUnit, 1, kWh)
+        shtRunningCost.SetValue(RunningCostColumn.Co2EmissionUnit, 2, kWh)
+        shtRunningCost.SetValue(RunningCostColumn.Co2EmissionUnit, 3, kWh)
+        shtRunningCost.SetValue(RunningCostColumn.Co2EmissionUnit, 4, kWh)
+        shtRunningCost.SetValue(RunningCostColumn.Co2EmissionUnit, 5, kWh)
 
-        shtRunningCost.SetValue(4, 1, yenkWh)
-        shtRunningCost.SetValue(4, 2, yenL)
-        shtRunningCost.SetValue(4, 3, yenKW)
-        shtRunningCost.SetValue(4, 4, yenKW)
-        shtRunningCost.SetValue(4, 5, yenKW)
+        shtRunningCost.SetValue(RunningCostColumn.PriceUnit, 1, yenkWh)
+        shtRunningCost.SetValue(RunningCostColumn.PriceUnit, 2, yenL)
+        shtRunningCost.SetValue(RunningCostColumn.PriceUnit, 3, yenKW)
+        shtRunningCost.SetValue(RunningCostColumn.PriceUnit, 4, yenKW)
+        shtRunningCost.SetValue(RunningCostColumn.PriceUnit, 5, yenKW)
 
-        shtRunningCost.SetValue(6, 2, hL)
-        shtRunningCost.SetValue(6, 3, hKW)
-        shtRunningCost.SetValue(6, 4, hKW)
-        shtRunningCost.SetValue(6, 5, hKW)
+        shtRunningCost.SetValue(RunningCostColumn.OutputEnergyUnit, 2, hL)
+        shtRunningCost.SetValue(RunningCostColumn.OutputEnergyUnit, 3, hKW)
+        shtRunningCost.SetValue(RunningCostColumn.OutputEnergyUnit, 4, hKW)
+        shtRunningCost.SetValue(RunningCostColumn.OutputEnergyUnit, 5, hKW)
 
-        shtRunningCost.SetValue(8, 1, Percent)
-        shtRunningCost.SetValue(8, 2, Percent)
-        shtRunningCost.SetValue(8, 3, Percent)
-        shtRunningCost.SetValue(8, 4, Percent)
-        shtRunningCost.SetValue(8, 5, Percent)
+        shtRunningCost.SetValue(RunningCostColumn.EfficiencyUnit, 1, Percent)
+        shtRunningCost.SetValue(RunningCostColumn.EfficiencyUnit, 2, Percent)
+        shtRunningCost.SetValue(RunningCostColumn.EfficiencyUnit, 3, Percent)
+        shtRunningCost.SetValue(RunningCostColumn.EfficiencyUnit, 4, Percent)
+        shtRunningCost.SetValue(RunningCostColumn.EfficiencyUnit, 5, Percent)
 
 
         setEdit = New NumberEditor
@@ -295,9 +295,9 @@ Partial Public Class Setting
         setEdit.Format = (New NumberFormat("###,###,###.#####", "", "", "-"))
         setEdit.DisplayFormat = (New NumberFormat("###,###,##0.0####", "", "", "-", "", "0" + digitSeparator + "0", "0" + digitSeparator + "0"))
 
-        shtRunningCost.Columns(1).Editor = setEdit
-        shtRunningCost.Columns(5).Editor = setEdit
-        shtRunningCost.Columns(7).Editor = setEdit
+        shtRunningCost.Columns(RunningCostColumn.Co2Emission).Editor = setEdit
+        shtRunningCost.Columns(RunningCostColumn.OutputEnergy).Editor = setEdit
+        shtRunningCost.Columns(RunningCostColumn.Efficiency).Editor = setEdit
         ' 设置Sheet 数值限制
         tagCap = DirectCast(shtRunningCost.Tag, InputLimitEntity)
 
@@ -322,7 +322,7 @@ Partial Public Class Setting
         setEdit.Format = (New NumberFormat("###,###,###.###", "", "", "-"))
         setEdit.DisplayFormat = (New NumberFormat("###,###,##0.0##", "", "", "-", "", "0" + digitSeparator + "001", "0" + digitSeparator + "001"))
 
-        shtRunningCost.Columns(3).Editor = setEdit
+        shtRunningCost.Columns(RunningCostColumn.Price).Editor = setEdit
 
         ' 设置Sheet 数值限制
         If tagCap IsNot Nothing Then
@@ -342,33 +342,33 @@ Partial Public Class Setting
 
         ' 初期费用中单位
 
-        shtInitialCost.SetValue(2, 0, moneyWithoutUnmit)
-        shtInitialCost.SetValue(2, 1, moneyWithoutUnmit)
-        shtInitialCost.SetValue(2, 2, moneyWithoutUnmit)
-        shtInitialCost.SetValue(2, 3, moneyWithoutUnmit)
-        shtInitialCost.SetValue(2, 4, moneyWithoutUnmit)
-        shtInitialCost.SetValue(2, 5, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.IniCostUnit, 0, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.IniCostUnit, 1, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.IniCostUnit, 2, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.IniCostUnit, 3, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.IniCostUnit, 4, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.IniCostUnit, 5, moneyWithoutUnmit)
 
-        shtInitialCost.SetValue(4, 0, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(4, 1, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(4, 2, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(4, 3, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(4, 4, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(4, 5, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.MaintenanceUnit, 0, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.MaintenanceUnit, 1, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.MaintenanceUnit, 2, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.MaintenanceUnit, 3, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.MaintenanceUnit, 4, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.MaintenanceUnit, 5, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
 
-        shtInitialCost.SetValue(6, 0, moneyWithoutUnmit)
-        shtInitialCost.SetValue(6, 1, moneyWithoutUnmit)
-        shtInitialCost.SetValue(6, 2, moneyWithoutUnmit)
-        shtInitialCost.SetValue(6, 3, moneyWithoutUnmit)
-        shtInitialCost.SetValue(6, 4, moneyWithoutUnmit)
-        shtInitialCost.SetValue(6, 5, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.OtherUnit, 0, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.OtherUnit, 1, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.OtherUnit, 2, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.OtherUnit, 3, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.OtherUnit, 4, moneyWithoutUnmit)
+        shtInitialCost.SetValue(InitialCostColumn.OtherUnit, 5, moneyWithoutUnmit)
 
-        shtInitialCost.SetValue(8, 0, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(8, 1, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(8, 2, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(8, 3, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(8, 4, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
-        shtInitialCost.SetValue(8, 5, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.OtherYearUnit, 0, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.OtherYearUnit, 1, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.OtherYearUnit, 2, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.OtherYearUnit, 3, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.OtherYearUnit, 4, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
+        shtInitialCost.SetValue(InitialCostColumn.OtherYearUnit, 5, moneyWithoutUnmit + "/" + resourceEntityPerson.Text)
 
 
         setEdit.MaxValue = System.Convert.ToDecimal("99999" + digitSeparator + "999")
@@ -379,10 +379,10 @@ Partial Public Class Setting
         ' digit setting.
         setEdit.DisplayFormat = (New NumberFormat("###,###,##0.0##", "", "", "-", "", "0" + currencyDigit, "0" + currencyDigit))
 
-        shtInitialCost.Columns(1).Editor = setEdit
-        shtInitialCost.Columns(3).Editor = setEdit
-        shtInitialCost.Columns(5).Editor = setEdit
-        shtInitialCost.Columns(7).Editor = setEdit
+        shtInitialCost.Columns(InitialCostColumn.IniCost).Editor = setEdit
+        shtInitialCost.Columns(InitialCostColumn.Maintenance).Editor = setEdit
+        shtInitialCost.Columns(InitialCostColumn.Other).Editor = setEdit
+        shtInitialCost.Columns(InitialCostColumn.OtherYear).Editor = setEdit
         ' 设置Sheet 数值限制
         tagCap = DirectCast(shtInitialCost.Tag, InputLimitEntity)
 

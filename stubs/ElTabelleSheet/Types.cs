@@ -46,7 +46,7 @@ namespace GrapeCity.Win.ElTabelleSheet {
     /// <summary>Only Normal and AlwaysEnabled let the user edit and show the selection. The code passes
     /// CType(3, ViewMode) where it otherwise uses Display, so Display is 3.</summary>
     public enum ViewMode { Normal = 0, ReadOnly = 1, Vacant = 2, Display = 3, AlwaysEnabled = 4 }
-    /// <summary>All (3, which the code also passes as CType(3, …)) carries values and back colours;
+    /// <summary>All carries values and back colours;
     /// Entire carries the whole cell (also editor, fore colour, enabled, lock and tag).</summary>
     public enum DataTransferMode { Entire = 0, All = 3 }
     public enum CellNotifyEvents { DropOpening, OnUserButtonClicked, ValueChanged, CheckBoxChanged }

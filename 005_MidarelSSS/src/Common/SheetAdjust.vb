@@ -153,11 +153,11 @@ Namespace Common
         ''' </summary>
         Public Shared Sub StartWeekSetting(sheet As BasicSheet, weekDisplay As WeekDisplaySetting)
             If weekDisplay = WeekDisplaySetting.StartMonday Then
-                sheet.Rows(0).Hidden = True
-                sheet.Rows(7).Hidden = False
+                sheet.Rows(WeekSheetRow.Sunday1).Hidden = True
+                sheet.Rows(WeekSheetRow.Sunday2).Hidden = False
             Else
-                sheet.Rows(0).Hidden = False
-                sheet.Rows(7).Hidden = True
+                sheet.Rows(WeekSheetRow.Sunday1).Hidden = False
+                sheet.Rows(WeekSheetRow.Sunday2).Hidden = True
             End If
         End Sub
         Public Shared Sub CopySundaySetting(sheet As BasicSheet, weekDisplay As WeekDisplaySetting)
@@ -165,7 +165,7 @@ Namespace Common
                 sheet.BeginUpdate()
                 If weekDisplay = WeekDisplaySetting.StartMonday Then
                     ' For a Monday start, row 0 is kept in step with row 7 before row 0 is hidden.
-                    sheet.Rows(7).Copy(0, DataTransferMode.All)
+                    sheet.Rows(WeekSheetRow.Sunday2).Copy(WeekSheetRow.Sunday1, DataTransferMode.All)
                 End If
                 StartWeekSetting(sheet, weekDisplay)
             Finally
@@ -178,9 +178,9 @@ Namespace Common
                 ' The row being hidden is copied into the row about to be shown, so the data
                 ' follows the visible position.
                 If weekDisplay = WeekDisplaySetting.StartMonday Then
-                    sheet.Rows(0).Copy(7, DataTransferMode.All)
+                    sheet.Rows(WeekSheetRow.Sunday1).Copy(WeekSheetRow.Sunday2, DataTransferMode.All)
                 Else
-                    sheet.Rows(7).Copy(0, DataTransferMode.All)
+                    sheet.Rows(WeekSheetRow.Sunday2).Copy(WeekSheetRow.Sunday1, DataTransferMode.All)
                 End If
                 StartWeekSetting(sheet, weekDisplay)
             Finally
