@@ -289,7 +289,7 @@ Partial Public Class Setting
 
                     'シートの編集はできないようにする
                     shtAccountType.Enabled = False
-                    shtAccountType.ViewMode = CType(3, ViewMode)
+                    shtAccountType.ViewMode = ViewMode.Display
 
                 Case AccountTypes.TimeBand2Step
                     nudAccountType2High.Value = CDec(.ElectricityExpenseSetting.RateChargeTypeSetting.HighAccount)
