@@ -47,13 +47,13 @@ Partial Public Class TemperatureExport
                     ' SelectedIndex follows the item order: 0 template, 1 all data, 2 country, 3
                     ' city.
                     Select Case Me.cboExportType.SelectedIndex
-                        Case 1
+                        Case ExportSetting.AllData
                             max = max + Me.CountryInformationCollection.GetCityCount()
-                        Case 2
+                        Case ExportSetting.Country
                             max = max + Me.CountryInformationCollection.GetCityCount(Me.cboCountry.Text)
-                        Case 3
+                        Case ExportSetting.City
                             max = max + 1
-                        Case 0
+                        Case ExportSetting.Template
                             'NOP
                     End Select
                 End With
@@ -109,7 +109,7 @@ Partial Public Class TemperatureExport
     Private Sub cboCountry_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboCountry.SelectedIndexChanged
         Try
             ' The city list is only needed in city mode.
-            If Me.cboExportType.SelectedIndex = 3 Then
+            If Me.cboExportType.SelectedIndex = ExportSetting.City Then
                 '国が変わると都市も変化。
                 Me.cboCity.Items.Clear()
                 Me.cboCity.Items.AddRange(CType(Me.CountryInformationCollection.GetCityNames(Me.cboCountry.Text).ToArray, Object()))
@@ -126,15 +126,15 @@ Partial Public Class TemperatureExport
     Private Sub cboExportType_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboExportType.SelectedIndexChanged
         Try
             Select Case Me.cboExportType.SelectedIndex
-                Case 0, 1
+                Case ExportSetting.Template, ExportSetting.AllData
                     Me.cboCountry.Enabled = False
                     Me.cboCity.Enabled = False
                     Me.cboCity.SelectedIndex = -1
-                Case 2
+                Case ExportSetting.Country
                     Me.cboCountry.Enabled = True
                     Me.cboCity.Enabled = False
                     Me.cboCity.SelectedIndex = -1
-                Case 3
+                Case ExportSetting.City
                     Me.cboCountry.Enabled = True
                     Me.cboCity.Enabled = True
                     ' Picking city mode raises no country change, so the city list is filled here

@@ -79,13 +79,13 @@ Public Class TemperatureController
             ' Each case copies the City template once per city and then deletes the template, so
             ' the saved workbook holds only the per-city copies.
             Select Case SelectIndex
-                Case 1
+                Case ExportSetting.AllData
                     ExportFile()
                     _excelController.DeleteSheet("City")
-                Case 2
+                Case ExportSetting.Country
                     ExportFile(Country)
                     _excelController.DeleteSheet("City")
-                Case 3
+                Case ExportSetting.City
                     ExportFile(Country, City)
                     _excelController.DeleteSheet("City")
             End Select
