@@ -14,7 +14,7 @@ Namespace Manager
     ''' </summary>
     Public Class CalculationCollectionManager
         Implements IDisposable
-        Private Const CoolingMinTemperature As Integer = 24
+        Private Const HoursPerDay As Integer = 24
         Private _year As Integer
         Private _standard As StandardEntity
         Private _temperatureList As List(Of TemperatureEntity)
@@ -391,9 +391,8 @@ Namespace Manager
                         electricityBill += calc.Result.YearPowerConsumption * CDbl(quantityConsumedAccount.Uniform)
                     Case Else
                         ' The tariff table holds 24 entries per weekday, indexed CInt(Weekday) *
-                        ' 24 + Hour with CoolingMinTemperature supplying the 24 (its only use in
-                        ' this class), so Weekday 2 at hour 13 reads entry 61.
-                        Dim accountStep = _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList(CInt(calc.Weekday) * CoolingMinTemperature + calc.Hour).AccountStep
+                        ' HoursPerDay + Hour, so Weekday 2 at hour 13 reads entry 61.
+                        Dim accountStep = _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList(CInt(calc.Weekday) * HoursPerDay + calc.Hour).AccountStep
                         ' A step value other than High, Middle or Low adds nothing to the bill.
                         Select Case accountStep
                             Case AccountStepTypes.High
@@ -409,7 +408,7 @@ Namespace Manager
                     Case AccountTypes.Uniform
                         electricityBill += calc.Result.YearPowerConsumption * _settings.ElectricityExpenseSetting.RateChargeTypeSetting.UniformAccount
                     Case Else
-                        Dim accountStep = _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList(CInt(calc.Weekday) * CoolingMinTemperature + calc.Hour).AccountStep
+                        Dim accountStep = _settings.ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList(CInt(calc.Weekday) * HoursPerDay + calc.Hour).AccountStep
                         Select Case accountStep
                             Case AccountStepTypes.High
                                 electricityBill += calc.Result.YearPowerConsumption * _settings.ElectricityExpenseSetting.RateChargeTypeSetting.HighAccount
