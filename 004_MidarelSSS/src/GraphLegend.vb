@@ -114,7 +114,7 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                 ' The name column is autofitted before summing, so the total width reflects the
                 ' longest title.
                 .AutofitColumnWidth(ColumnName)
-                For column As Integer = 0 To 2
+                For column As Integer = ColumnImage To ColumnBlank
                     formWidth += .Columns(column).Width
                 Next
                 Me.Width = formWidth + controlWidthAdditional
