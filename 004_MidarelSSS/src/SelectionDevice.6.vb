@@ -230,12 +230,12 @@ Partial Public Class SelectionDevice
             shtSelectUnit.SetValue(SelectUnitColumn.Outdoor, iRowIndex, iUnit.Outdoor.UnitName)
             shtSelectUnit.SetValue(SelectUnitColumn.Hydro, iRowIndex, iUnit.Hydro.UnitName)
 
-            shtSelectUnit.SetValue(SelectUnitColumn.CapacityRequirement, iRowIndex, "-")
-            shtSelectUnit.SetValue(SelectUnitColumn.PowerConsumption, iRowIndex, "-")
-            shtSelectUnit.SetValue(SelectUnitColumn.SeasonalCOP, iRowIndex, "-")
-            shtSelectUnit.SetValue(SelectUnitColumn.SpareCapacity, iRowIndex, "-")
-            shtSelectUnit.SetValue(SelectUnitColumn.CapacityCoveredByHP, iRowIndex, "-")
-            shtSelectUnit.SetValue(SelectUnitColumn.EnergyCost, iRowIndex, "-")
+            shtSelectUnit.SetValue(SelectUnitColumn.CapacityRequirement, iRowIndex, BlankString)
+            shtSelectUnit.SetValue(SelectUnitColumn.PowerConsumption, iRowIndex, BlankString)
+            shtSelectUnit.SetValue(SelectUnitColumn.SeasonalCOP, iRowIndex, BlankString)
+            shtSelectUnit.SetValue(SelectUnitColumn.SpareCapacity, iRowIndex, BlankString)
+            shtSelectUnit.SetValue(SelectUnitColumn.CapacityCoveredByHP, iRowIndex, BlankString)
+            shtSelectUnit.SetValue(SelectUnitColumn.EnergyCost, iRowIndex, BlankString)
 
             shtSelectUnit.Rows(iRowIndex).BackColor = System.Drawing.SystemColors.Window
         Next

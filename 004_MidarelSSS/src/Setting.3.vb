@@ -565,7 +565,7 @@ Partial Public Class Setting
                     shtAccountType.ViewMode = ViewMode.Display
                     ' Both sheets are reset on every accepted switch. _oldAccountType is updated
                     ' only after that, so a cancelled switch leaves it at the prior type.
-                    InitialChargeSheet("L")
+                    InitialChargeSheet(AccountLowChar)
                     InitialQuantitySheet()
 
                     'sύXp
@@ -615,7 +615,7 @@ Partial Public Class Setting
                     nudAccountType3Low.Enabled = False
                     shtAccountType.Enabled = True
                     shtAccountType.ViewMode = ViewMode.Normal
-                    InitialChargeSheet("L")
+                    InitialChargeSheet(AccountLowChar)
                     InitialQuantitySheet()
 
 
@@ -667,7 +667,7 @@ Partial Public Class Setting
                     End If
                     shtAccountType.Enabled = True
                     shtAccountType.ViewMode = ViewMode.Normal
-                    InitialChargeSheet("L")
+                    InitialChargeSheet(AccountLowChar)
                     InitialQuantitySheet()
 
 

@@ -325,11 +325,11 @@ Partial Public Class Setting
                 For Each item As AccountInformationEntity In .ElectricityExpenseSetting.RateChargeTypeSetting.AccountInformationList
                     Select Case item.AccountStep
                     Case AccountStepTypes.Low
-                        shtAccountType.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), "L")
+                        shtAccountType.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), AccountLowChar)
                     Case AccountStepTypes.Middle
-                        shtAccountType.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), "M")
+                        shtAccountType.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), AccountMiddleChar)
                     Case AccountStepTypes.High
-                        shtAccountType.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), "H")
+                        shtAccountType.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), AccountHighChar)
                     End Select
                 Next
 
@@ -390,7 +390,7 @@ Partial Public Class Setting
                     Case NightSetBackTypes.Unselected
                         shtNightSetBack.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), String.Empty)
                     Case NightSetBackTypes.Selected
-                        shtNightSetBack.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), "N")
+                        shtNightSetBack.SetValue(item.SpecifiedTime, CInt(item.SpecifiedDay), NightSetBackChar)
                     End Select
                 Next
 

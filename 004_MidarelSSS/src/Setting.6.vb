@@ -102,11 +102,11 @@ Partial Public Class Setting
                     ' A cell with text other than L, M or H adds an entry whose AccountStep keeps
                     ' its constructor value.
                     Select Case tmpAccountStep
-                        Case "L"
+                        Case AccountLowChar
                             accountInfo.AccountStep = AccountStepTypes.Low
-                        Case "M"
+                        Case AccountMiddleChar
                             accountInfo.AccountStep = AccountStepTypes.Middle
-                        Case "H"
+                        Case AccountHighChar
                             accountInfo.AccountStep = AccountStepTypes.High
                     End Select
 
@@ -154,7 +154,7 @@ Partial Public Class Setting
                 For colIndex As Integer = 0 To Me.shtNightSetBack.MaxColumns - 1
                     Dim dayInfo As New NightSetBackListEntity(CType(rowIndex, DayOfWeek), colIndex)
                     Dim tmpNightSetBack As String = Me.shtNightSetBack(colIndex, rowIndex).Text
-                    If tmpNightSetBack = "N" Then
+                    If tmpNightSetBack = NightSetBackChar Then
                         dayInfo.NightSetBack = NightSetBackTypes.Need
                     Else
                         dayInfo.NightSetBack = NightSetBackTypes.NoNeed

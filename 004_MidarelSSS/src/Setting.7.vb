@@ -122,16 +122,16 @@ Partial Public Class Setting
     Private Sub AccountTypeSet(ByVal Column As Integer, ByVal Row As Integer)
         Dim cellText As String = shtAccountType(Column, Row).Text
         Select Case cellText
-            Case "H"
+            Case AccountHighChar
                 If rdoAccountType2.Checked Then
-                    cellText = "L"
+                    cellText = AccountLowChar
                 ElseIf rdoAccountType3.Checked Then
-                    cellText = "M"
+                    cellText = AccountMiddleChar
                 End If
-            Case "M"
-                cellText = "L"
-            Case "L"
-                cellText = "H"
+            Case AccountMiddleChar
+                cellText = AccountLowChar
+            Case AccountLowChar
+                cellText = AccountHighChar
         End Select
         shtAccountType.SetValue(Column, Row, cellText)
     End Sub
@@ -140,7 +140,7 @@ Partial Public Class Setting
         Dim cellText As String = shtNightSetBack(Column, Row).Text
         ' Any non-empty text clears the cell, and an empty cell becomes "N".
         If String.IsNullOrEmpty(cellText) Then
-            cellText = "N"
+            cellText = NightSetBackChar
         Else
             cellText = String.Empty
         End If
