@@ -1747,19 +1747,19 @@ Namespace Controller
                         Case "capacityrequirement"
                             ' Capacity and power use one decimal place and COP uses two,
                             ' regardless of DigitSetting.
-                            excel.SetValue(column, row, _resultCalculate.GetCapacityRequirement(), 1)
+                            excel.SetValue(column, row, _resultCalculate.GetCapacityRequirement(), NumberDigit)
                         Case "capacityrequirementheating"
-                            excel.SetValue(column, row, _resultCalculate.GetCapacityRequirementHeating(), 1)
+                            excel.SetValue(column, row, _resultCalculate.GetCapacityRequirementHeating(), NumberDigit)
                         Case "capacityrequirementcooling"
                             ' Cooling values show the blank marker when cooling is not in use, as
                             ' do the other cooling cases here.
                             If ProjectInformation.EquipmentSelectionConditionsEntity.UseCoolingCheck Then
-                                excel.SetValue(column, row, _resultCalculate.GetCapacityRequirementCooling(), 1)
+                                excel.SetValue(column, row, _resultCalculate.GetCapacityRequirementCooling(), NumberDigit)
                             Else
                                 excel.SetValue(column, row, BlankString)
                             End If
                         Case "capacitycoveredhp"
-                            excel.SetValue(column, row, _resultCalculate.GetCapacityCoveredHP(), 1)
+                            excel.SetValue(column, row, _resultCalculate.GetCapacityCoveredHP(), NumberDigit)
                         Case "seasonalcop"
                             excel.SetValue(column, row, _resultCalculate.GetSeasonalCOP(), 2)
                         Case "seasonalcopheating"
@@ -1771,12 +1771,12 @@ Namespace Controller
                                 excel.SetValue(column, row, BlankString)
                             End If
                         Case "powerconsumption"
-                            excel.SetValue(column, row, _resultCalculate.GetPowerConsumption(), 1)
+                            excel.SetValue(column, row, _resultCalculate.GetPowerConsumption(), NumberDigit)
                         Case "powerconsumptionheating"
-                            excel.SetValue(column, row, _resultCalculate.GetPowerConsumptionHeating(), 1)
+                            excel.SetValue(column, row, _resultCalculate.GetPowerConsumptionHeating(), NumberDigit)
                         Case "powerconsumptioncooling"
                             If ProjectInformation.EquipmentSelectionConditionsEntity.UseCoolingCheck Then
-                                excel.SetValue(column, row, _resultCalculate.GetPowerConsumptionCooling(), 1)
+                                excel.SetValue(column, row, _resultCalculate.GetPowerConsumptionCooling(), NumberDigit)
                             Else
                                 excel.SetValue(column, row, BlankString)
                             End If
