@@ -198,17 +198,30 @@ namespace Framework.Tests
                 Assert.Equal(40, at(0).Y);
 
                 // The timer moves the items on the thread that made the control, through its messages.
-                marquee.ScrollEnabled = true;
-                for (int i = 0; i < 30; i++)
+                Action wait = () =>
                 {
-                    Thread.Sleep(10);
-                    Application.DoEvents();
-                }
+                    for (int i = 0; i < 30; i++)
+                    {
+                        Thread.Sleep(10);
+                        Application.DoEvents();
+                    }
+                };
+                marquee.ScrollEnabled = true;
+                wait();
                 marquee.ScrollEnabled = false;
-                Thread.Sleep(50);
-                Application.DoEvents();
+                wait();
                 Assert.True(at(0).Y < 40);
                 Assert.Equal(at(0).Bottom, at(1).Y);
+
+                // A click while scrolling is off leaves it off.
+                float stopped = at(0).Y;
+                MouseEventArgs click = new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0);
+                foreach (string handler in new[] { "OnMouseDown", "OnMouseUp" })
+                {
+                    typeof(Control).GetMethod(handler, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(marquee, new object[] { click });
+                }
+                wait();
+                Assert.Equal(stopped, at(0).Y);
             }
         }
 
