@@ -127,12 +127,12 @@ Public Class DebugCooling
             Directory.CreateDirectory(outputDir)
         End If
 
-        ' The setting is a format string whose {0} takes the timestamp. "hh" is the 12-hour clock
-        ' with no AM/PM marker. With append False, an existing file of the same name is
+        ' The setting is a format string whose {0} takes the timestamp. "HH" is the 24-hour
+        ' clock. With append False, an existing file of the same name is
         ' overwritten.
         Dim settingPath As String = String.Format("{0}\{1}", AppUtils.GetAppPath(), AppUtils.GetAppSetting("DebugOutputCoolingFile"))
         ' 出力先ファイル名に日時を設定
-        settingPath = String.Format(settingPath, DateTime.Now.ToString("yyyyMMddhhmmss"))
+        settingPath = String.Format(settingPath, DateTime.Now.ToString("yyyyMMddHHmmss"))
 
         ' CSV出力ストリーム
         Using fs As StreamWriter = New StreamWriter(settingPath, False)
