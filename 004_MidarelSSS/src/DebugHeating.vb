@@ -171,7 +171,7 @@ Public Class DebugHeating
         outputFilenamea = String.Format("{0}\{1}", AppUtils.GetAppPath, AppUtils.GetAppSetting("DebugOutputHeatingFile"))
         ' The setting value is used as a format string, and {0} receives the timestamp, so without
         ' a {0} every run writes to the same file name.
-        outputFilenamea = String.Format(outputFilenamea, DateTime.Now.ToString("yyyyMMddhhmmss"))
+        outputFilenamea = String.Format(outputFilenamea, DateTime.Now.ToString("yyyyMMddHHmmss"))
         ' False overwrites an existing file of the same name.
         Using sw As New StreamWriter(outputFilenamea, False)
             sw.Write(sb.ToString)
