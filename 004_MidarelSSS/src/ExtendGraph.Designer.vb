@@ -40,7 +40,7 @@ Partial Class ExtendGraph
         Me.tctTrend.Axes.Bottom.AxisPen.Color = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.tctTrend.Axes.Bottom.Grid.Color = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.tctTrend.Axes.Bottom.Grid.Style = System.Drawing.Drawing2D.DashStyle.Dot
-        Me.tctTrend.Axes.Bottom.Labels.DateTimeFormat = "yyyy/mm/dd"
+        Me.tctTrend.Axes.Bottom.Labels.DateTimeFormat = "yyyy/MM/dd"
         Me.tctTrend.Axes.Bottom.Labels.Font.Name = "Arial"
         Me.tctTrend.Axes.Bottom.Labels.Separation = 30
         Me.tctTrend.Axes.Bottom.Ticks.Length = 2
@@ -169,7 +169,7 @@ Partial Class ExtendGraph
         Me.tctTemperature.Axes.Bottom.AxisPen.Color = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.tctTemperature.Axes.Bottom.Grid.Color = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.tctTemperature.Axes.Bottom.Grid.Style = System.Drawing.Drawing2D.DashStyle.Dot
-        Me.tctTemperature.Axes.Bottom.Labels.DateTimeFormat = "yyyy/mm/dd"
+        Me.tctTemperature.Axes.Bottom.Labels.DateTimeFormat = "yyyy/MM/dd"
         Me.tctTemperature.Axes.Bottom.Labels.Font.Name = "Arial"
         Me.tctTemperature.Axes.Bottom.Labels.Separation = 30
         Me.tctTemperature.Axes.Bottom.Ticks.Length = 2
