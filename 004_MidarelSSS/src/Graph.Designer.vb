@@ -171,7 +171,7 @@ Partial Class Graph
         '
         '
         '
-        Me.tctMain.Axes.Bottom.Labels.DateTimeFormat = "yyyy/mm/dd"
+        Me.tctMain.Axes.Bottom.Labels.DateTimeFormat = "yyyy/MM/dd"
         Me.tctMain.Axes.Bottom.Labels.Font.Name = "ＭＳ Ｐゴシック"
         Me.tctMain.Axes.Bottom.Labels.Separation = 30
         Me.tctMain.Axes.Bottom.TicksInner.Visible = True
