@@ -35,17 +35,19 @@ Public Class GraphLegend
     End Sub
 
     ''' <summary>
-    ''' Every close request is cancelled, so this form is only ever hidden.
+    ''' A close requested by the user is cancelled, so this form is hidden instead.
     ''' </summary>
     Private Sub GraphLegend_FormClosing(ByVal sender As Object, _
 ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' 閉じられそうになったときの処理
         ' フォームを実際には閉じない
-        e.Cancel = True
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
 
-        ' 非表示にするだけ
-        Me.Hide()
+            ' 非表示にするだけ
+            Me.Hide()
+        End If
     End Sub
 
     ''' <summary>
@@ -147,7 +149,9 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                     Dim lineY As Single = Convert.ToSingle(height / 2)
                     Dim lineFromX As Single = Convert.ToSingle(width * 0.2)
                     Dim lineToX As Single = Convert.ToSingle(width * 0.8)
-                    g.DrawLine(New Pen(series.Color, Convert.ToSingle(lineSeries.LinePen.Width * 1.8)), lineFromX, lineY, lineToX, lineY)
+                    Using linePen As New Pen(series.Color, Convert.ToSingle(lineSeries.LinePen.Width * 1.8))
+                        g.DrawLine(linePen, lineFromX, lineY, lineToX, lineY)
+                    End Using
 
                     ' ポインタの描画
                     If lineSeries.Pointer.Visible Then
@@ -172,8 +176,12 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                                 PointerStyles.Vertical,
                                 PointerStyles.Triangle
                                 ' Circleを描画
-                                g.FillEllipse(New SolidBrush(series.Color), pointerX, pointerY, pointerSize, pointerSize)
-                                g.DrawEllipse(New Pen(Color.Black, Convert.ToSingle(1)), pointerX, pointerY, pointerSize, pointerSize)
+                                Using pointerBrush As New SolidBrush(series.Color)
+                                    g.FillEllipse(pointerBrush, pointerX, pointerY, pointerSize, pointerSize)
+                                End Using
+                                Using pointerPen As New Pen(Color.Black, Convert.ToSingle(1))
+                                    g.DrawEllipse(pointerPen, pointerX, pointerY, pointerSize, pointerSize)
+                                End Using
                         End Select
                     End If
 
@@ -186,9 +194,13 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                     Dim barWidth As Single = Convert.ToSingle(width * 0.6)
                     Dim barHeight As Single = Convert.ToSingle(height * 0.5)
                     ' 背景色を描画
-                    g.FillRectangle(New SolidBrush(series.Color), barX, barY, barWidth, barHeight)
+                    Using barBrush As New SolidBrush(series.Color)
+                        g.FillRectangle(barBrush, barX, barY, barWidth, barHeight)
+                    End Using
                     ' 外枠を描画
-                    g.DrawRectangle(New Pen(Color.Black, Convert.ToSingle(1)), barX, barY, barWidth, barHeight)
+                    Using barPen As New Pen(Color.Black, Convert.ToSingle(1))
+                        g.DrawRectangle(barPen, barX, barY, barWidth, barHeight)
+                    End Using
 
             End Select
 
