@@ -159,6 +159,9 @@ Partial Public Class MainWindow
             Dim fileManager As Manager.ProjectFileManager = New Manager.ProjectFileManager()
             ' If reading fails, the error is reported with message 41 and no row is added.
             Dim projectFile As SSS.Entity.ProjectGroup.ProjectFileEntity = fileManager.Read(xmlPath)
+            If projectFile Is Nothing Then
+                Throw New ApplicationException(xmlPath)
+            End If
             Dim project As SSS.Entity.ProjectGroup.ProjectEntity = New Entity.ProjectGroup.ProjectEntity(xmlPath, projectFile)
             SheetAddProject(project)
 
