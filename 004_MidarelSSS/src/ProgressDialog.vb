@@ -46,7 +46,7 @@ Public Class ProgressDialog
             ' Strips the dots added last time. Example: "Saving.." with count 2 becomes "Saving",
             ' then count 3 shows "Saving...". After count 3, the count wraps to 0 and the bare
             ' text shows.
-            If message.Substring(message.Length - count).Contains(".") Then
+            If count <= message.Length AndAlso message.Substring(message.Length - count).Contains(".") Then
                 message = message.Substring(0, message.Length - count)
             End If
             count += 1
