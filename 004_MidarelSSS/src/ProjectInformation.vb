@@ -10,6 +10,7 @@ Public Class ProjectInformation
 #Region "フィールド"
     Private isShowMainWindow As Boolean = True
     Private isProjectUpdate As Boolean = False
+    Private isUnitConverted As Boolean = False
 #End Region
 
 #Region "プロパティ"
@@ -286,7 +287,8 @@ Public Class ProjectInformation
         Me.MainForm.HistoryList.InputHistory.Add(HistoryTypes.EndUserName, Me.cboEndUserName.Text)
         Me.MainForm.HistoryList.InputHistory.Add(HistoryTypes.InstalledTraderName, Me.cboInstalledTraderName.Text)
         Me.MainForm.HistoryList.InputHistory.Add(HistoryTypes.PersonInChargeName, Me.cboPersonInChargeName.Text)
-        If Me.IsNewProject = True Then
+        If Me.IsNewProject = True AndAlso Me.isUnitConverted = False Then
+            Me.isUnitConverted = True
             With Me.ShowProject.ProjectData.UnitSetting
                 .TemperatureUnitType = Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting
                 .DiameterUnitType = Settings.DisplayAndUnitSetting.GetDiameterUnitSetting

@@ -522,6 +522,8 @@ Public Class SelectionTests
             Using info As New ProjectInformation() With {.ApplicationSetting = main.ApplicationSetting, .ShowProject = project, .IsNewProject = True, .MainForm = main}
                 info.Show()
                 TestForms.Invoke(info, "UpdateProjectInformation")
+                ' saving again after an edit converts nothing twice
+                TestForms.Invoke(info, "UpdateProjectInformation")
             End Using
             ' 45 C heating set temperature and 20 C thermo-off in Fahrenheit
             Assert.Equal(113.0, project.ProjectData.EquipmentSelectionConditionsEntity.HeatingSetTemperature, 6)
