@@ -469,8 +469,8 @@ Partial Public Class SelectionDevice
                     Double.TryParse(targetImagePoint.Tag.ToString.Split(Convert.ToChar(","))(0), tempMax)
                 End If
                 ' OrElse keeps the flag once any point's stored maximum differs from the entry's
-                ' InputMax.
-                IsAutoCurveMax = IsAutoCurveMax OrElse tempMax <> autoCurveLimit.InputMax
+                ' InputMax converted to the display unit.
+                IsAutoCurveMax = IsAutoCurveMax OrElse tempMax <> UnitCalculate.TemperatureCalculate(autoCurveLimit.InputMax, TemperatureSetting.SystemCentigrade, _displayUnitSetting.TemperatureUnitType)
 
                 preAxisYOfTarget = targetImagePoint.YValues(0)
 
