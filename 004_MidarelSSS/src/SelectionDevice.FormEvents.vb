@@ -91,11 +91,12 @@ Partial Public Class SelectionDevice
         Catch ex As ApplicationException
             'ファイル保存時工場検索にで値のチェックで発生したエラー
             ShowApplicationException(ex)
-            ' The window stays open so the user can correct the input. Other exceptions are only
-            ' shown, and the close goes ahead.
+            ' The window stays open so the user can correct the input. Other exceptions are
+            ' shown, and the window also stays open.
             e.Cancel = True
         Catch ex As Exception
             ShowException(ex)
+            e.Cancel = True
 
         End Try
     End Sub
