@@ -367,7 +367,7 @@ Partial Public Class SelectionDevice
                 _currentUnitCost.LocalSupplyDevices.Add(ldevice.Clone())
                 isChanged = True
             ElseIf targetLDevice.UseCheck = False Then
-                targetLDevice = ldevice.Clone()
+                _currentUnitCost.LocalSupplyDevices(_currentUnitCost.LocalSupplyDevices.IndexOf(targetLDevice)) = ldevice.Clone()
             End If
         Next
 
@@ -378,7 +378,7 @@ Partial Public Class SelectionDevice
                 _currentUnitCost.IoList.Add(IO.Clone())
                 isChanged = True
             ElseIf targetIo.UseCheck = False Then
-                targetIo = IO.Clone()
+                _currentUnitCost.IoList(_currentUnitCost.IoList.IndexOf(targetIo)) = IO.Clone()
             End If
         Next
 
