@@ -354,8 +354,8 @@ Partial Public Class SelectionDevice
         tctAutoCurve.Axes.Left.Minimum = UnitCalculate.TemperatureCalculate(20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
 
         tctAutoCurve.Axes.Bottom.Automatic = False
-        tctAutoCurve.Axes.Bottom.Maximum = UnitCalculate.TemperatureCalculate(-20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
-        tctAutoCurve.Axes.Bottom.Minimum = UnitCalculate.TemperatureCalculate(20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        tctAutoCurve.Axes.Bottom.Maximum = UnitCalculate.TemperatureCalculate(20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        tctAutoCurve.Axes.Bottom.Minimum = UnitCalculate.TemperatureCalculate(-20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
 
         '自動カーブグラフのタイトルのテキスト設定
         Dim resource As VALRIVIA.Framework.Globalization.Localizer.ResourceEntity
@@ -496,7 +496,7 @@ Partial Public Class SelectionDevice
         Dim OutdoorTemperatureMaxNum As Double = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMax, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
 
         '温度設定値を更新
-        iptWaterTemperatureLow.XValues(0) = tempInputLimit.InputMin
+        iptWaterTemperatureLow.XValues(0) = OutdoorTemperatureMinNum
 
         '自動カーブに必要な設定値（機種選定シートの入力値）を取得し、点をグラフの初期値として設定する
         '線をすべて消し一度点線を加え直すことで線の繋がりを直す。
