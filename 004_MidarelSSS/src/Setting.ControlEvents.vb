@@ -381,6 +381,9 @@ Partial Public Class Setting
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub shtRunningCost_ValueChanged(sender As System.Object, e As GrapeCity.Win.ElTabelleSheet.ValueChangedEventArgs) Handles shtRunningCost.ValueChanged
+        If Not _isInitial Then
+            shtRunningCost.BeginUpdate()
+        End If
         Try
             Select Case e.Position.Column
                 Case 0
@@ -448,6 +451,7 @@ Partial Public Class Setting
     ''' <param name="e"></param>
     Private Sub shtInitialCost_ValueChanged(sender As System.Object, e As GrapeCity.Win.ElTabelleSheet.ValueChangedEventArgs) Handles shtInitialCost.ValueChanged
         Try
+            shtInitialCost.BeginUpdate()
             ' Only the flag column in column 0 drives the mirroring and enabling. Edits to other
             ' columns end here.
             If e.Position.Column <> 0 Then
@@ -456,7 +460,6 @@ Partial Public Class Setting
 
             Dim isActive As Boolean = Convert.ToBoolean(shtInitialCost.GetValue(e.Position))
 
-            shtInitialCost.BeginUpdate()
             ' The flag is mirrored back to the running cost sheet so the two sheets stay in step
             ' whichever one is edited.
             shtRunningCost.SetValue(RunningCostColumn.Fuel, e.Position.Row, isActive)
