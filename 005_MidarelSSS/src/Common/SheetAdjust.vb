@@ -9,13 +9,16 @@ Namespace Common
         ''' EndUpdate.
         ''' </summary>
         Public Shared Sub SheetCheck(sheet As BasicSheet, Optional update As Boolean = True)
-            Dim enbFirst As Boolean = sheet(0, 0).Enabled
-            Dim enbLast As Boolean = sheet(0, sheet.MaxRows - 1).Enabled
+            Dim enbFirst As Boolean
+            Dim enbLast As Boolean
+            If sheet.MaxRows > 0 Then
+                enbFirst = sheet(0, 0).Enabled
+                enbLast = sheet(0, sheet.MaxRows - 1).Enabled
+            End If
             Try
                 sheet.BeginUpdate()
 
-                ' Exit Sub still runs Finally, which restores the flags and, if update is set,
-                ' calls EndUpdate.
+                ' Exit Sub still runs Finally, which, if update is set, calls EndUpdate.
                 If sheet.MaxRows = 0 Then Exit Sub
 
                 Dim pos = New GrapeCity.Win.ElTabelleSheet.Position(sheet.ActivePosition.Column, sheet.ActivePosition.Row)
@@ -29,8 +32,10 @@ Namespace Common
                 sheet.ActivePosition = pos
 
             Finally
-                sheet(0, 0).Enabled = enbFirst
-                sheet(0, sheet.MaxRows - 1).Enabled = enbLast
+                If sheet.MaxRows > 0 Then
+                    sheet(0, 0).Enabled = enbFirst
+                    sheet(0, sheet.MaxRows - 1).Enabled = enbLast
+                End If
                 If update Then
                     sheet.EndUpdate()
                 End If
