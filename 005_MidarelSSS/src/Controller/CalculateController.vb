@@ -24,9 +24,10 @@ Namespace Controller
         End Event
 
         ''' <summary>
-        ''' Keys are 1-based positions within one call, and the buffer holds only the jobs running
+        ''' Keys are numbered across all calls, and the buffer holds only the jobs running
         ''' now, keyed the same way.
         ''' </summary>
+        Private _nextKey As Integer = 0
         Private _waitQueue As New ConcurrentQueue(Of KeyValuePair(Of Integer, CalculationManager))
         Private _calculateBuffer As New ConcurrentDictionary(Of Integer, CalculationManager)
         Public Property SynchronizingObject As ISynchronizeInvoke
@@ -41,7 +42,7 @@ Namespace Controller
             End If
         End Sub
         Public Sub SequentialCalculate(calculations As IEnumerable(Of CalculationManager), Optional mainSw As Stopwatch = Nothing)
-            calculations.Iterate(Sub(x, i) _waitQueue.Enqueue(New KeyValuePair(Of Integer, CalculationManager)(i + 1, x)))
+            calculations.Iterate(Sub(x, i) _waitQueue.Enqueue(New KeyValuePair(Of Integer, CalculationManager)(Interlocked.Increment(_nextKey), x)))
             Task.Run(
                 Sub()
                     ' The loop ends once the queue is drained, not when the last job finishes.
