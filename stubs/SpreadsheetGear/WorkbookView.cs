@@ -21,7 +21,7 @@ namespace SpreadsheetGear.Printing
 
 namespace SpreadsheetGear.Windows.Forms
 {
-    public class WorkbookView
+    public class WorkbookView : Control
     {
         readonly Workbook book;
 

@@ -397,6 +397,7 @@ Namespace Controller
                 End If
             Finally
                 _viewer.ReleaseLock()
+                _viewer.Dispose()
             End Try
 
         End Sub
