@@ -103,7 +103,10 @@ Public Class TemperatureController
             '例外イベント
             OnProcessStateChange(ProcessState.Exception, Message.GetMessage(MessageNoTemperatureExport.ErrorMessageExport), ex)
         Finally
-            _excelController.Dispose()
+            If _excelController IsNot Nothing Then
+                _excelController.Dispose()
+                _excelController = Nothing
+            End If
         End Try
     End Sub
 
