@@ -36,9 +36,11 @@ Namespace Entity.CalculationGroup
             Dim index As Integer = Me.Constants.BinarySearch(New ConstantEntity() With {.UnitSeries = series})
             If index > -1 Then
                 Return Me.Constants(index)
-            Else
+            ElseIf series <> UnitSeriesTypes.Series2 Then
                 ' A series with no entry of its own falls back to the Series2 data.
                 Return GetSeriesConstant(UnitSeriesTypes.Series2)
+            Else
+                Return Nothing
             End If
 
         End Function
