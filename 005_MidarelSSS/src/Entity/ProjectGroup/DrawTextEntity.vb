@@ -7,10 +7,11 @@ Namespace Entity.ProjectGroup
     ''' </summary>
     Public Class DrawTextEntity : Implements ICloneable
         ''' <summary>
-        ''' SetText is not set here and stays Nothing until it is assigned or read from XML; Point
+        ''' SetText starts as an empty string here, matching its default value; Point
         ''' needs it to be non-Nothing.
         ''' </summary>
         Public Sub New()
+            Me.SetText = ""
             Me.Font = New DrawTextFontEntity()
             Me.LinkID = New List(Of String)()
         End Sub
