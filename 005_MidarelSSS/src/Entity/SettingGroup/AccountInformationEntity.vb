@@ -126,10 +126,10 @@ Namespace Entity.SettingGroup
                 Throw New ArgumentNullException("other")
             End If
 
-            Return _
-                Me._SpecifiedDay.CompareTo(other._SpecifiedDay) And _
-                Me._SpecifiedTime.CompareTo(other._SpecifiedTime) And _
-                Me._AccountStep.CompareTo(other._AccountStep)
+            Dim result As Integer = Me._SpecifiedDay.CompareTo(other._SpecifiedDay)
+            If result = 0 Then result = Me._SpecifiedTime.CompareTo(other._SpecifiedTime)
+            If result = 0 Then result = Me._AccountStep.CompareTo(other._AccountStep)
+            Return result
         End Function
 #End Region
 
