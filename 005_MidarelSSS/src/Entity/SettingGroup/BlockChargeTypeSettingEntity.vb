@@ -107,6 +107,7 @@ Namespace Entity.SettingGroup
             ' throwing.
             Try
                 Dim key As New QuantityConsumedAccountEntity
+                Me.targetAccount = account
                 ' Find returns Nothing when no entry matches. The property access below then
                 ' throws, and the method returns False.
                 Dim beforeAccount As QuantityConsumedAccountEntity = _
@@ -235,9 +236,11 @@ Namespace Entity.SettingGroup
                 Throw New ArgumentNullException("other")
             End If
 
-            Return _
-                Me._UseCheck.CompareTo(other._UseCheck) And _
-                Me._Period.CompareTo(other._Period)
+            Dim useResult As Integer = Me._UseCheck.CompareTo(other._UseCheck)
+            If useResult <> 0 Then
+                Return useResult
+            End If
+            Return Me._Period.CompareTo(other._Period)
         End Function
 #End Region
 
@@ -284,7 +287,7 @@ Namespace Entity.SettingGroup
             Return _
                 Me.UseCheck.GetHashCode Xor _
                 Me.Period.GetHashCode Xor _
-                Me.QuantityConsumedAccountList.GetHashCode
+                Me.QuantityConsumedAccountList.Count.GetHashCode
         End Function
 
         Public Shared Operator =(ByVal x As BlockChargeTypeSettingEntity, ByVal y As BlockChargeTypeSettingEntity) As Boolean
