@@ -92,7 +92,9 @@ Public Class CostSettingEntity
 
         If other Is Nothing Then Throw New ArgumentNullException("other")
 
-        Return (UnitCostSetting.CompareTo(other.UnitCostSetting) And LocalSupplySetting.CompareTo(other.LocalSupplySetting))
+        Dim result As Integer = UnitCostSetting.CompareTo(other.UnitCostSetting)
+        If result <> 0 Then Return result
+        Return LocalSupplySetting.CompareTo(other.LocalSupplySetting)
     End Function
 
     Overrides Function Equals(ByVal obj As Object) As Boolean
