@@ -177,8 +177,9 @@ Namespace Entity.SettingGroup
 
 			' Only the currency and digit settings take part in the result. The two display lists
 			' never affect ordering.
-			Return String.Compare(Me.CurrencySetting, other.CurrencySetting, StringComparison.InvariantCulture) And _
-			Me.DigitSetting.CompareTo(other.DigitSetting)
+			Dim result As Integer = String.Compare(Me.CurrencySetting, other.CurrencySetting, StringComparison.InvariantCulture)
+			If (result <> 0) Then Return result
+			Return Me.DigitSetting.CompareTo(other.DigitSetting)
 		End Function
 
 		Public Overrides Function Equals(obj As Object) As Boolean
@@ -222,7 +223,7 @@ Namespace Entity.SettingGroup
 
 		Public Overrides Function GetHashCode() As Integer
 			Return CurrencySetting.GetHashCode Xor DigitSetting.GetHashCode Xor _
-			   ProjectDisplaySettingList.GetHashCode() Xor OtherDisplaySettingList.GetHashCode()
+			   ProjectDisplaySettingList.Count.GetHashCode() Xor OtherDisplaySettingList.Count.GetHashCode()
 		End Function
 
 		''' <summary>
@@ -534,7 +535,7 @@ Namespace Entity.SettingGroup
 		End Function
 
 		Public Function Delete(cost As UnitCostEntity) As Boolean
-			If (_CostSettingList.IndexOf(cost, 2) > -1) Then
+			If (_CostSettingList.IndexOf(cost) > -1) Then
 				' Remove deletes the first element that is equal by value (type, ID and all three
 				' costs), which need not be the same instance.
 				CostSettingList.Remove(cost)
@@ -604,7 +605,7 @@ Namespace Entity.SettingGroup
 		End Function
 
 		Public Overrides Function GetHashCode() As Integer
-			Return _CostSettingList.GetHashCode
+			Return _CostSettingList.Count.GetHashCode
 		End Function
 
 		Public Shared Operator =(x As UnitCostSettingEntity, y As UnitCostSettingEntity) As Boolean
