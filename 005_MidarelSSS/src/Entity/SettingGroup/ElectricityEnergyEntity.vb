@@ -95,19 +95,18 @@ Public Class ElectricityEnergyEntity
         If other Is Nothing Then
             Return False
         Else
-            ' InitialCost is not compared, so instances that differ only in InitialCost are equal
-            ' here. Called through an EnergyTemplateEntity reference, the base Equals runs and
-            ' does compare it.
+            ' InitialCost is compared here as well. Called through an EnergyTemplateEntity reference,
+            ' the base Equals runs and does compare it.
             Return (Me.UseCheck.Equals(other.UseCheck) AndAlso Me.Price.Equals(other.Price) AndAlso _
                     Me.OutputEnergy.Equals(other.OutputEnergy) AndAlso Me.Efficiency.Equals(other.Efficiency) AndAlso _
-                    Me.Co2Emission.Equals(other.Co2Emission) AndAlso _
+                    Me.Co2Emission.Equals(other.Co2Emission) AndAlso Me.InitialCost.Equals(other.InitialCost) AndAlso _
                     Me.MaintenanceCost.Equals(other.MaintenanceCost) AndAlso Me.OtherCost.Equals(other.OtherCost) AndAlso _
                     Me.OtherCostYear.Equals(other.OtherCostYear))
         End If
     End Function
 
     Public Overrides Function GetHashCode() As Integer
-        ' Leaves out InitialCost, matching the fields this class's Equals compares.
+        ' Leaves out InitialCost; instances equal under this class's Equals still get equal hash codes.
         Return Me.UseCheck.GetHashCode Xor Me.Price.GetHashCode Xor Me.OutputEnergy.GetHashCode _
                                        Xor Me.Efficiency.GetHashCode Xor Me.Co2Emission.GetHashCode _
                                        Xor Me.MaintenanceCost.GetHashCode Xor Me.OtherCost.GetHashCode _
