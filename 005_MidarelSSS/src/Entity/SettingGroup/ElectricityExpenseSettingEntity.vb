@@ -98,8 +98,9 @@ Public Class ElectricityExpenseSettingEntity
     Public Overloads Function CompareTo(ByVal other As ElectricityExpenseSettingEntity) As Integer Implements IComparable(Of ElectricityExpenseSettingEntity).CompareTo
         If other Is Nothing Then Throw New ArgumentNullException("other")
 
-        Return (Me.RateChargeTypeSetting.CompareTo(other.RateChargeTypeSetting) And _
-                Me.BlockChargeTypeSetting.CompareTo(other.BlockChargeTypeSetting))
+        Dim result As Integer = Me.RateChargeTypeSetting.CompareTo(other.RateChargeTypeSetting)
+        If result <> 0 Then Return result
+        Return Me.BlockChargeTypeSetting.CompareTo(other.BlockChargeTypeSetting)
     End Function
 
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
