@@ -26,7 +26,7 @@ Namespace Entity.SettingGroup
 
         ''' <summary>
         ''' Digit 0 or a whole value gives the integer part, e.g. 3.75 with digit 0 gives 3.
-        ''' Otherwise every decimal of InputMin is kept.
+        ''' Otherwise the fraction of InputMin is cut to at most digit decimals without rounding.
         ''' </summary>
         Public Function SetDigitMin(ByVal digit As Integer) As Double
 
@@ -35,7 +35,7 @@ Namespace Entity.SettingGroup
                 Return Convert.ToDouble(ary(0))
             End If
 
-            Return Convert.ToDouble(String.Format("{0}.{1}", ary(0), ary(1)))
+            Return Convert.ToDouble(String.Format("{0}.{1}", ary(0), ary(1).Substring(0, Math.Min(Digit, ary(1).Length))))
         End Function
 
     End Class
