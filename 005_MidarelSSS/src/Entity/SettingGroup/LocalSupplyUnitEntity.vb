@@ -92,8 +92,8 @@ Public Class LocalSupplyUnitEntity
     Overloads Function CompareTo(ByVal other As LocalSupplyUnitEntity) As Integer Implements IComparable(Of LocalSupplyUnitEntity).CompareTo
         If other Is Nothing Then Throw New ArgumentNullException("other")
 
-        Dim total As Integer = String.Compare(Me.EquipmentID, other.EquipmentID, StringComparison.InvariantCulture) And
-                               String.Compare(Me.EquipmentName, other.EquipmentName, StringComparison.InvariantCulture)
+        Dim total As Integer = String.Compare(Me.EquipmentID, other.EquipmentID, StringComparison.InvariantCulture)
+        If total = 0 Then total = String.Compare(Me.EquipmentName, other.EquipmentName, StringComparison.InvariantCulture)
 
         Return total
     End Function
