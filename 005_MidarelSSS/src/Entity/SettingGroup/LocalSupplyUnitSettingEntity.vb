@@ -265,7 +265,10 @@ Public Class LocalSupplyUnitSettingEntity
 
             For index As Integer = 0 To Me.LocalSupplySettingList.Count - 1
                 ' Items are paired by index, so list order affects the result.
-                total += Me.LocalSupplySettingList(index).CompareTo(other.LocalSupplySettingList(index))
+                total = Me.LocalSupplySettingList(index).CompareTo(other.LocalSupplySettingList(index))
+                If total <> 0 Then
+                    Return total
+                End If
             Next
 
             Return total
@@ -300,7 +303,7 @@ Public Class LocalSupplyUnitSettingEntity
     End Function
 
     Public Overrides Function GetHashCode() As Integer
-        Return Me.LocalSupplySettingList.GetHashCode
+        Return Me.LocalSupplySettingList.Count
     End Function
 
     Public Overloads Shared Operator =(ByVal x As LocalSupplyUnitSettingEntity, ByVal y As LocalSupplyUnitSettingEntity) As Boolean
