@@ -156,7 +156,7 @@ Namespace Entity.SettingGroup
         End Function
 
         Public Overrides Function GetHashCode() As Integer
-            Return (NightSetBackTemperature.GetHashCode() Xor NightSetBackList.GetHashCode())
+            Return (NightSetBackTemperature.GetHashCode() Xor NightSetBackList.Count.GetHashCode())
         End Function
 
         ''' <summary>
