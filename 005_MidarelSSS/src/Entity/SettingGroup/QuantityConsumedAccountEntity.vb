@@ -172,13 +172,13 @@ Namespace Entity.SettingGroup
                 Throw New ArgumentNullException("other")
             End If
 
-            Return _
-                Me._QuantityConsumedStart.CompareTo(other._QuantityConsumedStart) And _
-                Me._QuantityConsumedEnd.CompareTo(other._QuantityConsumedEnd) And _
-                Me._Uniform.CompareTo(other._Uniform) And _
-                Me._High.CompareTo(other._High) And _
-                Me._Middle.CompareTo(other._Middle) And _
-                Me._Low.CompareTo(other._Low)
+            Dim result As Integer = Me._QuantityConsumedStart.CompareTo(other._QuantityConsumedStart)
+            If result = 0 Then result = Me._QuantityConsumedEnd.CompareTo(other._QuantityConsumedEnd)
+            If result = 0 Then result = Me._Uniform.CompareTo(other._Uniform)
+            If result = 0 Then result = Me._High.CompareTo(other._High)
+            If result = 0 Then result = Me._Middle.CompareTo(other._Middle)
+            If result = 0 Then result = Me._Low.CompareTo(other._Low)
+            Return result
         End Function
 #End Region
 
