@@ -208,12 +208,12 @@ Namespace Entity.SettingGroup
                 Throw New ArgumentNullException("other")
             End If
 
-            Return _
-                Me._AccountType.CompareTo(other.AccountType) And _
-                Me._UniformAccount.CompareTo(other._UniformAccount) And _
-                Me._HighAccount.CompareTo(other._HighAccount) And _
-                Me._MiddleAccount.CompareTo(other._MiddleAccount) And _
-                Me._LowAccount.CompareTo(other._LowAccount)
+            Dim result As Integer = Me._AccountType.CompareTo(other.AccountType)
+            If result = 0 Then result = Me._UniformAccount.CompareTo(other._UniformAccount)
+            If result = 0 Then result = Me._HighAccount.CompareTo(other._HighAccount)
+            If result = 0 Then result = Me._MiddleAccount.CompareTo(other._MiddleAccount)
+            If result = 0 Then result = Me._LowAccount.CompareTo(other._LowAccount)
+            Return result
         End Function
 #End Region
 
@@ -266,7 +266,7 @@ Namespace Entity.SettingGroup
                 Me.HighAccount.GetHashCode Xor _
                 Me.MiddleAccount.GetHashCode Xor _
                 Me.LowAccount.GetHashCode Xor _
-                Me.AccountInformationList.GetHashCode
+                Me.AccountInformationList.Count.GetHashCode
         End Function
 
         Public Shared Operator =(ByVal x As RateChargeTypeSettingEntity, ByVal y As RateChargeTypeSettingEntity) As Boolean
