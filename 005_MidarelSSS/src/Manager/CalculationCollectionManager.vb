@@ -66,6 +66,7 @@ Namespace Manager
 
         Private Sub GetUseTemperatureDays()
             _useTemperatureDays = New List(Of TemperatureEntity)()
+            If (_equip.NightSetBackCheck) Then _settings.NightSetBackSetting.NightSetBackList.Sort()
             For Each temp In _temperatureList
                 temp.UseCooling = False
                 temp.UseHeating = False
@@ -525,7 +526,7 @@ Namespace Manager
                 cdi.Ta.Input = (1 + (1 - calc.P29) / 6 * (cdi.Ta.Temperature - 35)) * cdi.BaseInputMin
                 cdi.Ta.COP = cdi.Ta.Ability / cdi.Ta.Input
 
-                cdi.Tc.Temperature = cdi.AbilityMiddle * (1 + (calc.Q29 - 1) / 6 * 35) + temperatureDiff / (_standard.Tc - temperatureDiff) * calc.BLc
+                cdi.Tc.Temperature = cdi.BaseAbilityMiddle * (1 + (calc.Q29 - 1) / 6 * 35) + temperatureDiff / (_standard.Tc - temperatureDiff) * calc.BLc
                 cdi.Tc.Temperature = cdi.Tc.Temperature / (calc.BLc / (_standard.Tc - temperatureDiff) + (calc.Q29 - 1) / 6 * cdi.BaseAbilityMiddle)
                 cdi.Tc.BL = calc.BLc * (cdi.Tc.Temperature - temperatureDiff) / (_standard.Tc - temperatureDiff) * 1000
                 cdi.Tc.Ability = (1 + (calc.Q29 - 1) / 6 * (35 - cdi.Tc.Temperature)) * cdi.BaseAbilityMiddle * 1000
@@ -675,7 +676,7 @@ Namespace Manager
                 hdi.BaseInputLow = cw.BaseInputLow * 1000
                 hdi.BaseCOPRate = cw.BaseCOPRate
                 hdi.BaseCOPMiddle = cw.BaseCOPMiddle
-                hdi.BaseCOPLow = cw.BaseInputLow
+                hdi.BaseCOPLow = cw.BaseCOPLow
 
                 ' The minimum stage is held at 1e-10 rather than zero so the divisions below stay
                 ' finite. This makes BaseCOPMin come out equal to BaseCOPMiddle.
@@ -726,8 +727,8 @@ Namespace Manager
                     hdi.Tg.Temperature = calc.BLh - (acc.Qhr2 - acc.Tl * (0.87129 / acc.AbilityPeakCoefficient - acc.Qhr2) / (2 - acc.Tl)) * hdi.BaseAbilityRate
                     hdi.Tg.Temperature = hdi.Tg.Temperature / ((0.87129 / acc.AbilityPeakCoefficient - acc.Qhr2) / (2 - acc.Tl) * hdi.BaseAbilityRate + calc.BLh / (_equip.HeatingThermoOffTemperature + 1))
                 Else
-                    hdi.Tg.Temperature = calc.BLh - (acc.Qhr2 * hdi.BaseAbilityRate - acc.Tl * (hdi.BaseAbilityLow - hdi.Tf.Temperature * hdi.BaseAbilityRate) / (2 - acc.Tl))
-                    hdi.Tg.Temperature = hdi.Tg.Temperature / ((hdi.BaseAbilityLow - hdi.Tf.Temperature * hdi.BaseAbilityRate) / (2 - acc.Tl) + calc.BLh / (_equip.HeatingThermoOffTemperature + 1))
+                    hdi.Tg.Temperature = calc.BLh - (acc.Qhr2 * hdi.BaseAbilityRate - acc.Tl * (hdi.BaseAbilityLow - acc.Qhr2 * hdi.BaseAbilityRate) / (2 - acc.Tl))
+                    hdi.Tg.Temperature = hdi.Tg.Temperature / ((hdi.BaseAbilityLow - acc.Qhr2 * hdi.BaseAbilityRate) / (2 - acc.Tl) + calc.BLh / (_equip.HeatingThermoOffTemperature + 1))
                 End If
                 hdi.Tg.BL = (_equip.HeatingThermoOffTemperature + 1 - hdi.Tg.Temperature) / (_equip.HeatingThermoOffTemperature + 1) * calc.BLh * 1000
 
