@@ -80,6 +80,10 @@ Public Class GraphTests
             Dim heatingDays = temps.Where(Function(t) t.Month <= 3 OrElse t.Month >= 10).Select(Function(t) t.Month * 100 + t.Day).Distinct().Count()
             Assert.Equal({0.0, heatingDays}, Ys(chart.Series(1)))
 
+            ' the selection window disposing its own managers leaves the graph's bounds alone
+            Dim min As Integer = calc.MinTemperature
+            Call New CalculationManager(g.RunInformation.HeatingRunTimeStart.Year, Nothing, temps, Nothing, Nothing, g.RunInformation, Nothing, Nothing, Nothing, Nothing, g.Settings).Dispose()
+            Assert.Equal(min, calc.MinTemperature)
             chart = Draw(g, GraphTypes.CapacityTrend)
             Assert.Equal(calc.GetHeatingDetailInformationListAll().Select(Function(i) i.BL / 1000), Ys(chart.Series(0)))
 

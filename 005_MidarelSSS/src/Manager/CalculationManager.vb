@@ -21,12 +21,13 @@ Public Class CalculationManager
     Private _settings As Entity.SettingGroup.SettingEntity
     ''' <summary>
     ''' Shared, unlike the other fields. Every instance reads and writes the same filtered hours and
-    ''' the same bounds. Constructing another instance with listupTemperature True, or disposing any
-    ''' instance, therefore changes what this one calculates and reports.
+    ''' the same bounds. Constructing another instance with listupTemperature True therefore
+    ''' changes what this one calculates and reports. Disposing the last live instance clears them.
     ''' </summary>
     Private Shared _useTemperatureDays As Entity.CalculationGroup.TemperatureEntity()
     Private Shared _minTemperature As Integer
     Private Shared _maxTemperature As Integer
+    Private Shared _instanceCount As Integer
 
 #End Region
 
@@ -58,16 +59,18 @@ Public Class CalculationManager
         _coefficientCorrect = coefficientCorrect
         _settings = settings
         UpdateTemperatureData(listupTemperature)
+        System.Threading.Interlocked.Increment(_instanceCount)
     End Sub
 
     Private Sub UpdateTemperatureData(ByVal listupTemperature As Boolean)
         ' With listupTemperature False, the hours filtered by whichever instance ran last are
-        ' reused, even if that instance had another year, schedule or temperature list. After a
-        ' Dispose the list is Nothing and is rebuilt anyway.
+        ' reused, even if that instance had another year, schedule or temperature list. After the
+        ' last live instance is disposed the list is Nothing and is rebuilt anyway.
         If _useTemperatureDays Is Nothing _
             OrElse listupTemperature Then
             '計算に使う温度データを抽出
             Dim list As New List(Of Entity.CalculationGroup.TemperatureEntity)
+            If _equip.NightSetBackCheck Then _settings.NightSetBackSetting.NightSetBackList.Sort()
             For Each temperature As Entity.CalculationGroup.TemperatureEntity In _temperatureList
                 ' The flags are reset on the caller's own TemperatureEntity objects before being
                 ' set again. They always reflect the latest filter run, and any other holder of
@@ -865,7 +868,7 @@ Public Class CalculationManager
         hdi.BaseInputLow = constantHeating.BaseInputLow * 1000.0
         hdi.BaseCOPRate = constantHeating.BaseCOPRate
         hdi.BaseCOPMiddle = constantHeating.BaseCOPMiddle
-        hdi.BaseCOPLow = constantHeating.BaseInputLow
+        hdi.BaseCOPLow = constantHeating.BaseCOPLow
 
         ' The minimum stage has no table data. It is held at 1e-10 with the middle stage's COP so
         ' the ratios and divisions below stay finite.
@@ -914,8 +917,8 @@ Public Class CalculationManager
             hdi.Tg.Temperature = calc.BLh - (coefficient.Qhr2 - coefficient.Tl * (0.87129 / coefficient.AbilityPeakCoefficient - coefficient.Qhr2) / (2.0 - coefficient.Tl)) * hdi.BaseAbilityRate
             hdi.Tg.Temperature = hdi.Tg.Temperature / (((0.87129 / coefficient.AbilityPeakCoefficient - coefficient.Qhr2) / (2.0 - coefficient.Tl)) * hdi.BaseAbilityRate + calc.BLh / Tl)
         Else
-            hdi.Tg.Temperature = calc.BLh - (coefficient.Qhr2 * hdi.BaseAbilityRate - coefficient.Tl * (hdi.BaseAbilityLow - hdi.Tf.Temperature * hdi.BaseAbilityRate) / (2.0 - coefficient.Tl))
-            hdi.Tg.Temperature = hdi.Tg.Temperature / ((hdi.BaseAbilityLow - hdi.Tf.Temperature * hdi.BaseAbilityRate) / (2.0 - coefficient.Tl) + calc.BLh / Tl)
+            hdi.Tg.Temperature = calc.BLh - (coefficient.Qhr2 * hdi.BaseAbilityRate - coefficient.Tl * (hdi.BaseAbilityLow - coefficient.Qhr2 * hdi.BaseAbilityRate) / (2.0 - coefficient.Tl))
+            hdi.Tg.Temperature = hdi.Tg.Temperature / ((hdi.BaseAbilityLow - coefficient.Qhr2 * hdi.BaseAbilityRate) / (2.0 - coefficient.Tl) + calc.BLh / Tl)
         End If
         hdi.Tg.BL = ((Tl - hdi.Tg.Temperature) / Tl) * calc.BLh * 1000.0
         If hdi.BaseInputMiddle > 1.0 Then
@@ -1431,8 +1434,8 @@ Public Class CalculationManager
 
     ' このコードは、破棄可能なパターンを正しく実装できるように Visual Basic によって追加されました。
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
-        ' Clearing the Shared list and bounds here affects every other instance. The next
-        ' constructor rebuilds the list whatever listupTemperature says.
+        ' The Shared list and bounds are cleared only when the last live instance is disposed. The
+        ' next constructor rebuilds the list whatever listupTemperature says.
         If Not Me.disposedValue Then
             _year = Nothing
             _standard = Nothing
@@ -1445,9 +1448,11 @@ Public Class CalculationManager
             _constantCapacity = Nothing
             _coefficientCorrect = Nothing
             _settings = Nothing
-            _useTemperatureDays = Nothing
-            _minTemperature = Integer.MinValue
-            _maxTemperature = Integer.MaxValue
+            If System.Threading.Interlocked.Decrement(_instanceCount) = 0 Then
+                _useTemperatureDays = Nothing
+                _minTemperature = Integer.MinValue
+                _maxTemperature = Integer.MaxValue
+            End If
 
         End If
         Me.disposedValue = True
