@@ -90,8 +90,8 @@ Namespace Manager
             For Each temp As TemperatureEntity In city.Temperature
                 ' The year comes from HeatingRunTimeStart, and the month and day come from the
                 ' reading. A day that does not exist in that year, such as 29 February outside a
-                ' leap year, makes ToDateTime throw.
-                baseDate = Convert.ToDateTime(String.Format("{0}/{1}/{2}", equip.HeatingRunTimeStart.Year.ToString, temp.Month.ToString, temp.Day.ToString), System.Globalization.CultureInfo.InvariantCulture)
+                ' leap year, is taken as the last day of that month.
+                baseDate = New Date(equip.HeatingRunTimeStart.Year, Convert.ToInt32(temp.Month), Math.Min(Convert.ToInt32(temp.Day), Date.DaysInMonth(equip.HeatingRunTimeStart.Year, Convert.ToInt32(temp.Month))))
 
                 '基準日時点の該当機器が運転するか
                 If equip.HeatingRunTimeStart <= baseDate AndAlso equip.HeatingRunTimeEnd >= baseDate Then
