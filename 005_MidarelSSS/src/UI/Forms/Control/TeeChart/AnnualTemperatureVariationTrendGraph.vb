@@ -125,7 +125,7 @@ Namespace UI.Forms.Control.TeeChart
             Dim coolingThermoOff As New Line(GraphArea.Chart)
             Dim heatingThermoOff As New Line(GraphArea.Chart)
 
-            GraphArea.Axes.Bottom.Labels.DateTimeFormat = "MM/dd hh:mm"
+            GraphArea.Axes.Bottom.Labels.DateTimeFormat = "MM/dd HH:mm"
 
             '系列設定を決定する
             heatingFirstSpot.Title = heatingName
