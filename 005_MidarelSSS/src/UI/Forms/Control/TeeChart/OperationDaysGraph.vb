@@ -71,7 +71,7 @@ Namespace UI.Forms.Control.TeeChart
                 Dim temp As TemperatureEntity = CityInformation.Temperature(lInt)
                 ' The first record sees day 0, so this first pass adds nothing because both flags
                 ' are still False.
-                If day <> temp.Day OrElse lInt = CityInformation.Temperature.Count - 1 Then
+                If day <> temp.Day Then
                     If isDayCoolingAdd = True Then CoolingDayCount += 1
                     If isDayHeatingAdd = True Then HeatingDayCount += 1
                     day = temp.Day
@@ -121,6 +121,9 @@ Namespace UI.Forms.Control.TeeChart
                 End If
 
             Next
+            ' The final day has no following record to trigger its count.
+            If isDayCoolingAdd = True Then CoolingDayCount += 1
+            If isDayHeatingAdd = True Then HeatingDayCount += 1
 
             series.Add(1, CoolingDayCount, strLegendCooling)
             series.Add(2, HeatingDayCount, strLegendHeating)
