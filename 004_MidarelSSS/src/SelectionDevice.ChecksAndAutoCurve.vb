@@ -350,12 +350,12 @@ Partial Public Class SelectionDevice
         tctAutoCurve.Axes.Left.Automatic = False
         ' Axis limits are given as fixed temperatures, 20 to 55 for water and -20 to 20 for
         ' outdoor air, and converted to the display unit.
-        tctAutoCurve.Axes.Left.Maximum = UnitCalculate.TemperatureCalculate(55, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
-        tctAutoCurve.Axes.Left.Minimum = UnitCalculate.TemperatureCalculate(20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        tctAutoCurve.Axes.Left.Maximum = UnitCalculate.TemperatureCalculate(55, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
+        tctAutoCurve.Axes.Left.Minimum = UnitCalculate.TemperatureCalculate(20, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
 
         tctAutoCurve.Axes.Bottom.Automatic = False
-        tctAutoCurve.Axes.Bottom.Maximum = UnitCalculate.TemperatureCalculate(20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
-        tctAutoCurve.Axes.Bottom.Minimum = UnitCalculate.TemperatureCalculate(-20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        tctAutoCurve.Axes.Bottom.Maximum = UnitCalculate.TemperatureCalculate(20, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
+        tctAutoCurve.Axes.Bottom.Minimum = UnitCalculate.TemperatureCalculate(-20, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
 
         '自動カーブグラフのタイトルのテキスト設定
         Dim resource As VALRIVIA.Framework.Globalization.Localizer.ResourceEntity
@@ -374,11 +374,11 @@ Partial Public Class SelectionDevice
 
         '自動カーブに必要な設定値（機種選定シートの入力値）を取得し、グラフの初期値として設定する
         '外気温度初期値
-        Dim OutdoorTemperatureMinNum As Double = UnitCalculate.TemperatureCalculate(-20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        Dim OutdoorTemperatureMinNum As Double = UnitCalculate.TemperatureCalculate(-20, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
         ' The middle point of the curve is fixed at an outdoor temperature of 0 degrees, converted
         ' to the display unit.
-        Dim OutdoorTemperatureSetNum As Double = UnitCalculate.TemperatureCalculate(0, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
-        Dim OutdoorTemperatureMaxNum As Double = UnitCalculate.TemperatureCalculate(20, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        Dim OutdoorTemperatureSetNum As Double = UnitCalculate.TemperatureCalculate(0, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
+        Dim OutdoorTemperatureMaxNum As Double = UnitCalculate.TemperatureCalculate(20, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
 
         Dim selectEntity As EquipmentSelectionConditionsEntity = ShowProject.ProjectData.EquipmentSelectionConditionsEntity
 
@@ -395,7 +395,7 @@ Partial Public Class SelectionDevice
         Dim T3AirTemperature As Double = selectEntity.T3AirTemperature
 
         'その他の温度初期設定値
-        Dim InitialAirBackTemp As Double = UnitCalculate.TemperatureCalculate(19.4, CType(TemperatureSetting.Temperature, TemperatureSetting), _displayUnitSetting.TemperatureUnitType)
+        Dim InitialAirBackTemp As Double = UnitCalculate.TemperatureCalculate(19.4, TemperatureSetting.Temperature, _displayUnitSetting.TemperatureUnitType)
 
         'オートカーブグラフの値を入力した外気温度より前の状態に戻す
         linAutoCurve.Clear()
@@ -464,11 +464,11 @@ Partial Public Class SelectionDevice
         Dim tempInputLimit As New InputLimitEntity With {.InputMax = 20, .InputMin = -20}
         Dim OutdoorTempInputLimit As New InputLimitEntity With {.InputMax = 55, .InputMin = 20}
 
-        ' Outdoor unit series 7, 11 and 12 read their limits from the keys with the powerful
-        ' suffix; every other series reads the plain keys. For a chart named tctAutoCurve, the
+        ' The SHxFX008To014, SRC and HUA outdoor units read their limits from the keys with the
+        ' powerful suffix; every other series reads the plain keys. For a chart named tctAutoCurve, the
         ' plain keys are "tctAutoCurve_X" and "tctAutoCurve_Y".
-        Select Case CType(_currentUnitCost.OutdoorUnit.UnitSeries, Integer)
-            Case 7, 11, 12
+        Select Case _currentUnitCost.OutdoorUnit.UnitSeries
+            Case UnitSeriesTypes.SHxFX008To014, UnitSeriesTypes.SRC, UnitSeriesTypes.HUA
                 tempInputLimit = _inputLimit.GetInputLimitEntity(String.Format("{0}_X_{1}", tctAutoCurve.Name, ExtraLimitNamePowerful))
                 OutdoorTempInputLimit = _inputLimit.GetInputLimitEntity(String.Format("{0}_Y_{1}", tctAutoCurve.Name, ExtraLimitNamePowerful))
             Case Else
@@ -480,20 +480,20 @@ Partial Public Class SelectionDevice
         tctAutoCurve.Axes.Left.Automatic = False
         ' OutdoorTempInputLimit bounds the left water axis and tempInputLimit bounds the bottom
         ' outdoor axis; both are converted from the stored limits to the display unit.
-        tctAutoCurve.Axes.Left.Maximum = UnitCalculate.TemperatureCalculate(OutdoorTempInputLimit.InputMax, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
-        tctAutoCurve.Axes.Left.Minimum = UnitCalculate.TemperatureCalculate(OutdoorTempInputLimit.InputMin, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
+        tctAutoCurve.Axes.Left.Maximum = UnitCalculate.TemperatureCalculate(OutdoorTempInputLimit.InputMax, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
+        tctAutoCurve.Axes.Left.Minimum = UnitCalculate.TemperatureCalculate(OutdoorTempInputLimit.InputMin, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
 
         tctAutoCurve.Axes.Bottom.Automatic = False
-        tctAutoCurve.Axes.Bottom.Maximum = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMax, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
-        tctAutoCurve.Axes.Bottom.Minimum = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMin, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
+        tctAutoCurve.Axes.Bottom.Maximum = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMax, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
+        tctAutoCurve.Axes.Bottom.Minimum = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMin, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
 
         ' The curve ends follow the bottom axis limits, so the low and high points always sit on
         ' the axis edges.
-        Dim OutdoorTemperatureMinNum As Double = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMin, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
+        Dim OutdoorTemperatureMinNum As Double = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMin, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
 
-        Dim OutdoorTemperatureSetNum As Double = Convert.ToDouble(UnitCalculate.TemperatureCalculate(0, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting()))
+        Dim OutdoorTemperatureSetNum As Double = Convert.ToDouble(UnitCalculate.TemperatureCalculate(0, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting()))
 
-        Dim OutdoorTemperatureMaxNum As Double = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMax, CType(TemperatureSetting.Temperature, TemperatureSetting), Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
+        Dim OutdoorTemperatureMaxNum As Double = UnitCalculate.TemperatureCalculate(tempInputLimit.InputMax, TemperatureSetting.Temperature, Settings.DisplayAndUnitSetting.GetTemperatureUnitSetting())
 
         '温度設定値を更新
         iptWaterTemperatureLow.XValues(0) = OutdoorTemperatureMinNum
