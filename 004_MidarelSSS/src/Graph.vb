@@ -128,7 +128,7 @@ Public Class Graph
 
             'グラフ選択が冷暖房合算の場合、冷房時の表示／非表示チェックボックスを表示
             Select Case value
-                Case 5, 6, 11, 12
+                Case GraphTypes.AnnualEnergyCost, GraphTypes.Co2EmissionsPerYear, GraphTypes.InitialCostPulsOneYear, GraphTypes.InitialCostPulsFifteenYear
                     ShowCoolingToolStripButton.Visible = True
                 Case Else
                     ShowCoolingToolStripButton.Visible = False
