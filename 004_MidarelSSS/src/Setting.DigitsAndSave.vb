@@ -192,9 +192,9 @@ Partial Public Class Setting
         If tagCap IsNot Nothing Then
             For Each input As InputLimitItem In tagCap.SheetInput
 
-                ' Only columns 2 to 5 get limits scaled by the digit setting here.
+                ' Only the four price columns get limits scaled by the digit setting here.
                 Select Case input.Column
-                    Case 2, 3, 4, 5
+                    Case QuantityColumn.Uniform, QuantityColumn.High, QuantityColumn.Middle, QuantityColumn.Low
                         setEdit.MaxValue = System.Convert.ToDecimal(input.SetDigitMax(digit))
                         setEdit.MinValue = System.Convert.ToDecimal(input.SetDigitMin(digit))
                         shtQuantityAccountType.Columns(input.Column).Editor = setEdit
@@ -306,7 +306,7 @@ Partial Public Class Setting
 
                 Select Case input.Column
 
-                    Case 1, 5, 7
+                    Case RunningCostColumn.Co2Emission, RunningCostColumn.OutputEnergy, RunningCostColumn.Efficiency
                         setEdit.MaxValue = System.Convert.ToDecimal(input.SetDigitMax(5))
                         setEdit.MinValue = System.Convert.ToDecimal(input.SetDigitMin(5))
                         shtRunningCost.Columns(input.Column).Editor = setEdit
@@ -391,7 +391,7 @@ Partial Public Class Setting
 
                 Select Case input.Column
 
-                    Case 1, 3, 5, 7
+                    Case InitialCostColumn.IniCost, InitialCostColumn.Maintenance, InitialCostColumn.Other, InitialCostColumn.OtherYear
                         setEdit.MaxValue = System.Convert.ToDecimal(input.SetDigitMax(3))
                         setEdit.MinValue = System.Convert.ToDecimal(input.SetDigitMin(3))
                         shtInitialCost.Columns(input.Column).Editor = setEdit
