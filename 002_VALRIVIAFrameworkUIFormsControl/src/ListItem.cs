@@ -162,8 +162,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 		public object this[int index]
 		{
 			get { return _list[index]; }
-			// Replacing an element here does not touch the owner's child controls.
-			set { _list[index] = value; }
+			// The owner's child control at the index is replaced along with the element.
+			set { RemoveAt(index); _Insert(index, value); }
 		}
 
 		/// <summary>

@@ -141,6 +141,9 @@ namespace Framework.Tests
                 Assert.Equal(1, list.Items.FindByText("Heating").Value);
                 Assert.Null(list.Items.FindByValue(3));
                 Assert.IsType<BasicCheckBox>(list.Controls[1]);
+
+                list.Items[0] = new ListItem("Hot water", 3);
+                Assert.Equal("Hot water", list.Controls[0].Text);
             }
         }
 

@@ -35,6 +35,9 @@ namespace Framework.Tests
             Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture;
             Assert.Equal("-1.50", StringUtils.ToLocalize(typeof(double), "-1.5", "0.00"));
             Assert.Equal("2.5", StringUtils.ToLocalize("2.5"));
+            // more digits than a float holds
+            Assert.Equal("12345678.9", StringUtils.ToLocalize("12345678.9"));
+            Assert.Equal("12345678.9", StringUtils.ToGlobalize("12345678.9"));
         }
 
         [Fact]

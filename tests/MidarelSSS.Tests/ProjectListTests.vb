@@ -1,5 +1,6 @@
 Imports System.IO
 Imports GrapeCity.Win.ElTabelleSheet
+Imports VALRIVIA.Framework.Util
 Imports Midarel.SSS.Entity.ProjectGroup
 Imports Midarel.SSS.Manager
 
@@ -16,6 +17,10 @@ Public Class ProjectListTests
                 Assert.All(country.City, Sub(city) Assert.Equal(8760, city.Temperature.Count))
             Next
             Assert.False(String.IsNullOrEmpty(main.MessageManager.GetMessage(11)))
+            ' a country with no standard of its own removes nothing, not the base standard
+            Dim standards = CType(New StandardManager(AppUtils.GetAppSetting("Standard")).Read(), Entity.CalculationGroup.StandardCollection)
+            Assert.False(standards.RemoveStandard("Atlantis"))
+            Assert.NotNull(standards.GetBaseStandard())
         End Using
     End Sub
 
@@ -89,11 +94,17 @@ Public Class ProjectListTests
     Public Sub CopiedProjectIsIndependentAndADuplicatePathIsFound()
         Dim original As New ProjectEntity(Path.Combine(Path.GetTempPath(), "original.xml"))
         original.ProjectData.ProjectName = "Original"
+        original.ProjectData.EquipmentSelectionConditionsEntity.HeatingRunTimeList.Add(New RunInformationEntity(DayOfWeek.Monday, 6) With {.Run = RunTypes.Run})
+        original.ProjectData.EquipmentInformationEntity.LocalSupplyDevices.Add(New LocalSupplyDevice("LP-01") With {.UseCheck = True})
         Dim copy As New ProjectEntity(original.ProjectData) With {.FilePath = Path.Combine(Path.GetTempPath(), "copy.xml")}
         copy.ProjectData.ProjectName = "Copy"
+        copy.ProjectData.EquipmentSelectionConditionsEntity.HeatingRunTimeList(0).Run = RunTypes.STOP
+        copy.ProjectData.EquipmentInformationEntity.LocalSupplyDevices(0).UseCheck = False
         Call New ProjectFileManager().Write(copy)
 
         Assert.Equal("Original", original.ProjectData.ProjectName)
+        Assert.Equal(RunTypes.Run, original.ProjectData.EquipmentSelectionConditionsEntity.HeatingRunTimeList(0).Run)
+        Assert.True(original.ProjectData.EquipmentInformationEntity.LocalSupplyDevices(0).UseCheck)
         Assert.Equal("Copy", New ProjectFileManager().Read(copy.FilePath).ProjectName)
         Dim history As New ProjectCollection()
         history.Add(copy.GetHistory())

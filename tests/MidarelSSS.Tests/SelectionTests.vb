@@ -460,13 +460,11 @@ Public Class SelectionTests
 #Region "rules"
 
     <Fact>
-    Public Sub AScheduleWithoutRunningHoursReportsAndReenablesTheForm()
+    Public Sub AScheduleWithoutRunningHoursGivesEmptyResults()
         Dim form As SelectionDevice = Open()
         Try
             TestForms.Member(Of ComboBox)(form, "cboCountry").SelectedItem = "UK"
-            Dim tabs As TabControl = TestForms.Member(Of TabControl)(form, "tabMain")
-            Assert.Equal(1, Answer(DialogResult.OK, Sub() tabs.SelectedIndex = 1))
-            Assert.True(form.Enabled)
+            Assert.Equal("0.0", Calculate(form)(3, 0).Text)
             ' once hours are marked, the next calculation lists them up again instead of reusing the empty list
             Dim heating As Sheet = TestForms.Member(Of Sheet)(form, "shtHeatingRunTime")
             TestForms.Invoke(form, "shtHeatingRunTime_BlockSelected", heating, New BlockSelectedEventArgs(New Range(0, 0, 23, 7)))

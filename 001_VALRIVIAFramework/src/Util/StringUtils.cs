@@ -250,11 +250,11 @@ namespace VALRIVIA.Framework.Util
             // 日付
             DateTime dateTemp;
 
-            // The order matters: any value that float accepts never reaches the double branch.
+            // Any value that float accepts is converted as double, so no digits are lost.
             // Parsing here uses the current culture.
             if (float.TryParse(value, out fTemp))
             {
-                returnValue = ToGlobalize(typeof(float), value, format);
+                returnValue = ToGlobalize(typeof(double), value, format);
             }
             else if (double.TryParse(value, out dTemp))
             {
@@ -376,7 +376,7 @@ namespace VALRIVIA.Framework.Util
             // コンバート
             if (float.TryParse(value, NumberStyles.Float | NumberStyles.AllowThousands, provider, out fTemp))
             {
-                returnValue = ToLocalize(typeof(float), value, format);
+                returnValue = ToLocalize(typeof(double), value, format);
             }
             else if (double.TryParse(value, NumberStyles.Float | NumberStyles.AllowThousands, provider, out dTemp))
             {

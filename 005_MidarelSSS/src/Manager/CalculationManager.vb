@@ -123,11 +123,11 @@ Public Class CalculationManager
             Next
             _useTemperatureDays = list.ToArray
 
-            ' Min and Max throw InvalidOperationException when no hour passed the filters, so a
-            ' schedule with no running hours fails here in the constructor. Rounding each hour
-            ' first would give the same integers, because rounding keeps the order of values.
-            _minTemperature = Convert.ToInt32(RoundHarf(_useTemperatureDays.Min(Function(x) x.Temperature), 0))
-            _maxTemperature = Convert.ToInt32(RoundHarf(_useTemperatureDays.Max(Function(x) x.Temperature), 0))
+            ' When no hour passed the filters, both bounds are 0 and the results come out empty.
+            ' Rounding each hour first would give the same integers, because rounding keeps the
+            ' order of values.
+            _minTemperature = Convert.ToInt32(RoundHarf(_useTemperatureDays.Select(Function(x) x.Temperature).DefaultIfEmpty().Min(), 0))
+            _maxTemperature = Convert.ToInt32(RoundHarf(_useTemperatureDays.Select(Function(x) x.Temperature).DefaultIfEmpty().Max(), 0))
         End If
     End Sub
 

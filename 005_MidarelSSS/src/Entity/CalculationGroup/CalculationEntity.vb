@@ -97,11 +97,11 @@ Namespace Entity.CalculationGroup
         ''' </summary>
         ''' <param name="countryName">国名</param>
         Public Function RemoveStandard(countryName As String) As Boolean
-            If (GetStandard(countryName) IsNot Nothing) Then
-                ' GetStandard falls back to the base standard, so an unknown country name removes
-                ' the base entry and returns True. False comes only when there is no match and no
-                ' base.
-                Me.Items.Remove(GetStandard(countryName))
+            ' GetStandard falls back to the base standard, so the name is compared again: an
+            ' unknown country name removes nothing and returns False.
+            Dim standard As StandardEntity = GetStandard(countryName)
+            If (standard IsNot Nothing AndAlso standard.CountryName.Equals(countryName, StringComparison.InvariantCulture)) Then
+                Me.Items.Remove(standard)
                 Return True
             Else
                 Return False

@@ -165,10 +165,9 @@ Namespace Entity.ProjectGroup
                 .HeatingRunTimeStart2 = orgSchedule.HeatingRunTimeStart2
                 .HeatingRunTimeEnd2 = orgSchedule.HeatingRunTimeEnd2
                 .HeatingSetTemperature = orgSchedule.HeatingSetTemperature
-                ' Run-time entries are appended as they are, not cloned. Both projects then hold
-                ' the same entry objects.
+                ' Each run-time entry is copied, so the two projects share no entry object.
                 For Each itm In orgSchedule.HeatingRunTimeList
-                    .HeatingRunTimeList.Add(itm)
+                    .HeatingRunTimeList.Add(New RunInformationEntity(itm.SpecifiedDay, itm.SpecifiedTime) With {.Run = itm.Run})
                 Next
 
                 'Cooling
@@ -178,7 +177,7 @@ Namespace Entity.ProjectGroup
                 .CoolingSetTemperature = orgSchedule.CoolingSetTemperature
                 .CoolingThermoOffTemperature = orgSchedule.CoolingThermoOffTemperature
                 For Each itm In orgSchedule.CoolingRunTimeList
-                    .CoolingRunTimeList.Add(itm)
+                    .CoolingRunTimeList.Add(New RunInformationEntity(itm.SpecifiedDay, itm.SpecifiedTime) With {.Run = itm.Run})
                 Next
 
             End With ' Schedule
@@ -192,11 +191,11 @@ Namespace Entity.ProjectGroup
                 .OutdoorUnit = orgEquipment.OutdoorUnit.Clone
                 .HotWaterCylinder = orgEquipment.HotWaterCylinder.Clone
                 .SecondRemote = orgEquipment.SecondRemote.Clone
-                ' Only the lists are new. Their elements are the source's own objects, so an edit
-                ' through one project shows in the other. The element order is kept, which keeps
-                ' the lists sorted for the binary search in GetLocalSupplyDevice and GetIo.
-                .LocalSupplyDevices.AddRange(orgEquipment.LocalSupplyDevices.ToArray)
-                .IoList.AddRange(orgEquipment.IoList.ToArray)
+                ' Each element is copied through its own Clone, so an edit through one project
+                ' does not show in the other. The element order is kept, which keeps the lists
+                ' sorted for the binary search in GetLocalSupplyDevice and GetIo.
+                .LocalSupplyDevices.AddRange(orgEquipment.LocalSupplyDevices.ConvertAll(Function(d) d.Clone))
+                .IoList.AddRange(orgEquipment.IoList.ConvertAll(Function(io) io.Clone))
             End With 'EquipmentInformationEntity
 
             'UnitSetting

@@ -224,6 +224,7 @@ Namespace UI.Forms.Control.MetaDraw
                     For Each text As DrawTextEntity In unit.Texts
                         For Each id As String In text.LinkID
                             Dim u As DrawUnitEntity = _drawUnits.GetDrawUnit(id)
+                            If u Is Nothing Then Continue For
                             Me._drawArea.Current = u.ObjectHandle
                             If Me._drawArea.ObjVisible = True Then
                                 Me.DrawText(unit, text)
